@@ -1,0 +1,49 @@
+Partial Class TopForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ScaleUsingTwoPointsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents QuickEditBoxMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GraphicIDsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SplitCurvesAtPointButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DSTMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PESMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportFileMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportFilePESMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportFileSVGMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportFilePECMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportFileUSBEXPMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MelcoEXPMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportFileJEFJanomeMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FacebookGroupMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EXPVikingPfaffMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeyboardKeyDropDownButton As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents CtrlMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Key1Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Key2Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManualSatinMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UndoButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents RedoButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents OneHunderedZoomButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SixHundredZoomButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DSTPlusEDRTMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CalibrateScreenSizeMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LetteringMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AutomaticSatinMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RunningStitchMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StitchPatternMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DefaultsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ControlPointTangentsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FirstToolbarMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MeasureMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SecondToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents PlacementLineButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CutLineButton As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,54 @@
+Partial Class TopForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents VideoTutorialsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents InstructionStatusBar As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents PrintButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents NewButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MainToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents OpenButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveAsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents EditMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UndoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RedoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CutMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SelectAllMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolBarMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusBarMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ZoomOutButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ZoomInButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ZoomTextBox As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LineButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CurrentPointStatusBar As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StitchesSizeStatusBar As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents CurveButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SelectButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CloseUncloseButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AddRemoveDropDownMenu As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents AddCurveBeforeMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddLineBeforeMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteEndPointMenu As System.Windows.Forms.ToolStripMenuItem
+End Class
