@@ -21,7 +21,7 @@ Partial Public Class CanvasControl
             Dim PointCount As Integer
             ' Without a document the grid is not cleared and keeps whatever rows it had before.
             If IsNothing(MyLocalCurrentDocument) Then Exit Sub
-            Dim psize = GetSelectedDesignSize()
+            GetSelectedDesignSize()
             MyLocalCurrentDocument.MyPropertyGrid.ShowCustomProperties = True
             ' Every call starts from an empty grid. Rows from the last selection never survive,
             ' even when the same object is still selected.

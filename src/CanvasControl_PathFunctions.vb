@@ -13,8 +13,7 @@ Partial Public Class CanvasControl
     ''' a command left at 1 makes the next one start at its second step. RemoveUnderlay and
     ''' RemoveEndPath have no step 1 and do nothing at 1.
     ''' </summary>
-    Public MultiStepHandle1, MultiStepHandle2, MultiStepParentCurve1, MultiStepParentCurve2, MultiStepChildCurve2,
-    MultiStepIndex As Integer
+    Public MultiStepHandle1 As Integer
 
     ''' <summary>
     ''' Two clicks: first the graphic that receives the end path, then the graphic that becomes it.

@@ -1151,4 +1151,17 @@ Module CopyClasses
         Return NewColor
     End Function
 
+    ''' <summary>
+    ''' Deep copy of any serializable value through a BinaryFormatter round trip in memory.
+    ''' </summary>
+    Public Function CopyClass(Of T)(ByVal Source As T) As T
+        If IsNothing(Source) Then Return Source
+        Using MyStream As New IO.MemoryStream
+            Dim MyFormatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            MyFormatter.Serialize(MyStream, Source)
+            MyStream.Seek(0, IO.SeekOrigin.Begin)
+            Return CType(MyFormatter.Deserialize(MyStream), T)
+        End Using
+    End Function
+
 End Module

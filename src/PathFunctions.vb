@@ -229,8 +229,8 @@ Module PathFunctions
         Dim HandleRectangle As RectangleF
         ' The sizes are divided by the zoom value, so they get smaller in canvas units as zoom
         ' grows: zoom 2 gives 4, and zoom 0.5 gives 16.
-        Dim HandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue()
-        Dim ControlPointHandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue()
+        Dim HandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue
+        Dim ControlPointHandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue
         Dim HandleID As String = ""
         Dim MyFontFamily As FontFamily = TopForm.ZoomTextBox.Font.FontFamily
         Dim MyFontStyle As FontStyle = TopForm.ZoomTextBox.Font.Style
@@ -299,11 +299,11 @@ Module PathFunctions
                                            ByRef BoundingBoxRectangle As RectangleF)
 
         Dim HandleRectangle As RectangleF
-        Dim HandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue()
+        Dim HandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue
         ' ControlPointHandleSize and HandleSize are equal here and are used interchangeably in the
         ' handle positions below. Giving them different values would pull the guide lines and the
         ' end handles apart.
-        Dim ControlPointHandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue()
+        Dim ControlPointHandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue
         Dim [Handles] As New GraphicsPath
         Dim HandleID As String = ""
         Dim MyFontFamily As FontFamily = TopForm.ZoomTextBox.Font.FontFamily
@@ -476,8 +476,8 @@ Module PathFunctions
                                          ByRef OffScreenGraphics As Graphics)
 
         If Graphic.Hide Then Exit Sub
-        Dim HandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue()
-        Dim ModifyHandleSize As Single = 6 / MyCanvasControl.CurrentZoomValue()
+        Dim HandleSize As Single = 8 / MyCanvasControl.CurrentZoomValue
+        Dim ModifyHandleSize As Single = 6 / MyCanvasControl.CurrentZoomValue
         For j As Integer = 0 To Graphic.PathPoints.Count - 1
             If Graphic.HandlePath.Count > 0 Then
                 ' For Image graphics, handle 2 is neither drawn nor hit-tested.

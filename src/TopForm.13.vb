@@ -227,7 +227,7 @@ Partial Public Class TopForm
         RemoveGraphicOperationActivated()
     End Sub
 
-    Private Sub QuadaFenWebsiteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles QuadaFenWebsiteMenu.Click
+    Private Sub QuadaFenWebsiteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EmbroideryWareWebsiteMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
 
         System.Diagnostics.Process.Start("https://www.vendor-site.example")

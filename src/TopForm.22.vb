@@ -126,7 +126,7 @@ Partial Public Class TopForm
     If IsNothing(MyDocument) = True Then
       Exit Sub
     End If
-    Dim DocumentGUID As String = MyDocument.DocumentGUID
+    Dim DocumentGUID As String = MyDocument.DocumentGUID.ToString
 
     SetCurrentEditingGraphic()
 
