@@ -626,4 +626,22 @@ Module EXPOutputModule
         ExpThreadColors(index).CatalogNumber = ""
     End Sub
 
+    ''' <summary>
+    ''' Rounds a scaled coordinate to the nearest pixel index.
+    ''' </summary>
+    Public Function roundDouble(ByVal Value As Double) As Integer
+        Return CInt(Math.Round(Value))
+    End Function
+
+    ''' <summary>
+    ''' Copies the colour grid, indexed (x, y), into the bitmap's pixels.
+    ''' </summary>
+    Public Sub SetPixelsOfImage(ByVal MyBitmap As Bitmap, ByVal GridPattern(,) As Color)
+        For x = 0 To Math.Min(MyBitmap.Width, GridPattern.GetLength(0)) - 1
+            For y = 0 To Math.Min(MyBitmap.Height, GridPattern.GetLength(1)) - 1
+                MyBitmap.SetPixel(x, y, GridPattern(x, y))
+            Next
+        Next
+    End Sub
+
 End Module
