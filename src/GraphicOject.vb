@@ -13,6 +13,15 @@ Namespace Global.EmbroideryWare
     ''' </summary>
     <Serializable()>
     Public Class GraphicOject
+        Implements IComparable(Of GraphicOject)
+
+        ''' <summary>
+        ''' Graphics sort by ID, which is their stitch order.
+        ''' </summary>
+        Public Function CompareTo(ByVal Other As GraphicOject) As Integer Implements IComparable(Of GraphicOject).CompareTo
+            If Other Is Nothing Then Return 1
+            Return ID.CompareTo(Other.ID)
+        End Function
 
         ' ---- Backing fields used directly by CopyAllParameters ----
         Public _Closed As Boolean
