@@ -76,6 +76,19 @@ Public Module ProgramSession
         MainForm.CreateNewDocument()
         Return CType(MainForm.ActiveMdiChild, RalnoFen.MyDocument)
     End Function
+
+    ''' <summary>
+    ''' A new graphic through straight points, as the program stores a drawn line.
+    ''' </summary>
+    Public Function NewLine(ParamArray Points() As PointF) As GraphicOject
+        Dim Line As GraphicOject = RalnoFen.GraphicFunctions.CreateNewGraphObject()
+        For Each MyPoint In Points
+            Line.PathPoints.Add(MyPoint)
+            Line.PointTypes.Add("EndPoint")
+            Line.NodeSnaps.Add(New NodeSnapsClass)
+        Next
+        Return Line
+    End Function
 End Module
 
 ''' <summary>

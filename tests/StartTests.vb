@@ -34,9 +34,7 @@ Public Class StartTests
             Sub()
                 Dim Document = NewDocument()
                 Dim Canvas = Document.MyCanvasControl
-                Dim Line As GraphicOject = CreateNewGraphObject()
-                Line.PathPoints.AddRange({New PointF(0, 0), New PointF(50, 0)})
-                Line.PointTypes.AddRange({"EndPoint", "EndPoint"})
+                Dim Line As GraphicOject = NewLine(New PointF(0, 0), New PointF(50, 0))
                 Line.ID = 1
                 Canvas.MyGraphicObjects.Add(Line)
                 Canvas.SetGraphicUpdateFlags(Line)
