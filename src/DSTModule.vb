@@ -356,6 +356,7 @@ Module DSTModule
                         End If
                         lastx = CInt(MyGraphic.StichLinePoints.Item(Me1).X)
                         lasty = -CInt(MyGraphic.StichLinePoints.Item(Me1).Y)
+                        If OnlyCount Then FindMinMax(MyGraphic.StichLinePoints.Item(Me1), negy, posy, negx, posx)
                     Next Me1
                     ' Skipped after the list's last graphic, even when that graphic is not
                     ' stitched in this hoop.
