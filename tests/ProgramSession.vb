@@ -81,6 +81,7 @@ Public Module ProgramSession
     ''' A new graphic through straight points, as the program stores a drawn line.
     ''' </summary>
     Public Function NewLine(ParamArray Points() As PointF) As GraphicOject
+        Start()
         Dim Line As GraphicOject = RalnoFen.GraphicFunctions.CreateNewGraphObject()
         For Each MyPoint In Points
             Line.PathPoints.Add(MyPoint)

@@ -1,0 +1,82 @@
+Imports RalnoFen
+
+''' <summary>
+''' Stitches made by the canvas when a graphic is committed, as DrawPathAlreadyCreated has them
+''' made.
+''' </summary>
+<Collection("Program")>
+Public Class StitchTests
+
+    Private Shared Function Commit(Graphic As GraphicOject) As GraphicOject
+        ProgramSession.Run(
+            Sub()
+                Graphic.LockAtStart = False
+                Graphic.LockAtEnd = False
+                Graphic.ID = 1
+                Dim Canvas = NewDocument().MyCanvasControl
+                Canvas.MyGraphicObjects.Add(Graphic)
+                Canvas.SetGraphicUpdateFlags(Graphic)
+                Canvas.UpdateUndoBuffer(True, True)
+            End Sub)
+        Return Graphic
+    End Function
+
+    Private Shared Function Distance(A As PointF, B As PointF) As Double
+        Return Math.Sqrt((A.X - B.X) ^ 2 + (A.Y - B.Y) ^ 2)
+    End Function
+
+    <Theory>
+    <InlineData("Single", 7)>
+    <InlineData("Triple", 19)>
+    Public Sub LineStitchesAreNoLongerThanTheStitchLengthAndWalkItAsOftenAsTheTypeSays(StitchType As String, Expected As Integer)
+        Dim Line = NewLine(New PointF(0, 0), New PointF(100, 0), New PointF(100, 37))
+        Line.TypeOfStichLine = StitchType
+        Line.StichLength = 25
+        Dim Stitches = Commit(Line).StichLinePoints
+        Assert.Equal(Expected, Stitches.Count)
+        Assert.Equal(Stitches.Count, Line.StitchLineInfo.Count)
+        For i = 1 To Stitches.Count - 1
+            Assert.InRange(Distance(Stitches(i - 1), Stitches(i)), 0, 25.01)
+        Next
+        Assert.Equal(New PointF(100, 37), Stitches.Last)
+    End Sub
+
+    <Fact>
+    Public Sub SatinStitchesZigZagBetweenItsRails()
+        Dim Column = NewLine(New PointF(0, 0), New PointF(200, 0))
+        Column.TypeOfStichLine = "Satin"
+        Column.SatinManual = False
+        Column.SatinWidthInside = 15
+        Column.SatinWidthOutside = 15
+        Column.SatinSpacing = 4
+        Column.AddStitchesToLines = False
+        Column.UnderlayType = "None"
+        Dim Stitches = Commit(Column).StichLinePoints
+        Assert.True(Stitches.Count > 40)
+        For i = 1 To Stitches.Count - 1
+            ' Each stitch crosses from one rail to the other.
+            Assert.True(Math.Sign(Stitches(i).Y) = -Math.Sign(Stitches(i - 1).Y), "stitch " & i)
+            Assert.InRange(Math.Abs(Stitches(i).Y), 14, 16)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FillRowsStayInsideTheShape()
+        Dim Shape = NewLine(New PointF(0, 0), New PointF(200, 0), New PointF(200, 100), New PointF(0, 100), New PointF(0, 0))
+        Shape.TypeOfStichLine = "Fill"
+        Shape.Closed = True
+        Shape.Angle = 0
+        Shape.Spacing = 4
+        Shape.StichLength = 25
+        Shape.Filename = ""
+        Dim Stitches = Commit(Shape).StichLinePoints
+        Assert.True(Stitches.Count > 100)
+        Assert.All(Stitches, Sub(P)
+                                 Assert.InRange(P.X, -0.5, 200.5)
+                                 Assert.InRange(P.Y, -0.5, 100.5)
+                             End Sub)
+        ' Rows at the spacing: about 100 / 4 distinct row heights.
+        Assert.InRange(Stitches.Select(Function(P) Math.Round(P.Y)).Distinct.Count, 20, 30)
+    End Sub
+
+End Class
