@@ -37,7 +37,7 @@ Public Module ProgramSession
                             Started.Set()
                         End Sub
                     Try
-                        MainForm = New RalnoFen.TopForm
+                        MainForm = RalnoFen.My.MyProject.Forms.TopForm
                         AddHandler MainForm.Shown, Sub() Started.Set()
                         Windows.Forms.Application.Run(MainForm)
                     Catch ex As Exception
