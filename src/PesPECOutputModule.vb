@@ -106,8 +106,9 @@ Module PesPECOutputModule
     End Function
 
     Private Sub ExportBrotherFile(MyGraphicObjects As List(Of GraphicOject), filename As String, Extension As String)
-        For Hoop = 0 To MyGraphicObjects(0).MultiHoop.Count - 1
-            If Not MyGraphicObjects.Any(Function(Graphic) Graphic.MultiHoop(Hoop).IsStitched) Then Continue For
+        For Hoop As Integer = 0 To MyGraphicObjects(0).MultiHoop.Count - 1
+            Dim ThisHoop As Integer = Hoop
+            If Not MyGraphicObjects.Any(Function(Graphic) Graphic.MultiHoop(ThisHoop).IsStitched) Then Continue For
             Dim HoopFileName As String = Split(filename, Extension)(0)
             If Hoop = 0 Then
                 HoopFileName &= Extension

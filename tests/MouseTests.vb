@@ -1,0 +1,41 @@
+Imports RalnoFen
+
+''' <summary>
+''' The canvas's mouse handlers, reached as MyDocument forwards the canvas's mouse events.
+''' </summary>
+<Collection("Program")>
+Public Class MouseTests
+
+    Private Shared Sub ClickAt(Canvas As CanvasControl, X As Integer, Y As Integer)
+        Dim Click As New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)
+        Canvas.CanvasControl_MouseMove(Canvas, New MouseEventArgs(MouseButtons.None, 0, X, Y, 0))
+        Canvas.CanvasControl_MouseDown(Canvas, Click)
+        Canvas.CanvasControl_MouseClick(Canvas, Click)
+        Canvas.CanvasControl_MouseUp(Canvas, Click)
+    End Sub
+
+    <Fact>
+    Public Sub ThreeClicksAndEnterDrawALineThroughTheClickedPoints()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = NewDocument().MyCanvasControl
+                MainForm.LineButton.PerformClick()
+                Dim Clicks = {New Point(100, 100), New Point(300, 120), New Point(300, 300)}
+                For Each Click In Clicks
+                    ClickAt(Canvas, Click.X, Click.Y)
+                Next
+                Canvas.CanvasControl_KeyDown(Canvas, New KeyEventArgs(Keys.Return))
+                Assert.Single(Canvas.MyGraphicObjects)
+                Dim Drawn = Canvas.MyGraphicObjects(0).PathPoints
+                Assert.Equal(3, Drawn.Count)
+                For i = 0 To 2
+                    Dim Expected = Canvas.GetTransformedMousePoint(New PointF(Clicks(i).X, Clicks(i).Y))
+                    Assert.Equal(Expected.X, Drawn(i).X, 1)
+                    Assert.Equal(Expected.Y, Drawn(i).Y, 1)
+                Next
+                ' Design units are the inverse of the canvas's translate and zoom.
+                Assert.Equal((300 - Canvas.CanvasStartX) / Canvas.CurrentZoomValue, Drawn(1).X, 1)
+            End Sub)
+    End Sub
+
+End Class
