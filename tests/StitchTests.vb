@@ -79,4 +79,28 @@ Public Class StitchTests
         Assert.InRange(Stitches.Select(Function(P) Math.Round(P.Y)).Distinct.Count, 20, 30)
     End Sub
 
+    <Fact>
+    Public Sub LetteringStitchesTheTypedLettersFromTheShippedFontInOrder()
+        Dim Lettering As GraphicOject = Nothing
+        ProgramSession.Run(
+            Sub()
+                Dim Document = NewDocument()
+                Lettering = NewLine(New PointF(0, 0), New PointF(600, 0))
+                Lettering.TypeOfStichLine = "Lettering"
+                Lettering.LetteringFilename = StartUp.ApplicationDirectoryPath & "\Lettering\Outline Sans.ewlet"
+                Assert.True(Document.MyCanvasControl.LetteringPermitted(Lettering.LetteringFilename))
+                Document.UpdateLetteringFilename(Lettering)
+                Document.AddLetterFile(Lettering, "ABC")
+                Lettering.ID = 1
+                Document.MyCanvasControl.MyGraphicObjects.Add(Lettering)
+                Document.MyCanvasControl.SetGraphicUpdateFlags(Lettering)
+                Document.MyCanvasControl.UpdateUndoBuffer(True, True)
+            End Sub)
+        Dim Stitches = Lettering.StichLinePoints
+        Assert.True(Stitches.Count > 100)
+        ' The three letters follow each other from left to right along the line.
+        Dim Thirds = {Stitches.Take(Stitches.Count \ 3), Stitches.Skip(2 * Stitches.Count \ 3)}
+        Assert.True(Thirds(0).Average(Function(P) P.X) < Thirds(1).Average(Function(P) P.X))
+    End Sub
+
 End Class
