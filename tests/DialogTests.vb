@@ -37,4 +37,27 @@ Public Class DialogTests
         Assert.True(Lefts.Last > Lefts.First + 50)
     End Sub
 
+    <Fact>
+    Public Sub StitchSimulatorPlaysTheDesignAndCountsUp()
+        Dim Simulator As StitchSimulatorControl = Nothing
+        ProgramSession.Run(
+            Sub()
+                Dim Document = NewDocument()
+                Dim Line = NewLine(New PointF(0, 0), New PointF(400, 0))
+                Line.ID = 1
+                Document.MyCanvasControl.MyGraphicObjects.Add(Line)
+                Document.MyCanvasControl.UpdateUndoBuffer(True, True)
+                MainForm.MovieButton.PerformClick()
+                Simulator = Document.MyStitchSimulatorControl
+                Simulator.PlayButton.PerformClick()
+            End Sub)
+        Dim Counts As New List(Of Integer)
+        For i = 1 To 20
+            Threading.Thread.Sleep(150)
+            Counts.Add(ProgramSession.Run(Function() CInt(Val(Simulator.CurrentStitchLabel.Text))))
+        Next
+        ProgramSession.Run(Sub() Simulator.StopButton.PerformClick())
+        Assert.True(Counts.Last > Counts.First, String.Join(",", Counts))
+    End Sub
+
 End Class
