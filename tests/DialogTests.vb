@@ -60,4 +60,31 @@ Public Class DialogTests
         Assert.True(Counts.Last > Counts.First, String.Join(",", Counts))
     End Sub
 
+    <Fact>
+    Public Sub TracingABlackDiscAddsAClosedOutlineAroundIt()
+        Dim Outlines As List(Of GraphicOject) = Nothing
+        ProgramSession.Run(
+            Sub()
+                Dim Document = NewDocument()
+                Dim Picture As New Bitmap(100, 100)
+                Using Painter = Graphics.FromImage(Picture)
+                    Painter.Clear(Color.White)
+                    Painter.FillEllipse(Brushes.Black, 20, 20, 60, 60)
+                End Using
+                Dim Dialog As New TraceImageForm With {.MyBitMap = Picture, .GraphicLeft = 0, .GraphicRight = 200, .GraphicTop = 0, .GraphicBottom = 200}
+                Dialog.GraphicScaleX = 2
+                Dialog.UpdateScale()
+                Dialog.Show()
+                Dialog.TraceButton.PerformClick()
+                Outlines = Document.MyCanvasControl.MyGraphicObjects
+            End Sub)
+        Dim Outline = Assert.Single(Outlines)
+        Assert.True(Outline.Closed)
+        ' The disc spans 40 to 160 design units each way; the outline follows its edge.
+        Assert.InRange(Outline.PathPoints.Min(Function(P) P.X), 30, 50)
+        Assert.InRange(Outline.PathPoints.Max(Function(P) P.X), 150, 170)
+        Assert.InRange(Outline.PathPoints.Min(Function(P) P.Y), 30, 50)
+        Assert.InRange(Outline.PathPoints.Max(Function(P) P.Y), 150, 170)
+    End Sub
+
 End Class
