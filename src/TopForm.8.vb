@@ -95,7 +95,7 @@ Partial Public Class TopForm
                 If MyDoc.MyMotifControl.Visible = True Then MyDoc.MyMotifControl.CloseMe()
                 If MyDoc.MyStitchPatternSelectionControl.Visible = True Then MyDoc.MyStitchPatternSelectionControl.CloseMe()
                 If MyDoc.MyEdgePatternSelectionControl.Visible = True Then MyDoc.MyEdgePatternSelectionControl.CloseMe()
-                If MyDoc.MyLetteringSpacingControl.Visible = True Then MyDoc.MyEdgePatternSelectionControl.CloseMe()
+                If MyDoc.MyLetteringSpacingControl.Visible = True Then MyDoc.MyLetteringSpacingControl.CloseMe()
                 If MyDoc.MyEnvelopeLetteringControl.Visible = True Then MyDoc.MyEnvelopeLetteringControl.CloseMe()
                 ' Stitch generation is re-enabled after the panels close, whether or not any panel
                 ' was open.
