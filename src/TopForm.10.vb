@@ -312,7 +312,7 @@ Partial Public Class TopForm
             End If
         End If
     End Sub
-    Private Sub ModifyPointsButton_Click(sender As Object, e As EventArgs) Handles EditPointsMenu.Click
+    Private Sub ModifyPointsButton_Click(sender As Object, e As EventArgs) Handles EditPointsMenu.Click, EditPointsQuickButton.Click
         Dim MyDocumentToUse As MyDocument
 
         If Not AddUsersToToolbar(sender.name) Then
@@ -366,7 +366,7 @@ Partial Public Class TopForm
             End If
         End If
     End Sub
-    Private Sub UndoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UndoMenu.Click
+    Private Sub UndoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UndoMenu.Click, UndoButton.Click
         Dim MyDocumentToUse As MyDocument
 
         If Not AddUsersToToolbar(sender.name) Then
@@ -379,7 +379,7 @@ Partial Public Class TopForm
             End If
         End If
     End Sub
-    Private Sub ReversePointOrderButton_Click(sender As Object, e As EventArgs) Handles ReversePointOrderMenu.Click
+    Private Sub ReversePointOrderButton_Click(sender As Object, e As EventArgs) Handles ReversePointOrderMenu.Click, ReverserPointOrderButton.Click
         If Not AddUsersToToolbar(sender.name) Then
             ReversePointOrder()
         End If
@@ -399,7 +399,7 @@ Partial Public Class TopForm
             End If
         End If
     End Sub
-    Private Sub RedoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RedoMenu.Click
+    Private Sub RedoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RedoMenu.Click, RedoButton.Click
         Dim MyDocumentToUse As MyDocument
 
         If Not AddUsersToToolbar(sender.name) Then
@@ -411,7 +411,7 @@ Partial Public Class TopForm
         End If
     End Sub
 
-    Private Sub JoinCurvesMenu_Click(sender As Object, e As EventArgs) Handles JoinCurvesMenu.Click
+    Private Sub JoinCurvesMenu_Click(sender As Object, e As EventArgs) Handles JoinCurvesMenu.Click, JoinCurvesButton.Click
         If Not AddUsersToToolbar(sender.name) Then
             JoinCurves()
         End If

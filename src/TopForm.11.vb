@@ -94,7 +94,7 @@ Partial Public Class TopForm
     End Sub
 
 
-    Private Sub SplitCurvesMenu_Click(sender As Object, e As EventArgs) Handles SplitCurvesMenu.Click
+    Private Sub SplitCurvesMenu_Click(sender As Object, e As EventArgs) Handles SplitCurvesMenu.Click, SplitCurvesButton.Click
         If AddUsersToToolbar(sender.name) = True Then Exit Sub
         SplitCurves(False)
     End Sub

@@ -94,7 +94,7 @@ Partial Public Class TopForm
         FirstToolStrip.Visible = FirstToolbarMenu.Checked
     End Sub
 
-    Private Sub SplitCurvesAtNewPointMenu_Click(sender As Object, e As EventArgs) Handles SplitCurvesAtNewEndPointMenu.Click
+    Private Sub SplitCurvesAtNewPointMenu_Click(sender As Object, e As EventArgs) Handles SplitCurvesAtNewEndPointMenu.Click, SplitCurvesAtPointButton.Click
 
         If AddUsersToToolbar(sender.name) Then Exit Sub
         ActivateSplitCurvesAtNewPoint()
@@ -672,7 +672,7 @@ Partial Public Class TopForm
 
     End Sub
 
-    Private Sub AddEmbossButton_Click(sender As Object, e As EventArgs) Handles AddEmbossButton.Click
+    Private Sub AddEmbossButton_Click(sender As Object, e As EventArgs) Handles AddEmbossButton.Click, AddEmbossMenu.Click
 
         If AddUsersToToolbar(sender.name) Then Exit Sub
         AddEmbossOption()

@@ -447,13 +447,13 @@ Partial Public Class TopForm
         RunningStitchMenuQuick()
     End Sub
 
-    Private Sub AutomaticSatinButton_Click(sender As Object, e As EventArgs) Handles AutomaticSatinButton.Click
+    Private Sub AutomaticSatinButton_Click(sender As Object, e As EventArgs) Handles AutomaticSatinButton.Click, AutomaticSatinMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
         AutomaticSatin()
     End Sub
 
 
-    Private Sub ManualSatinButton_Click(sender As Object, e As EventArgs) Handles ManualSatinButton.Click
+    Private Sub ManualSatinButton_Click(sender As Object, e As EventArgs) Handles ManualSatinButton.Click, ManualSatinMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
         ManualSatin()
     End Sub
@@ -468,7 +468,7 @@ Partial Public Class TopForm
         AddFillTopStitches()
     End Sub
 
-    Private Sub LetteringButton_Click(sender As Object, e As EventArgs) Handles LetteringButton.Click
+    Private Sub LetteringButton_Click(sender As Object, e As EventArgs) Handles LetteringButton.Click, LetteringMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
         LetteringQuickMenu()
     End Sub

@@ -15,7 +15,7 @@ Partial Public Class TopForm
     ''' When AddUsersToToolbar returns True the click is used up and the command does not run; every
     ''' handler below follows the same rule.
     ''' </summary>
-    Private Sub StitchPatternButton_Click(sender As Object, e As EventArgs) Handles StitchPatternButton.Click
+    Private Sub StitchPatternButton_Click(sender As Object, e As EventArgs) Handles StitchPatternButton.Click, StitchPatternMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
         StitchPatternQuickMenu()
     End Sub

@@ -16,7 +16,7 @@ Partial Public Class TopForm
         End If
     End Sub
 
-    Private Sub QuickEditBoxButton_Click_(sender As Object, e As EventArgs) Handles QuickEditBoxButton.Click
+    Private Sub QuickEditBoxButton_Click_(sender As Object, e As EventArgs) Handles QuickEditBoxButton.Click, QuickEditBoxMenu.Click
         If Not CBool(Me.AddUsersToToolbarNoCheckChange(sender.name)) Then
             TurnQuickEditOnAndOff()
         End If

@@ -1884,7 +1884,6 @@ Partial Class TopForm
         '
         'FillPathHandlesMenuItem
         '
-        Me.FillPathHandlesMenuItem.CheckOnClick = True
         Me.FillPathHandlesMenuItem.Name = "FillPathHandlesMenuItem"
         Me.FillPathHandlesMenuItem.Size = New System.Drawing.Size(256, 22)
         Me.FillPathHandlesMenuItem.Text = "Fill Path Handles"
@@ -1903,7 +1902,6 @@ Partial Class TopForm
         '
         'RulerMenu
         '
-        Me.RulerMenu.CheckOnClick = True
         Me.RulerMenu.Name = "RulerMenu"
         Me.RulerMenu.Size = New System.Drawing.Size(256, 22)
         Me.RulerMenu.Text = "Ruler"
@@ -1928,7 +1926,6 @@ Partial Class TopForm
         '
         'GraphicIDsMenu
         '
-        Me.GraphicIDsMenu.CheckOnClick = True
         Me.GraphicIDsMenu.Name = "GraphicIDsMenu"
         Me.GraphicIDsMenu.Size = New System.Drawing.Size(256, 22)
         Me.GraphicIDsMenu.Text = "Graphic I Ds"
@@ -1941,7 +1938,6 @@ Partial Class TopForm
         '
         'StitchDistanceIndicatorMenu
         '
-        Me.StitchDistanceIndicatorMenu.CheckOnClick = True
         Me.StitchDistanceIndicatorMenu.Name = "StitchDistanceIndicatorMenu"
         Me.StitchDistanceIndicatorMenu.Size = New System.Drawing.Size(256, 22)
         Me.StitchDistanceIndicatorMenu.Text = "Stitch Distance Indicator"
@@ -1953,7 +1949,6 @@ Partial Class TopForm
         '
         'QuickEditBoxMenu
         '
-        Me.QuickEditBoxMenu.CheckOnClick = True
         Me.QuickEditBoxMenu.Name = "QuickEditBoxMenu"
         Me.QuickEditBoxMenu.Size = New System.Drawing.Size(256, 22)
         Me.QuickEditBoxMenu.Text = "Quick Edit Box"
