@@ -39,15 +39,7 @@ Public Class ImportPESLetters
             Letter.LetterID = LetterFromFileName(Path.GetFileNameWithoutExtension(PESFileName))
             For Each Block In ReadPESFile(PESFileName)
                 If Block.MyPoints.Count = 0 Then Continue For
-                Dim Part As GraphicOject = CreateNewGraphObject()
-                Part.ColorNumber = Block.ColorIndex
-                Part.Color = Misc.GetColorFromIndex(Block.ColorIndex)
-                Part.AddStitchesToLines = False
-                For Each MyPoint In Block.MyPoints
-                    Part.PathPoints.Add(MyPoint)
-                    Part.PointTypes.Add("EndPoint")
-                    Part.NodeSnaps.Add(New NodeSnapsClass)
-                Next
+                Dim Part As GraphicOject = CreateGraphicFromStitchBlock(Block)
                 Letter.ChildGraphic.Add(Part)
             Next
             Letters.Add(Letter)

@@ -315,4 +315,23 @@ Module PesPECOutputModule
         Return Value
     End Function
 
+    ''' <summary>
+    ''' A graphic in the block's PES thread colour whose path and stitches are the block's points.
+    ''' </summary>
+    Public Function CreateGraphicFromStitchBlock(Block As StitchBlocks) As GraphicOject
+        Dim NewGraphic As GraphicOject = CreateNewGraphObject()
+        NewGraphic.ColorNumber = Block.ColorIndex
+        NewGraphic.Color = Misc.GetColorFromIndex(Block.ColorIndex)
+        NewGraphic.AddStitchesToLines = False
+        For Each MyPoint In Block.MyPoints
+            NewGraphic.PathPoints.Add(MyPoint)
+            NewGraphic.PointTypes.Add("EndPoint")
+            NewGraphic.NodeSnaps.Add(New NodeSnapsClass)
+            NewGraphic.StichLinePoints.Add(MyPoint)
+            NewGraphic.StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, ReturnAppliqueType(NewGraphic.AppliqueStep), NewGraphic.ColorNumber, NewGraphic.Comments))
+        Next
+        NewGraphic.StitchesNeedUpdate = False
+        Return NewGraphic
+    End Function
+
 End Module

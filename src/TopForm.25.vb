@@ -80,18 +80,7 @@ Partial Public Class TopForm
         If IsNothing(MyDoc) Then Exit Sub
         For Each Block In ReadPESFile(FileName)
             If Block.MyPoints.Count = 0 Then Continue For
-            Dim NewGraphic As GraphicOject = CreateNewGraphObject()
-            NewGraphic.ColorNumber = Block.ColorIndex
-            NewGraphic.Color = Misc.GetColorFromIndex(Block.ColorIndex)
-            NewGraphic.AddStitchesToLines = False
-            For Each MyPoint In Block.MyPoints
-                NewGraphic.PathPoints.Add(MyPoint)
-                NewGraphic.PointTypes.Add("EndPoint")
-                NewGraphic.NodeSnaps.Add(New NodeSnapsClass)
-                NewGraphic.StichLinePoints.Add(MyPoint)
-                NewGraphic.StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, ReturnAppliqueType(NewGraphic.AppliqueStep), NewGraphic.ColorNumber, NewGraphic.Comments))
-            Next
-            NewGraphic.StitchesNeedUpdate = False
+            Dim NewGraphic As GraphicOject = CreateGraphicFromStitchBlock(Block)
             NewGraphic.ID = MyDoc.MyCanvasControl.MyGraphicObjects.Count + 1
             MyDoc.MyCanvasControl.MyGraphicObjects.Add(NewGraphic)
         Next

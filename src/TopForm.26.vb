@@ -936,29 +936,35 @@ Partial Public Class TopForm
     End Sub
 
     ''' <summary>
-    ''' Locks the start and end of the selected graphics and of their parts, as
-    ''' LockEveryItemToolStripMenuItem_Click does for every graphic.
+    ''' Applies Change to the selected graphics and to their parts, then rebuilds them.
     ''' </summary>
-    Private Sub SetLockButton_Click(sender As Object, e As EventArgs) Handles SetLockButton.Click
-        If AddUsersToToolbarNoCheckChange(sender.name) Then Exit Sub
-        If RunHelpVideo("SetLockButton") Then Exit Sub
+    Private Sub ChangeSelectedGraphicsAndParts(Change As Action(Of GraphicOject))
         Dim MyDoc As MyDocument = ActiveMdiChild
         If IsNothing(MyDoc) Then Exit Sub
         If IsNothing(MyDoc.MyCanvasControl) Then Exit Sub
         If NothingSelected() Then Exit Sub
         For Each MyGraphic As GraphicOject In MyDoc.MyCanvasControl.MyGraphicObjects
             If MyGraphic.Selected Then
-                MyGraphic.LockAtStart = True
-                MyGraphic.LockAtEnd = True
-                For Each PartOfAGraphicObject In MyGraphic.ChildGraphic
-                    PartOfAGraphicObject.LockAtStart = True
-                    PartOfAGraphicObject.LockAtEnd = True
-                Next
+                Change(MyGraphic)
+                MyGraphic.ChildGraphic.ForEach(Change)
                 MyDoc.MyCanvasControl.SetGraphicUpdateFlags(MyGraphic)
             End If
         Next
         MyDoc.MyCanvasControl.UpdatePropertyGrid()
         MyDoc.MyCanvasControl.UpdateUndoBuffer(True, False)
+    End Sub
+
+    ''' <summary>
+    ''' Locks the start and end of the selected graphics and of their parts, as
+    ''' LockEveryItemToolStripMenuItem_Click does for every graphic.
+    ''' </summary>
+    Private Sub SetLockButton_Click(sender As Object, e As EventArgs) Handles SetLockButton.Click
+        If AddUsersToToolbarNoCheckChange(sender.name) Then Exit Sub
+        If RunHelpVideo("SetLockButton") Then Exit Sub
+        ChangeSelectedGraphicsAndParts(Sub(MyGraphic)
+                                           MyGraphic.LockAtStart = True
+                                           MyGraphic.LockAtEnd = True
+                                       End Sub)
     End Sub
 
     ''' <summary>
@@ -968,23 +974,12 @@ Partial Public Class TopForm
     Private Sub SetSingleLengthButton_Click(sender As Object, e As EventArgs) Handles SetSingleLengthButton.Click
         If AddUsersToToolbarNoCheckChange(sender.name) Then Exit Sub
         If RunHelpVideo("SetSingleLengthButton") Then Exit Sub
-        Dim MyDoc As MyDocument = ActiveMdiChild
-        If IsNothing(MyDoc) Then Exit Sub
-        If IsNothing(MyDoc.MyCanvasControl) Then Exit Sub
-        If NothingSelected() Then Exit Sub
+        If IsNothing(ActiveMdiChild) Then Exit Sub
         Dim StichLength As Single = Val(InputBox("Enter stitch length", , CStr(25)))
         If StichLength <= 0 Then Exit Sub
-        For Each MyGraphic As GraphicOject In MyDoc.MyCanvasControl.MyGraphicObjects
-            If MyGraphic.Selected Then
-                If MyGraphic.TypeOfStichLine = "Single" Then MyGraphic.StichLength = StichLength
-                For Each MyChildGraphic As GraphicOject In MyGraphic.ChildGraphic
-                    If MyChildGraphic.TypeOfStichLine = "Single" Then MyChildGraphic.StichLength = StichLength
-                Next
-                MyDoc.MyCanvasControl.SetGraphicUpdateFlags(MyGraphic)
-            End If
-        Next
-        MyDoc.MyCanvasControl.UpdatePropertyGrid()
-        MyDoc.MyCanvasControl.UpdateUndoBuffer(True, False)
+        ChangeSelectedGraphicsAndParts(Sub(MyGraphic)
+                                           If MyGraphic.TypeOfStichLine = "Single" Then MyGraphic.StichLength = StichLength
+                                       End Sub)
     End Sub
 
     ''' <summary>
@@ -993,21 +988,7 @@ Partial Public Class TopForm
     Private Sub SingleUnderlayButton_Click(sender As Object, e As EventArgs) Handles SingleUnderlayButton.Click
         If AddUsersToToolbarNoCheckChange(sender.name) Then Exit Sub
         If RunHelpVideo("SingleUnderlayButton") Then Exit Sub
-        Dim MyDoc As MyDocument = ActiveMdiChild
-        If IsNothing(MyDoc) Then Exit Sub
-        If IsNothing(MyDoc.MyCanvasControl) Then Exit Sub
-        If NothingSelected() Then Exit Sub
-        For Each MyGraphic As GraphicOject In MyDoc.MyCanvasControl.MyGraphicObjects
-            If MyGraphic.Selected Then
-                MyGraphic.UnderlayType = "Single"
-                For Each MyChildGraphic As GraphicOject In MyGraphic.ChildGraphic
-                    MyChildGraphic.UnderlayType = "Single"
-                Next
-                MyDoc.MyCanvasControl.SetGraphicUpdateFlags(MyGraphic)
-            End If
-        Next
-        MyDoc.MyCanvasControl.UpdatePropertyGrid()
-        MyDoc.MyCanvasControl.UpdateUndoBuffer(True, False)
+        ChangeSelectedGraphicsAndParts(Sub(MyGraphic) MyGraphic.UnderlayType = "Single")
     End Sub
 
     ''' <summary>
