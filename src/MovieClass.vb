@@ -173,37 +173,21 @@ Public Class MovieClass
     End Sub
 
     ''' <summary>
-    ''' Draws every stitched graphic with CanvasControl.DrawPhotoRealisticPath on screen coordinates
-    ''' and lays the results on a canvas-sized picture.
+    ''' Draws every stitch of the stitched graphics as shaded thread (DrawStitch in 3D, the shading
+    ''' of CanvasControl.DrawPhotoRealisticPath) on a canvas-sized picture. Stitch by stitch, so a
+    ''' graphic lying on one horizontal or vertical line is drawn too.
     ''' </summary>
     Private Sub Render3DView()
         Dim Frame As Bitmap = NewCanvasBitmap()
         Using g As Graphics = Graphics.FromImage(Frame)
             For Each MyGraphic As GraphicOject In GetStitchedGraphics()
                 If IsNothing(MyGraphic.StichLinePoints) Then Continue For
-                If MyGraphic.StichLinePoints.Count < 2 Then Continue For
-                Dim ScreenGraphic As New GraphicOject
-                ScreenGraphic.Color = MyGraphic.Color
-                ScreenGraphic.StichLinePoints = New List(Of PointF)
-                For Each MyPoint In MyGraphic.StichLinePoints
-                    ScreenGraphic.StichLinePoints.Add(ToScreen(MyPoint))
+                For i = 1 To MyGraphic.StichLinePoints.Count - 1
+                    DrawStitch(g, ToScreen(MyGraphic.StichLinePoints(i - 1)), ToScreen(MyGraphic.StichLinePoints(i)), MyGraphic.Color)
                 Next
-                Dim GraphicBitmap As Bitmap = Nothing
-                MyCanvasControl.DrawPhotoRealisticPath(ScreenGraphic, GraphicBitmap, True)
-                If IsNothing(GraphicBitmap) Then Continue For
-                ' DrawPhotoRealisticPath leaves a margin of a tenth of the size on each side and
-                ' fills the rest with the canvas's back colour, which is made see-through here.
-                Dim Left As Single = ScreenGraphic.StichLinePoints.Min(Function(p) p.X)
-                Dim Top As Single = ScreenGraphic.StichLinePoints.Min(Function(p) p.Y)
-                Dim Width As Single = ScreenGraphic.StichLinePoints.Max(Function(p) p.X) - Left
-                Dim Height As Single = ScreenGraphic.StichLinePoints.Max(Function(p) p.Y) - Top
-                GraphicBitmap.MakeTransparent(MyCanvasControl.BackColor)
-                g.DrawImageUnscaled(GraphicBitmap, CInt(Left - 0.1 * Width), CInt(Top - 0.1 * Height))
-                GraphicBitmap.Dispose()
             Next
         End Using
-        ' DrawPhotoRealisticPath clears PlayingMovieNow when it finishes; the 3D picture must stay
-        ' until Unset3DView, so it is set again.
+        ' The 3D picture stays on the canvas until Unset3DView.
         MyCanvasControl.PlayingMovieNow = True
         MyImage = Frame
         ShowOnCanvas(Frame)
