@@ -173,21 +173,42 @@ Public Class MovieClass
     End Sub
 
     ''' <summary>
-    ''' Draws every stitch of the stitched graphics as shaded thread (DrawStitch in 3D, the shading
-    ''' of CanvasControl.DrawPhotoRealisticPath) on a canvas-sized picture. Stitch by stitch, so a
-    ''' graphic lying on one horizontal or vertical line is drawn too.
+    ''' Draws every stitched graphic with CanvasControl.DrawPhotoRealisticPath on screen coordinates
+    ''' and lays the results on a canvas-sized picture. A graphic lying on one horizontal or
+    ''' vertical line, whose picture there would have no height or width, is drawn stitch by stitch
+    ''' with DrawStitch, in the same shading.
     ''' </summary>
     Private Sub Render3DView()
         Dim Frame As Bitmap = NewCanvasBitmap()
         Using g As Graphics = Graphics.FromImage(Frame)
             For Each MyGraphic As GraphicOject In GetStitchedGraphics()
                 If IsNothing(MyGraphic.StichLinePoints) Then Continue For
-                For i = 1 To MyGraphic.StichLinePoints.Count - 1
-                    DrawStitch(g, ToScreen(MyGraphic.StichLinePoints(i - 1)), ToScreen(MyGraphic.StichLinePoints(i)), MyGraphic.Color)
-                Next
+                If MyGraphic.StichLinePoints.Count < 2 Then Continue For
+                Dim ScreenGraphic As New GraphicOject
+                ScreenGraphic.Color = MyGraphic.Color
+                ScreenGraphic.StichLinePoints = MyGraphic.StichLinePoints.Select(Function(p) ToScreen(p)).ToList
+                Dim Left As Single = ScreenGraphic.StichLinePoints.Min(Function(p) p.X)
+                Dim Top As Single = ScreenGraphic.StichLinePoints.Min(Function(p) p.Y)
+                Dim Width As Single = ScreenGraphic.StichLinePoints.Max(Function(p) p.X) - Left
+                Dim Height As Single = ScreenGraphic.StichLinePoints.Max(Function(p) p.Y) - Top
+                If Width < 1 Or Height < 1 Then
+                    For i = 1 To ScreenGraphic.StichLinePoints.Count - 1
+                        DrawStitch(g, ScreenGraphic.StichLinePoints(i - 1), ScreenGraphic.StichLinePoints(i), MyGraphic.Color)
+                    Next
+                    Continue For
+                End If
+                Dim GraphicBitmap As Bitmap = Nothing
+                MyCanvasControl.DrawPhotoRealisticPath(ScreenGraphic, GraphicBitmap, True)
+                If IsNothing(GraphicBitmap) Then Continue For
+                ' DrawPhotoRealisticPath leaves a margin of a tenth of the size on each side and
+                ' fills the rest with the canvas's back colour, which is made see-through here.
+                GraphicBitmap.MakeTransparent(MyCanvasControl.BackColor)
+                g.DrawImageUnscaled(GraphicBitmap, CInt(Left - 0.1 * Width), CInt(Top - 0.1 * Height))
+                GraphicBitmap.Dispose()
             Next
         End Using
-        ' The 3D picture stays on the canvas until Unset3DView.
+        ' DrawPhotoRealisticPath clears PlayingMovieNow when it finishes; the 3D picture must stay
+        ' until Unset3DView, so it is set again.
         MyCanvasControl.PlayingMovieNow = True
         MyImage = Frame
         ShowOnCanvas(Frame)
