@@ -1218,7 +1218,8 @@ Partial Public Class CanvasControl
     ''' (CreateListOrderAndDirection, unless the order was edited by hand) and joined by start paths
     ''' found through the maze of filled cells (FindStartPaths). The stitches run column by column,
     ''' down the even columns and up the odd ones, section after section, each section entered by
-    ''' its start path child; every point carries its section number for the section view.
+    ''' its start path child; every point carries its section number for the section view. The
+    ''' emboss children press their grooves into every row (ReturnEmbossedColumnPoints).
     ''' </summary>
     Private Sub CreateFillStitches(Graphic As GraphicOject, PreviousGraphic As GraphicOject)
         Dim Outline As List(Of PointF) = Nothing
@@ -1228,6 +1229,9 @@ Partial Public Class CanvasControl
         ReturnFillPolygons(Graphic, Outline, Holes, AddedParts, IntersectionParts)
         If Outline.Count < 3 Then Exit Sub
         If Graphic.Spacing <= 0 Then Graphic.Spacing = 2
+        Dim EmbossParts As List(Of List(Of List(Of PointF))) = Nothing
+        Dim EmbossChildren As List(Of GraphicOject) = Nothing
+        ReturnEmbossPolygons(Graphic, EmbossParts, EmbossChildren)
 
         Dim OuterPolygons As New List(Of List(Of PointF))
         OuterPolygons.Add(Outline)
@@ -1267,6 +1271,13 @@ Partial Public Class CanvasControl
                 Dim IntersectionPart As List(Of PointF) = IntersectionParts(i)
                 RotatePointArray(FrameAngle, IntersectionPart, RotationCenter)
                 IntersectionParts(i) = IntersectionPart
+            Next
+            For Each EmbossPart In EmbossParts
+                For i As Integer = 0 To EmbossPart.Count - 1
+                    Dim EmbossPolygon As List(Of PointF) = EmbossPart(i)
+                    RotatePointArray(FrameAngle, EmbossPolygon, RotationCenter)
+                    EmbossPart(i) = EmbossPolygon
+                Next
             Next
         End If
         OuterPolygons = New List(Of List(Of PointF))
@@ -1495,6 +1506,7 @@ Partial Public Class CanvasControl
                 Dim IsDownwards As Boolean = Not IsOdd(MyColumns(n).BaseColumnIndexX)
                 If IsStartStopReversed Then IsDownwards = Not IsDownwards
                 Dim ColumnPoints As List(Of PointF) = ReturnFillColumnPoints(MyColumns(n), IsDownwards, MaxLength)
+                If EmbossParts.Count > 0 Then ColumnPoints = ReturnEmbossedColumnPoints(ColumnPoints, EmbossParts, EmbossChildren)
                 ' With SoftFillEdge only one point sits at each turn between two rows.
                 If Graphic.SoftFillEdge And n > 0 And ColumnPoints.Count > 1 Then ColumnPoints.RemoveAt(0)
                 If n = MyColumns.Count \ 2 Then MiddleIndex = SectionPoints.Count
@@ -1606,6 +1618,86 @@ Partial Public Class CanvasControl
             SectionList(i).IsFilled = False
         Next
     End Sub
+
+    ''' <summary>
+    ''' The areas of the emboss children of a fill, made as the FillPattern case of
+    ''' AddStichesToLongLines makes them: an open child is widened by OffsetGraphicsForEmboss to a
+    ''' band EmbossWidth wide (a width of 0 counts as 1), a closed child is its own outline, and the
+    ''' child's own hole children are cut out (the polygons of an area are read even-odd).
+    ''' EmbossChildren holds the child of each area, for its EmbossStitchEdges and
+    ''' EmbossStitchLength.
+    ''' </summary>
+    Private Sub ReturnEmbossPolygons(Graphic As GraphicOject, ByRef EmbossParts As List(Of List(Of List(Of PointF))), ByRef EmbossChildren As List(Of GraphicOject))
+        EmbossParts = New List(Of List(Of List(Of PointF)))
+        EmbossChildren = New List(Of GraphicOject)
+        For Each ChildLine As GraphicOject In Graphic.ChildGraphic
+            If Not ChildLine.IsEmboss Or ChildLine.PathPoints.Count < 2 Then Continue For
+            Dim EmbossArea As GraphicOject = ChildLine
+            Dim EmbossWidth As Single = ChildLine.EmbossWidth
+            If EmbossWidth = 0 Then EmbossWidth = 1
+            If Not ChildLine.Closed Then EmbossArea = GeometryAndPointFunctions.OffsetGraphicsForEmboss(ChildLine, EmbossWidth / 2)
+            Dim EmbossPart As New List(Of List(Of PointF))
+            EmbossPart.Add(ReturnFlattenedPolyline(EmbossArea, True))
+            If EmbossPart(0).Count < 3 Then Continue For
+            For Each HoleLine As GraphicOject In ChildLine.ChildGraphic
+                If HoleLine.IsHole And HoleLine.PathPoints.Count > 2 Then EmbossPart.Add(ReturnFlattenedPolyline(HoleLine, True))
+            Next
+            EmbossParts.Add(EmbossPart)
+            EmbossChildren.Add(ChildLine)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The index of the first emboss area MyPoint lies in, or -1.
+    ''' </summary>
+    Private Function ReturnEmbossIndex(MyPoint As PointF, EmbossParts As List(Of List(Of List(Of PointF)))) As Integer
+        For i As Integer = 0 To EmbossParts.Count - 1
+            If IsPointInPolygons(MyPoint, EmbossParts(i)) Then Return i
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' One fill row with the emboss areas pressed into it, walked in steps of one unit as the
+    ''' Embosses case of AddStichesToLongLines walks a line: where the row enters an area it gets a
+    ''' needle point (the groove); inside the area the row's own needle points give way to one every
+    ''' EmbossStitchLength of that emboss; where it leaves, the last point inside is added only when
+    ''' that emboss has EmbossStitchEdges set. The two ends of the row are kept.
+    ''' </summary>
+    Private Function ReturnEmbossedColumnPoints(ColumnPoints As List(Of PointF), EmbossParts As List(Of List(Of List(Of PointF))), EmbossChildren As List(Of GraphicOject)) As List(Of PointF)
+        Dim MyPoints As New List(Of PointF)
+        If ColumnPoints.Count = 0 Then Return MyPoints
+        MyPoints.Add(ColumnPoints(0))
+        Dim InsideIndex As Integer = ReturnEmbossIndex(ColumnPoints(0), EmbossParts)
+        Dim LastEmbossPoint As PointF = ColumnPoints(0)
+        For i As Integer = 1 To ColumnPoints.Count - 1
+            Dim dx As Single = ColumnPoints(i).X - ColumnPoints(i - 1).X
+            Dim dy As Single = ColumnPoints(i).Y - ColumnPoints(i - 1).Y
+            Dim SegmentLength As Single = DistanceTwoPoints(ColumnPoints(i - 1), ColumnPoints(i))
+            Dim PreviousPoint As PointF = ColumnPoints(i - 1)
+            For Along As Single = 1 To SegmentLength
+                Dim MyPoint As New PointF(ColumnPoints(i - 1).X + dx * Along / SegmentLength, ColumnPoints(i - 1).Y + dy * Along / SegmentLength)
+                Dim EmbossIndex As Integer = ReturnEmbossIndex(MyPoint, EmbossParts)
+                If EmbossIndex <> -1 And InsideIndex = -1 Then
+                    MyPoints.Add(MyPoint)
+                    LastEmbossPoint = MyPoint
+                ElseIf EmbossIndex = -1 And InsideIndex <> -1 Then
+                    If EmbossChildren(InsideIndex).EmbossStitchEdges And DistanceTwoPoints(MyPoints.Last, PreviousPoint) > 0.01 Then MyPoints.Add(PreviousPoint)
+                ElseIf EmbossIndex <> -1 Then
+                    If EmbossChildren(EmbossIndex).EmbossStitchLength > 0 AndAlso DistanceTwoPoints(LastEmbossPoint, MyPoint) >= EmbossChildren(EmbossIndex).EmbossStitchLength Then
+                        MyPoints.Add(MyPoint)
+                        LastEmbossPoint = MyPoint
+                    End If
+                End If
+                InsideIndex = EmbossIndex
+                PreviousPoint = MyPoint
+            Next
+            If InsideIndex = -1 Or i = ColumnPoints.Count - 1 Then
+                If DistanceTwoPoints(MyPoints.Last, ColumnPoints(i)) > 0.01 Then MyPoints.Add(ColumnPoints(i))
+            End If
+        Next
+        Return MyPoints
+    End Function
 
     ''' <summary>
     ''' The stitches of one fill column: its two ends on the outline and the marked needle points

@@ -617,6 +617,31 @@ Public Class JobsDrawingAndStitchTests
     End Sub
 
     <Fact>
+    Public Sub EmbossLineAcrossAFillPutsANeedlePointInEveryRowAlongIt()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = NewDocument().MyCanvasControl
+                Dim Shape = AddSquare(Canvas, 0, 0, 300)
+                Shape.TypeOfStichLine = "Fill"
+                Shape.Angle = 0
+                Canvas.SetGraphicUpdateFlags(Shape)
+                Canvas.UpdateUndoBuffer(True, True)
+                Dim OnLine = Function() Shape.StichLinePoints.Where(Function(Stitch) Stitch.X > 5 And Stitch.X < 295 And Math.Abs(Stitch.Y - 150) < 6).Count
+                Dim Plain = OnLine()
+                AddGraphic(Canvas, False, New PointF(-50, 150), New PointF(350, 150))
+                WithCurveHandles(
+                    Sub()
+                        SelectAt(Canvas, New PointF(150, 0), New PointF(330, 150))
+                        MainForm.AddEmbossButton.PerformClick()
+                        ClickOn(Canvas, 300, 0)
+                        ClickOn(Canvas, 350, 150)
+                    End Sub)
+                Assert.Single(Shape.ChildGraphic, Function(Child) Child.IsEmboss)
+                Assert.True(OnLine() > Plain + 30)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MovingTheLastSectionUpInManualOrderChangesTheFillOrder()
         ProgramSession.Run(
             Sub()
