@@ -1257,27 +1257,11 @@ Partial Public Class CanvasControl
         ' Everything below works in the turned frame; the stitches are turned back at the end.
         If FrameAngle <> 0 Then
             RotatePointArray(FrameAngle, Outline, RotationCenter)
-            For i As Integer = 0 To Holes.Count - 1
-                Dim Hole As List(Of PointF) = Holes(i)
-                RotatePointArray(FrameAngle, Hole, RotationCenter)
-                Holes(i) = Hole
-            Next
-            For i As Integer = 0 To AddedParts.Count - 1
-                Dim AddedPart As List(Of PointF) = AddedParts(i)
-                RotatePointArray(FrameAngle, AddedPart, RotationCenter)
-                AddedParts(i) = AddedPart
-            Next
-            For i As Integer = 0 To IntersectionParts.Count - 1
-                Dim IntersectionPart As List(Of PointF) = IntersectionParts(i)
-                RotatePointArray(FrameAngle, IntersectionPart, RotationCenter)
-                IntersectionParts(i) = IntersectionPart
-            Next
+            RotatePolygons(FrameAngle, Holes, RotationCenter)
+            RotatePolygons(FrameAngle, AddedParts, RotationCenter)
+            RotatePolygons(FrameAngle, IntersectionParts, RotationCenter)
             For Each EmbossPart In EmbossParts
-                For i As Integer = 0 To EmbossPart.Count - 1
-                    Dim EmbossPolygon As List(Of PointF) = EmbossPart(i)
-                    RotatePointArray(FrameAngle, EmbossPolygon, RotationCenter)
-                    EmbossPart(i) = EmbossPolygon
-                Next
+                RotatePolygons(FrameAngle, EmbossPart, RotationCenter)
             Next
         End If
         OuterPolygons = New List(Of List(Of PointF))
@@ -1830,21 +1814,9 @@ Partial Public Class CanvasControl
         If Graphic.PatternAuto Then FrameAngle = Graphic.Angle
         If FrameAngle <> 0 Then
             RotatePointArray(FrameAngle, Outline, RotationCenter)
-            For i As Integer = 0 To Holes.Count - 1
-                Dim Hole As List(Of PointF) = Holes(i)
-                RotatePointArray(FrameAngle, Hole, RotationCenter)
-                Holes(i) = Hole
-            Next
-            For i As Integer = 0 To AddedParts.Count - 1
-                Dim AddedPart As List(Of PointF) = AddedParts(i)
-                RotatePointArray(FrameAngle, AddedPart, RotationCenter)
-                AddedParts(i) = AddedPart
-            Next
-            For i As Integer = 0 To IntersectionParts.Count - 1
-                Dim IntersectionPart As List(Of PointF) = IntersectionParts(i)
-                RotatePointArray(FrameAngle, IntersectionPart, RotationCenter)
-                IntersectionParts(i) = IntersectionPart
-            Next
+            RotatePolygons(FrameAngle, Holes, RotationCenter)
+            RotatePolygons(FrameAngle, AddedParts, RotationCenter)
+            RotatePolygons(FrameAngle, IntersectionParts, RotationCenter)
         End If
         ' Points in holes stay for now; they are taken out after the motifs are laid.
         Dim NoHoles As New List(Of List(Of PointF))
@@ -2616,5 +2588,16 @@ Partial Public Class CanvasControl
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' Turns every polygon of the list about Center, as RotatePointArray turns one.
+    ''' </summary>
+    Private Sub RotatePolygons(Angle As Single, Polygons As List(Of List(Of PointF)), Center As PointF)
+        For i As Integer = 0 To Polygons.Count - 1
+            Dim Polygon As List(Of PointF) = Polygons(i)
+            RotatePointArray(Angle, Polygon, Center)
+            Polygons(i) = Polygon
+        Next
+    End Sub
 
 End Class
