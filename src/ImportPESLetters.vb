@@ -24,7 +24,9 @@ Public Class ImportPESLetters
 
     ''' <summary>
     ''' Writes the lettering file: the space letter that carries the set's flags, then one letter
-    ''' per PES file whose children are the file's colour blocks.
+    ''' per PES file whose children are the file's colour blocks. A PES letter is centred on 0,0;
+    ''' it is moved, as the program's own letters lie, to start at x = 0 with its foot (taken as
+    ''' the base line) at y = 0.
     ''' </summary>
     Public Shared Sub CreateLetteringFile(PESFileNames As List(Of String), LetteringFileName As String)
         Dim Letters As New List(Of GraphicOject)
@@ -37,8 +39,11 @@ Public Class ImportPESLetters
             Dim Letter As GraphicOject = CreateNewGraphObject()
             Letter.TypeOfStichLine = "EmbroideryFont"
             Letter.LetterID = LetterFromFileName(Path.GetFileNameWithoutExtension(PESFileName))
-            For Each Block In ReadPESFile(PESFileName)
+            Dim Blocks = ReadPESFile(PESFileName)
+            Dim Bounds As Rectangle = StitchBlockGetBounds(Blocks)
+            For Each Block In Blocks
                 If Block.MyPoints.Count = 0 Then Continue For
+                Block.MyPoints = Block.MyPoints.Select(Function(P) New Point(P.X - Bounds.Left, P.Y - Bounds.Bottom)).ToList
                 Dim Part As GraphicOject = CreateGraphicFromStitchBlock(Block)
                 Letter.ChildGraphic.Add(Part)
             Next

@@ -199,7 +199,7 @@ Module PesPECOutputModule
     ''' <summary>
     ''' The PEC part: label, colour list (PES thread table indexes), sizes, the stitches as moves
     ''' from the origin (7 bits, or 12 bits with jump flag for long moves), colour changes FE B0,
-    ''' end FF, then blank thumbnails (one for the design and one per colour).
+    ''' end FF, then the icons: one of the whole design and one per colour block (WritePecIcon).
     ''' </summary>
     Public Sub writePec(pattern As List(Of StitchBlocks), file As FileStream, Label As String)
         Dim Bounds As Rectangle = StitchBlockGetBounds(pattern)
@@ -249,8 +249,9 @@ Module PesPECOutputModule
         Next
         binaryWriteByte(file, &HFF)
         Dim ThumbnailOffset As Long = file.Position - (Start + 512)
-        For i = 0 To pattern.Count * 228 + 227
-            binaryWriteByte(file, 0)
+        WritePecIcon(file, pattern, Bounds)
+        For Each Block In pattern
+            WritePecIcon(file, New List(Of StitchBlocks) From {Block}, Bounds)
         Next
         Dim EndPosition As Long = file.Position
         file.Position = ThumbnailOffsetPosition
@@ -258,6 +259,31 @@ Module PesPECOutputModule
         binaryWriteByte(file, CInt(ThumbnailOffset >> 8))
         binaryWriteByte(file, CInt(ThumbnailOffset >> 16))
         file.Position = EndPosition
+    End Sub
+
+    ''' <summary>
+    ''' One 48 x 38 pixel PEC icon, 6 bytes a row from the top, the leftmost pixel of a byte in its
+    ''' lowest bit: the stitches of each of Blocks drawn as lines, with Bounds (the whole design)
+    ''' scaled to fit inside a 2 pixel margin and centred, so every colour's icon shows its part
+    ''' where it lies in the design.
+    ''' </summary>
+    Private Sub WritePecIcon(file As FileStream, Blocks As List(Of StitchBlocks), Bounds As Rectangle)
+        Dim Scale As Single = Math.Min(43.0F / Math.Max(1, Bounds.Width), 33.0F / Math.Max(1, Bounds.Height))
+        Dim Left As Single = (47 - Bounds.Width * Scale) / 2, Top As Single = (37 - Bounds.Height * Scale) / 2
+        Using Icon As New Bitmap(48, 38), Drawing As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Icon)
+            For Each Block In Blocks.Where(Function(b) b.MyPoints.Count > 1)
+                Drawing.DrawLines(Pens.Black, Block.MyPoints.Select(Function(P) New PointF(Left + (P.X - Bounds.Left) * Scale, Top + (P.Y - Bounds.Top) * Scale)).ToArray)
+            Next
+            For y = 0 To 37
+                For Column = 0 To 5
+                    Dim Bits As Integer = 0
+                    For Bit = 0 To 7
+                        If Icon.GetPixel(Column * 8 + Bit, y).A > 0 Then Bits = Bits Or (1 << Bit)
+                    Next
+                    binaryWriteByte(file, Bits)
+                Next
+            Next
+        End Using
     End Sub
 
     ''' <summary>

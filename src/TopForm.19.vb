@@ -217,7 +217,7 @@ Partial Public Class TopForm
                 ' Only MultiHoop item 0 is read, so it must exist for every selected object.
                 Dim MyHalfHoopWidth As Single = GraphicObject.MultiHoop.Item(0).Width * RatioToSVG / 2
                 Dim MyHalfHoopHeight As Single = GraphicObject.MultiHoop.Item(0).Height * RatioToSVG / 2
-                Dim MyXMLElement As System.Xml.XmlNode = XmlDoc.CreateElement(String.Empty, "path", String.Empty)
+                Dim MyXMLElement As System.Xml.XmlNode = XmlDoc.CreateElement(String.Empty, "path", MySVGNode.NamespaceURI)
                 Dim MyAttributeValue As String
 
                 ' The first point always becomes the move-to, whatever its point type.

@@ -26,7 +26,11 @@ Partial Public Class TopForm
         Dim MyDoc As MyDocument = ActiveMdiChild
         If IsNothing(MyDoc) Then Exit Sub
         If MyDoc.MyCanvasControl.MyGraphicObjects.Count = 0 Then Exit Sub
+        ' Bringing the stitches up to date marks the document "Modified"; an export changes nothing,
+        ' so the status it had (for example "Saved" by Save) is kept.
+        Dim Status As String = MyDoc.DocumentStatus
         MyDoc.MyCanvasControl.UpdateUndoBuffer(False, True)
+        MyDoc.DocumentStatus = Status
         Dim Graphics As List(Of GraphicOject) = MyDoc.MyCanvasControl.OrderGraphicByColor(MyDoc.MyCanvasControl.MyGraphicObjects, False)
         Select Case Format
             Case "DST"

@@ -35,12 +35,12 @@ Module VP3Format
         header = Chr(0)
         file.Write(System.Text.Encoding.ASCII.GetBytes(header), 0, header.Count)	' for v3, the header is instead a file terminator string
 
-        ' Bounds are stored big-endian and scaled by 1000, so a right edge of 50 is written as
-        ' 50000.
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Right * 1000)	' right (max x) - arbitrary?
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Bottom * 1000)	' bottom (max y) - arbitrary?
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Left * 1000)	' left (min x) - arbitrary?
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Top * 1000)	' top (min y) - arbitrary?
+        ' Bounds are stored big-endian in 1/1000 mm, the design units (0.1 mm) times 100, so a
+        ' right edge of 50 is written as 5000.
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Right * 100)	' right (max x) - arbitrary?
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Bottom * 100)	' bottom (max y) - arbitrary?
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Left * 100)	' left (min x) - arbitrary?
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Top * 100)	' top (min y) - arbitrary?
 
         PesPECOutputModule.binaryWriteInt(file, 0)	' unknown - always 0?
         PesPECOutputModule.binaryWriteByte(file, 0)
@@ -64,13 +64,13 @@ Module VP3Format
         PesPECOutputModule.binaryWriteByte(file, 0)
         PesPECOutputModule.binaryWriteByte(file, 0)
 
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Right * 1000)	' right (max x)
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Bottom * 1000)	' bottom (max y)
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Left * 1000)	' left (min x)
-        PesPECOutputModule.binaryWriteIntBE(file, bounds.Top * 1000)	' top (min y)
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Right * 100)	' right (max x)
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Bottom * 100)	' bottom (max y)
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Left * 100)	' left (min x)
+        PesPECOutputModule.binaryWriteIntBE(file, bounds.Top * 100)	' top (min y)
 
-        PesPECOutputModule.binaryWriteIntBE(file, (bounds.Right - bounds.Left) * 1000)
-        PesPECOutputModule.binaryWriteIntBE(file, (bounds.Bottom - bounds.Top) * 1000)
+        PesPECOutputModule.binaryWriteIntBE(file, (bounds.Right - bounds.Left) * 100)
+        PesPECOutputModule.binaryWriteIntBE(file, (bounds.Bottom - bounds.Top) * 100)
 
         header = Chr(0)
         file.Write(System.Text.Encoding.ASCII.GetBytes(header), 0, header.Count)
@@ -101,12 +101,13 @@ Module VP3Format
             Dim offsetToBlockHeader As Integer = file.Position
             PesPECOutputModule.binaryWriteInt(file, 0)
 
-            PesPECOutputModule.binaryWriteIntBE(file, pattern(x).MyPoints(0).X * 1)	' min x - absolute
-            PesPECOutputModule.binaryWriteIntBE(file, -pattern(x).MyPoints(0).Y * 1)	' min y - absolute
+            PesPECOutputModule.binaryWriteIntBE(file, pattern(x).MyPoints(0).X * 100)	' min x - absolute
+            PesPECOutputModule.binaryWriteIntBE(file, -pattern(x).MyPoints(0).Y * 100)	' min y - absolute
 
             previousState = 0	' an unknown value - not related to contiguity?
 
             ' write the block header
+            rgb = GetColorFromIndex(pattern(x).ColorIndex)
             PesPECOutputModule.binaryWriteByte(file, 1)	' unknown
             PesPECOutputModule.binaryWriteByte(file, 0)	' color code
             PesPECOutputModule.binaryWriteByte(file, rgb.R)	' red
@@ -120,7 +121,7 @@ Module VP3Format
             PesPECOutputModule.binaryWriteByte(file, 40)
             header = Chr(0)
             file.Write(System.Text.Encoding.ASCII.GetBytes(header), 0, header.Count)
-            header = "#" & Microsoft.VisualBasic.Right("00" & rgb.B.ToString, 2) & Microsoft.VisualBasic.Right("00" & rgb.G.ToString, 2) & Microsoft.VisualBasic.Right("00" & rgb.R.ToString, 2)
+            header = "#" & rgb.R.ToString("x2") & rgb.G.ToString("x2") & rgb.B.ToString("x2")
             file.Write(System.Text.Encoding.ASCII.GetBytes(header), 0, header.Count)
             header = Chr(0)
             file.Write(System.Text.Encoding.ASCII.GetBytes(header), 0, header.Count)	' name terminator (?)
@@ -144,15 +145,14 @@ Module VP3Format
             For i As Integer = 0 To pattern(x).MyPoints.Count - 1
                 Dim pX, pY As Integer
                 Dim p As Point = pattern(x).MyPoints(i)
-                ' Offsets are in tenths, so a move from 12 to 15 gives 30. The position advances
-                ' by the written offset rather than the raw point, so any rounding of pX does not
-                ' accumulate.
-                pX = (p.X - lastPointX) * 10
-                pY = (p.Y - lastPointY) * 10
-                lastPointX += pX / 10
-                lastPointY += pY / 10
+                ' Offsets are in the design units (0.1 mm), so a move from 12 to 15 gives 3. The
+                ' position advances by the written offset rather than the raw point.
+                pX = p.X - lastPointX
+                pY = p.Y - lastPointY
+                lastPointX += pX
+                lastPointY += pY
 
-                ' One signed byte per axis holds at most ±127 tenths, which is 12.7 units. Larger
+                ' One signed byte per axis holds at most ±127 units, which is 12.7 mm. Larger
                 ' moves use an 8-byte record: 0x80 0x01, then 16-bit big-endian X and Y, then 0x80
                 ' 0x02.
                 If pX < -127 OrElse pX > 127 OrElse pY < -127 OrElse pY > 127 Then
