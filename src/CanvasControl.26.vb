@@ -219,25 +219,10 @@ Partial Public Class CanvasControl
             End If
         End If
 
-        If (Graphic.TypeOfStichLine = "Satin" And Graphic.SatinManual = False) And
-            ((Graphic.StartCap <> "None" And Graphic.StartCap <> "") Or
-            (Graphic.EndCap <> "None" And Graphic.EndCap <> "")) Then
-
-            ' Caps are added to tmpg, a copy of Graphic. Graphic's paths are then built with that
-            ' copy as the second argument.
-            Dim tmpg As GraphicOject
-
-            tmpg = CopyClass(Graphic)
-
-            ' The end cap is added first so that its index, Count - 1, is read before any change
-            ' the start cap makes to the point list.
-            If Graphic.EndCap <> "None" And Graphic.EndCap <> "" Then
-                AddCapAtEndpoint(tmpg, tmpg.PathPoints.Count - 1, Graphic.EndCap)
-            End If
-
-            If Graphic.StartCap <> "None" And Graphic.StartCap <> "" Then
-                AddCapAtEndpoint(tmpg, 0, Graphic.StartCap)
-            End If
+        ' Caps are added to tmpg, a copy of Graphic. Graphic's paths are then built with that
+        ' copy as the second argument.
+        Dim tmpg As GraphicOject = ReturnCappedSatin(Graphic)
+        If Not IsNothing(tmpg) Then
 
             CreatePaths(Graphic, tmpg)
 
@@ -826,5 +811,32 @@ Partial Public Class CanvasControl
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' The copy of an automatic satin with its StartCap and EndCap added (AddCapAtEndpoint), as
+    ''' it is drawn and stitched, or Nothing when it is not an automatic satin with a cap.
+    ''' </summary>
+    Public Function ReturnCappedSatin(Graphic As GraphicOject) As GraphicOject
+        If (Graphic.TypeOfStichLine = "Satin" And Graphic.SatinManual = False) And
+            ((Graphic.StartCap <> "None" And Graphic.StartCap <> "") Or
+            (Graphic.EndCap <> "None" And Graphic.EndCap <> "")) Then
+
+            Dim tmpg As GraphicOject
+
+            tmpg = CopyClass(Graphic)
+
+            ' The end cap is added first so that its index, Count - 1, is read before any change
+            ' the start cap makes to the point list.
+            If Graphic.EndCap <> "None" And Graphic.EndCap <> "" Then
+                AddCapAtEndpoint(tmpg, tmpg.PathPoints.Count - 1, Graphic.EndCap)
+            End If
+
+            If Graphic.StartCap <> "None" And Graphic.StartCap <> "" Then
+                AddCapAtEndpoint(tmpg, 0, Graphic.StartCap)
+            End If
+            Return tmpg
+        End If
+        Return Nothing
+    End Function
 
 End Class

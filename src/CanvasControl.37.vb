@@ -549,8 +549,13 @@ Partial Public Class CanvasControl
         End If
 
         ' The top column first, alone in the graphic, so that AddStichesToLongLines only splits the
-        ' column's own stitches.
-        CreateSatinColumnStitches(Graphic)
+        ' column's own stitches. An automatic satin with a cap is stitched from the capped copy
+        ' UpdateMainPath draws, whose stitches go into the graphic's own lists.
+        Dim Column As GraphicOject = ReturnCappedSatin(Graphic)
+        If IsNothing(Column) Then Column = Graphic
+        Column.StichLinePoints = Graphic.StichLinePoints
+        Column.StitchLineInfo = Graphic.StitchLineInfo
+        CreateSatinColumnStitches(Column)
         If Graphic.AddStitchesToLines And Graphic.StichLength > 0 And Graphic.StichLinePoints.Count > 1 Then
             AddStichesToLongLines(Graphic, Graphic.StichLength)
         End If
@@ -781,8 +786,10 @@ Partial Public Class CanvasControl
     ''' the underlay layers use); Scale does the same as a fraction of the column width (1 = 100%);
     ''' Random moves each end by a random part of the offset; the tapers narrow the column to nothing
     ''' at the end (TaperDown), the start (TaperUp) or both ends (TaperEnds). The pattern and defined
-    ''' point types read EdgeObjectPoints as (position 0 to 1, amount) pairs; without them they act
-    ''' as Offset or Scale.
+    ''' point types read EdgeObjectPoints as (position 0 to 1, amount) pairs: the Offset ones move
+    ''' the ends by the amount times the offsets, the Scale ones widen the column by the amount as a
+    ''' share of its width (-1 to nothing, as an edge pattern's widths are kept) and then act as
+    ''' Scale; without points they act as Offset or Scale.
     ''' </summary>
     Private Sub ApplyFeatherToRungs(Graphic As GraphicOject, Rungs As List(Of PointF()))
         If IsNothing(Graphic.FeatherEdgeType) Then Exit Sub
@@ -820,13 +827,9 @@ Partial Public Class CanvasControl
                         OutsideChange = Graphic.FeatherOutside
                     End If
                 Case "PatternScale", "DefinedPointsScale"
-                    Dim Amount As Single = ReturnEdgeAmount(Graphic, Fraction)
-                    InsideChange = Amount * Graphic.FeatherInside * RungWidth
-                    OutsideChange = Amount * Graphic.FeatherOutside * RungWidth
-                    If Graphic.EdgeObjectPoints.Count = 0 Then
-                        InsideChange = Graphic.FeatherInside * RungWidth
-                        OutsideChange = Graphic.FeatherOutside * RungWidth
-                    End If
+                    If Graphic.EdgeObjectPoints.Count > 0 Then WidthScale = Math.Max(0, 1 + ReturnEdgeAmount(Graphic, Fraction))
+                    InsideChange = Graphic.FeatherInside * RungWidth
+                    OutsideChange = Graphic.FeatherOutside * RungWidth
             End Select
             If RungWidth <= 0 Then Continue For
             Dim CenterPoint As PointF = ReturnPoint(InsidePoint, OutsidePoint, 0.5F)
@@ -874,13 +877,11 @@ Partial Public Class CanvasControl
     End Function
 
     ''' <summary>
-    ''' The stitches of one satin column from its rungs, by SatinShape: Satin goes straight across
-    ''' every rung; ZigZag (and the ZigZagUnderlay of the underlay layers) meets the outside rail
-    ''' half way between two rungs; Square runs along the rails between rungs, and the Soft variants
-    ''' keep the square turns on one side only; EdgeWalk walks along the inside rail and back along
-    ''' the outside rail.
+    ''' The rungs of a satin column (ReturnSatinRungs, SatinSpacing apart) with its edge treatment
+    ''' applied (ApplyFeatherToRungs); none when it has no rails. The figure ends of its rails are
+    ''' kept in FigureInsideEndpoints and FigureOutsideEndpoints.
     ''' </summary>
-    Private Sub CreateSatinColumnStitches(Graphic As GraphicOject)
+    Private Function ReturnFeatheredRungs(Graphic As GraphicOject, SatinSpacing As Single) As List(Of PointF())
         Dim InsidePoints As List(Of PointF) = Nothing
         Dim OutsidePoints As List(Of PointF) = Nothing
         Dim FigureInside As List(Of Integer) = Nothing
@@ -888,10 +889,38 @@ Partial Public Class CanvasControl
         ReturnSatinRails(Graphic, InsidePoints, OutsidePoints, FigureInside, FigureOutside)
         Graphic.FigureInsideEndpoints = FigureInside
         Graphic.FigureOutsideEndpoints = FigureOutside
-        If InsidePoints.Count < 2 Or OutsidePoints.Count < 2 Then Exit Sub
-
-        Dim Rungs As List(Of PointF()) = ReturnSatinRungs(Graphic, InsidePoints, OutsidePoints, FigureInside, FigureOutside, Graphic.SatinSpacing)
+        If InsidePoints.Count < 2 Or OutsidePoints.Count < 2 Then Return New List(Of PointF())
+        Dim Rungs As List(Of PointF()) = ReturnSatinRungs(Graphic, InsidePoints, OutsidePoints, FigureInside, FigureOutside, SatinSpacing)
         ApplyFeatherToRungs(Graphic, Rungs)
+        Return Rungs
+    End Function
+
+    ''' <summary>
+    ''' The widths of an edge pattern's satin along it, as EdgeObjectPoints for the scale edge
+    ''' types: X the position (0 to 1), Y how much wider (below 0, narrower) the pattern is there
+    ''' than its mean width.
+    ''' </summary>
+    Public Function ReturnEdgePatternPoints(Pattern As GraphicOject) As List(Of PointF)
+        Dim MyPoints As New List(Of PointF)
+        Dim Widths As List(Of Single) = ReturnFeatheredRungs(Pattern, Pattern.SatinSpacing).Select(Function(Rung) DistanceTwoPoints(Rung(0), Rung(1))).ToList
+        If Widths.Count < 2 Then Return MyPoints
+        Dim MeanWidth As Single = Widths.Average
+        If MeanWidth <= 0 Then Return MyPoints
+        For k As Integer = 0 To Widths.Count - 1
+            MyPoints.Add(New PointF(CSng(k / (Widths.Count - 1)), Widths(k) / MeanWidth - 1))
+        Next
+        Return MyPoints
+    End Function
+
+    ''' <summary>
+    ''' The stitches of one satin column from its rungs, by SatinShape: Satin goes straight across
+    ''' every rung; ZigZag (and the ZigZagUnderlay of the underlay layers) meets the outside rail
+    ''' half way between two rungs; Square runs along the rails between rungs, and the Soft variants
+    ''' keep the square turns on one side only; EdgeWalk walks along the inside rail and back along
+    ''' the outside rail.
+    ''' </summary>
+    Private Sub CreateSatinColumnStitches(Graphic As GraphicOject)
+        Dim Rungs As List(Of PointF()) = ReturnFeatheredRungs(Graphic, Graphic.SatinSpacing)
         If Rungs.Count = 0 Then Exit Sub
 
         Select Case Graphic.SatinShape
@@ -965,17 +994,8 @@ Partial Public Class CanvasControl
     ''' starts without its end point, so only one point sits at each turn.
     ''' </summary>
     Private Sub CreateLineSatinStitches(Graphic As GraphicOject)
-        Dim InsidePoints As List(Of PointF) = Nothing
-        Dim OutsidePoints As List(Of PointF) = Nothing
-        Dim FigureInside As List(Of Integer) = Nothing
-        Dim FigureOutside As List(Of Integer) = Nothing
-        ReturnSatinRails(Graphic, InsidePoints, OutsidePoints, FigureInside, FigureOutside)
-        Graphic.FigureInsideEndpoints = FigureInside
-        Graphic.FigureOutsideEndpoints = FigureOutside
-        If InsidePoints.Count < 2 Or OutsidePoints.Count < 2 Then Exit Sub
         ' Stations along the column, 1 unit apart, carry the line positions.
-        Dim Rungs As List(Of PointF()) = ReturnSatinRungs(Graphic, InsidePoints, OutsidePoints, FigureInside, FigureOutside, 1)
-        ApplyFeatherToRungs(Graphic, Rungs)
+        Dim Rungs As List(Of PointF()) = ReturnFeatheredRungs(Graphic, 1)
         If Rungs.Count < 2 Then Exit Sub
 
         Dim NumberOfLines As Integer = Graphic.NumberOfLinesInLineColumn

@@ -825,9 +825,18 @@ Partial Public Class CanvasControl
                     If IsSpecialShapeMode(LastMode) Then
                         AddPointToGraphic(MyCurrentGraphObject, NewPoint, "EndPoint")
                         If MyCurrentGraphObject.PathPoints.Count >= 2 Then
-                            ' The shape modes named "...Closed" make closed outlines.
-                            If InStr(LastMode, "Closed") > 0 Then MyCurrentGraphObject.Closed = True
+                            ' The shape modes named "...Closed" make closed outlines; a user shape
+                            ' (its mode is "Creating" and its menu name) is closed as it was stored.
+                            Dim StoredShape As GraphicOject = UserDefinedShapes.MyShapesGraphicList.FirstOrDefault(Function(Shape) "Creating" & Split(Shape.Comments, "\").Last = LastMode)
+                            If IsNothing(StoredShape) Then
+                                If InStr(LastMode, "Closed") > 0 Then MyCurrentGraphObject.Closed = True
+                            Else
+                                MyCurrentGraphObject.Closed = StoredShape.Closed
+                            End If
+                            Dim ShapeMode As String = LastMode
                             StartUp.MyTopForm.DoneDrawingAddGraphicToList(Me)
+                            ' In repeat mode the same shape tool starts again for the next shape.
+                            If AutoObjectSet Then StartUp.MyTopForm.ActivateSpecialShapeMode(ShapeMode)
                             Exit Sub
                         End If
                     Else

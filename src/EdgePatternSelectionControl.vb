@@ -141,8 +141,10 @@ Public Class EdgePatternSelectionControl
                     ' The pattern type comes from the first object read from the file. If the file
                     ' gives no objects, this index throws, the catch below ends the loop, and
                     ' later selected objects keep their old pattern.
+                    ' A satin pattern's widths along it become the object's defined points.
                     If MyGraphicsList(0).TypeOfStichLine = "Satin" Then
                         GraphicObject.FeatherEdgeType = "DefinedPointsScale"
+                        GraphicObject.EdgeObjectPoints = MyDrawing.MyCanvasControl.ReturnEdgePatternPoints(MyGraphicsList(0))
                     End If
                     ' Both flags force the path and stitches to be recomputed with the new pattern
                     ' before redrawing.

@@ -38,4 +38,54 @@ Public Class MouseTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RepeatModePlacesThreeStarsWithSixClicks()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = NewDocument().MyCanvasControl
+                MainForm.RepeatObjectButton.PerformClick()
+                MainForm.CreatingStar.PerformClick()
+                For Each X In {100, 300, 500}
+                    ClickAt(Canvas, X, 200)
+                    ClickAt(Canvas, X + 80, 200)
+                Next
+                MainForm.RepeatObjectButton.PerformClick()
+                Assert.Equal(3, Canvas.MyGraphicObjects.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PlacedUserStarIsClosed()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = NewDocument().MyCanvasControl
+                MainForm.CreatingStar.PerformClick()
+                ClickAt(Canvas, 100, 200)
+                ClickAt(Canvas, 180, 200)
+                MainForm.SelectAllButton.PerformClick()
+                ' The name is typed into the InputBox the program shows.
+                Dim Answer As New Windows.Forms.Timer With {.Interval = 100}
+                AddHandler Answer.Tick,
+                    Sub()
+                        Dim Dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(Open) Open.Visible AndAlso Open.Modal)
+                        If Dialog Is Nothing Then Exit Sub
+                        Answer.Dispose()
+                        Dialog.Controls.OfType(Of TextBox).Single().Text = "MyStar"
+                        Dialog.Controls.OfType(Of Button).First(Function(Item) Item.Text.Replace("&", "") = "OK").PerformClick()
+                    End Sub
+                Answer.Start()
+                MainForm.AddObjectToSpecialShapesMenu.PerformClick()
+                Try
+                    MainForm.UserDefinedShapesMenu.DropDownItems.Cast(Of ToolStripItem).Single(Function(Item) Item.Text = "MyStar").PerformClick()
+                    ClickAt(Canvas, 400, 200)
+                    ClickAt(Canvas, 480, 200)
+                    Assert.Equal(2, Canvas.MyGraphicObjects.Count)
+                    Assert.All(Canvas.MyGraphicObjects, Sub(Star) Assert.True(Star.Closed))
+                Finally
+                    UserDefinedShapes.MyShapesGraphicList.RemoveAll(Function(Shape) Shape.Comments = "MyStar")
+                    UserDefinedShapes.AddCustomerShapesToMenu()
+                End Try
+            End Sub)
+    End Sub
+
 End Class

@@ -103,4 +103,52 @@ Public Class StitchTests
         Assert.True(Thirds(0).Average(Function(P) P.X) < Thirds(1).Average(Function(P) P.X))
     End Sub
 
+    ''' <summary>
+    ''' A straight automatic satin 200 long and 15 wide on each side, without underlay.
+    ''' </summary>
+    Private Shared Function NewSatinColumn() As GraphicOject
+        Dim Column = NewLine(New PointF(0, 0), New PointF(200, 0))
+        Column.TypeOfStichLine = "Satin"
+        Column.SatinManual = False
+        Column.UnderlayType = "None"
+        Return Column
+    End Function
+
+    <Fact>
+    Public Sub AutomaticSatinWithAnArrowStartCapIsStitchedWithTheArrow()
+        Dim Column = NewSatinColumn()
+        Column.StartCap = "Arrow"
+        Dim Stitches = Commit(Column).StichLinePoints
+        ' The plain column ends at X = 0 and is 15 wide on each side; the arrow reaches past both.
+        Assert.True(Stitches.Min(Function(P) P.X) < -20)
+        Assert.True(Stitches.Max(Function(P) Math.Abs(P.Y)) > 20)
+    End Sub
+
+    <Fact>
+    Public Sub StraightSatinTakesTheWavyEdgePatternsWidths()
+        ' The pattern: a satin whose rails are 20 apart at X = 0, 100 and 200 and 40 apart between.
+        Dim Pattern = NewSatinColumn()
+        Pattern.SatinManual = True
+        Pattern.ChildGraphic.Add(NewLine({0, 50, 100, 150, 200}.Select(Function(X, i) New PointF(X, If(i Mod 2 = 0, -10, -20))).ToArray))
+        Pattern.ChildGraphic.Add(NewLine({0, 50, 100, 150, 200}.Select(Function(X, i) New PointF(X, If(i Mod 2 = 0, 10, 20))).ToArray))
+        Dim PatternFile = IO.Path.Combine(IO.Path.GetTempPath, "Wavy.edgpat")
+        Dim Column = Commit(NewSatinColumn())
+        ProgramSession.Run(
+            Sub()
+                MainForm.Save(PatternFile, New List(Of GraphicOject) From {Pattern}, False)
+                Column.Selected = True
+                Dim Panel = CType(MainForm.ActiveMdiChild, MyDocument).MyEdgePatternSelectionControl
+                Panel.LoadMe()
+                Panel.FileNameTextBox.Text = PatternFile
+                Panel.UpdateButton.PerformClick()
+            End Sub)
+        IO.File.Delete(PatternFile)
+        ' The column is 30 wide, as the pattern is on average; it becomes 40 wide where the pattern
+        ' is 40 wide and 20 where the pattern is 20.
+        Dim HalfWidthAt = Function(X As Single) Column.StichLinePoints.Where(Function(P) Math.Abs(P.X - X) < 3).Max(Function(P) Math.Abs(P.Y))
+        Assert.InRange(HalfWidthAt(50), 18, 22)
+        Assert.InRange(HalfWidthAt(100), 8, 12)
+        Assert.InRange(HalfWidthAt(150), 18, 22)
+    End Sub
+
 End Class
