@@ -140,8 +140,8 @@ Module VP3Format
             PesPECOutputModule.binaryWriteByte(file, 246)
             PesPECOutputModule.binaryWriteByte(file, 0)
 
-            ' convert (if necessary) to short relative offsets
-            Dim lastPointX, lastPointY As Double
+            ' convert (if necessary) to short relative offsets, the first from the block's start
+            Dim lastPointX As Double = pattern(x).MyPoints(0).X, lastPointY As Double = pattern(x).MyPoints(0).Y
             For i As Integer = 0 To pattern(x).MyPoints.Count - 1
                 Dim pX, pY As Integer
                 Dim p As Point = pattern(x).MyPoints(i)
