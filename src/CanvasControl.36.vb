@@ -291,6 +291,16 @@ Partial Public Class CanvasControl
         DrawUnselectedGraphics()
     End Sub
 
+    ''' <summary>
+    ''' The redraws put their picture on screen through CreateGraphics only, which is lost when the
+    ''' canvas is first shown or uncovered; the last picture they drew, OffScreenBitmap, is painted
+    ''' again here. While a movie or the 3D view holds the canvas, it draws its own picture.
+    ''' </summary>
+    Private Sub CanvasControl_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+        If PlayingMovieNow Or IsNothing(OffScreenBitmap) Then Exit Sub
+        e.Graphics.DrawImageUnscaled(OffScreenBitmap, 0, 0)
+    End Sub
+
 #End Region
 
 #Region "Helpers called from the editing commands"

@@ -82,6 +82,10 @@ Partial Public Class CanvasControl
     ''' </summary>
     Public Sub CanvasControl_MouseMove(sender As Object, e As MouseEventArgs)
         UpdateMousePoints(e)
+        ' The design point under the mouse in mm (design units are tenths of a millimetre), with Y
+        ' counted upward as on the rulers.
+        StartUp.MyTopForm.CurrentPointStatusBar.Text = "Point: " & Format(CurrentTransformedMousePoint.X / 10, "0.00") & ", " &
+                                                       Format(-CurrentTransformedMousePoint.Y / 10, "0.00") & " mm"
         Dim RawPoint As New PointF(e.X, e.Y)
         If e.Button <> MouseButtons.None Then
             If Math.Abs(RawPoint.X - MouseDownScreenPoint.X) > 2 Or Math.Abs(RawPoint.Y - MouseDownScreenPoint.Y) > 2 Then

@@ -136,10 +136,13 @@ Public Class MovieClass
             For i = 0 To MyGraphic.StichLinePoints.Count - 1
                 If StitchNumber >= LastStitch Then Exit For
                 If StitchNumber >= FirstStitch Then
-                    ' Pause waits here without losing the place; Stop ends the movie.
+                    ' Pause waits here without losing the place, with the clock stopped so that
+                    ' Play goes on at the same speed; Stop ends the movie.
                     Do While MyCanvasControl.MovieState = "Pause"
+                        Clock.Stop()
                         Thread.Sleep(50)
                     Loop
+                    Clock.Start()
                     If MyCanvasControl.MovieState = "Stop" Then Exit For
                     If i > 0 Then DrawStitch(g, ToScreen(MyGraphic.StichLinePoints(i - 1)), ToScreen(MyGraphic.StichLinePoints(i)), MyGraphic.Color)
                     StitchesPlayed += 1
@@ -152,7 +155,9 @@ Public Class MovieClass
                         ShowOnCanvas(Frame)
                         ReportStitch(StitchNumber + 1)
                         LastShown = Clock.ElapsedMilliseconds
-                        Thread.Sleep(CInt(Due - Clock.ElapsedMilliseconds) + 1)
+                        ' Putting them on screen may take past the due time; a negative wait
+                        ' would throw and end the movie.
+                        Thread.Sleep(Math.Max(0, CInt(Due - Clock.ElapsedMilliseconds) + 1))
                     ElseIf Clock.ElapsedMilliseconds - LastShown >= 40 Then
                         ShowOnCanvas(Frame)
                         ReportStitch(StitchNumber + 1)

@@ -1450,6 +1450,10 @@ Partial Class TopForm
         '
         Me.ZoomTextBox.Name = "ZoomTextBox"
         Me.ZoomTextBox.Size = New System.Drawing.Size(50, 25)
+        ' Mono lays a tool strip text box out at the width of its text and never widens the box
+        ' again, so the zoom box, empty at the first layout, stayed 1 px wide. Its least width keeps
+        ' it 50 px.
+        Me.ZoomTextBox.TextBox.MinimumSize = New System.Drawing.Size(50, 0)
         '
         'OneHunderedZoomButton
         '

@@ -290,4 +290,85 @@ Public Class JobsEditingAndViewTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ZoomBoxIsLaidOutWideEnoughToShowTheZoom()
+        ProgramSession.Run(
+            Sub()
+                NewDocument()
+                MainForm.OneHunderedZoomButton.PerformClick()
+                Dim Box = MainForm.ZoomTextBox.TextBox
+                Assert.Equal("100", Box.Text)
+                For i = 1 To 3
+                    MainForm.ZoomInButton.PerformClick()
+                Next
+                Assert.Equal("133", Box.Text)
+                Assert.True(Box.Width >= TextRenderer.MeasureText("133", Box.Font).Width, "The zoom box is " & Box.Width & " px wide.")
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MovingTheMouseShowsTheDesignPointInTheCurrentPointPanel()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = NewDocument().MyCanvasControl
+                Dim ScreenPoint = Canvas.GetMousePoint(New PointF(250, -150))
+                Canvas.CanvasControl_MouseMove(Canvas, New MouseEventArgs(MouseButtons.None, 0, CInt(ScreenPoint.X), CInt(ScreenPoint.Y), 0))
+                ' In mm, with Y up as on the rulers.
+                Dim Shown = MainForm.CurrentPointStatusBar.Text
+                Assert.StartsWith("Point: ", Shown)
+                Assert.EndsWith(" mm", Shown)
+                Dim Values = Shown.Substring("Point: ".Length).Replace(" mm", "").Split(","c)
+                Assert.Equal(25, Val(Values(0)), 0)
+                Assert.Equal(15, Val(Values(1)), 0)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PausedSimulationResumesAtTheSpeedItHad()
+        Dim Simulator As StitchSimulatorControl = Nothing
+        Dim Speed = StartUp.AppSettings.Defaults.SimulationSpeed
+        ProgramSession.Run(
+            Sub()
+                ' About 700 stitches, played at 20 a second.
+                DocumentWith(Enumerable.Range(0, 15).Select(Function(i) NewLine(New PointF(-500, i * 60 - 450), New PointF(500, i * 60 - 450))).ToArray)
+                StartUp.AppSettings.Defaults.SimulationSpeed = 20
+                MainForm.MovieButton.PerformClick()
+                Simulator = CType(MainForm.ActiveMdiChild, MyDocument).MyStitchSimulatorControl
+                Simulator.PlayButton.PerformClick()
+            End Sub)
+        Dim Count = Function() ProgramSession.Run(Function() CInt(Val(Simulator.CurrentStitchLabel.Text)))
+        Try
+            Threading.Thread.Sleep(500)
+            ProgramSession.Run(Sub() Simulator.PauseButton.PerformClick())
+            Threading.Thread.Sleep(200)
+            Dim AtPause = Count()
+            Threading.Thread.Sleep(1500)
+            Assert.Equal(AtPause, Count())
+            ProgramSession.Run(Sub() Simulator.PlayButton.PerformClick())
+            Threading.Thread.Sleep(500)
+            ' Half a second at 20 a second is about 10 stitches; a clock that ran on through the
+            ' pause would have made up the 30 of the 1.5 s paused at once.
+            Assert.InRange(Count() - AtPause, 3, 20)
+        Finally
+            ProgramSession.Run(Sub() Simulator.CloseMe())
+            StartUp.AppSettings.Defaults.SimulationSpeed = Speed
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PaintingTheCanvasDrawsTheKeptPictureOfTheDesign()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = DocumentWith(NewLine(New PointF(-300, 0), New PointF(300, 0)))
+                Dim OnLine = Point.Round(Canvas.GetMousePoint(New PointF(150, 0)))
+                ' What the canvas shows when it is painted, as after a window over it closes.
+                Using Picture As New Bitmap(Canvas.Width, Canvas.Height)
+                    Canvas.DrawToBitmap(Picture, New Rectangle(0, 0, Canvas.Width, Canvas.Height))
+                    Dim Painted = Picture.GetPixel(OnLine.X, OnLine.Y).ToArgb
+                    Assert.NotEqual(StartUp.AppSettings.CanvasColor.ToArgb, Painted)
+                    Assert.Equal(Canvas.OffScreenBitmap.GetPixel(OnLine.X, OnLine.Y).ToArgb, Painted)
+                End Using
+            End Sub)
+    End Sub
+
 End Class
