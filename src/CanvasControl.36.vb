@@ -120,6 +120,7 @@ Partial Public Class CanvasControl
     ''' </summary>
     Private Sub RecordUndoSnapshot()
         Try
+            ArchiveDesign()
             For Each Graphic As GraphicOject In MyGraphicObjects
                 Graphic.AddToUndoBuffer = False
             Next
@@ -131,6 +132,21 @@ Partial Public Class CanvasControl
             UndoFoundNothingToUndo = False
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the committed design into ArchivedFiles, which File, Open Archived File lists, as
+    ''' the document's name and the start of its DocumentGUID. MySavingBufferClass holds the copy
+    ''' last written: the graphics changed since (AddToUndoBuffer) replace theirs by ID, and after
+    ''' graphics were added or removed the whole design is copied.
+    ''' </summary>
+    Private Sub ArchiveDesign()
+        If IsNothing(MyLocalCurrentDocument) Or MyGraphicObjects.Count = 0 Then Exit Sub
+        Dim ChangedGraphics As List(Of GraphicOject) = MyGraphicObjects.Where(Function(Graphic) Graphic.AddToUndoBuffer).ToList
+        If MySavingBufferClass.GraphicObjects.Count <> MyGraphicObjects.Count Then MySavingBufferClass.GraphicObjects = CopyClasses.CopyClass(MyGraphicObjects)
+        Dim ArchiveFileName As String = StartUp.CommonApplicationDataFolderLocation & "\ArchivedFiles\" &
+            Path.GetFileNameWithoutExtension(Replace(MyLocalCurrentDocument.Text, "\", "/")) & " " & MyLocalCurrentDocument.DocumentGUID.ToString.Substring(0, 8) & ".stich"
+        MySavingBufferClass.Save(ChangedGraphics, ArchiveFileName)
     End Sub
 
     Private Function SerializeGraphics(ByVal Graphics As List(Of GraphicOject)) As String

@@ -2431,8 +2431,7 @@ Partial Public Class CanvasControl
                 LeftXs.Add(LeftX)
                 Widths.Add(RightX - LeftX)
             End If
-            TextWidth += Widths.Last
-            If i < Graphic.LetteringText.Length - 1 Then TextWidth += ReturnLetterSpacing(Graphic, i)
+            TextWidth += Widths.Last + ReturnLetterSpacing(Graphic, i)
         Next
 
         Dim MyScale As Single = Graphic.LetteringScale
@@ -2444,6 +2443,7 @@ Partial Public Class CanvasControl
         Dim PlacedLetters As New List(Of GraphicOject)
         Dim Along As Single = 0
         For i As Integer = 0 To Letters.Count - 1
+            Along += ReturnLetterSpacing(Graphic, i) * MyScale
             Dim LetterWidth As Single = Widths(i) * MyScale * AspectRatio
             Dim IsStitched As Boolean = Not IsNothing(Letters(i))
             If i < Graphic.LetterIsNotStitched.Count Then
@@ -2481,7 +2481,6 @@ Partial Public Class CanvasControl
                 PlacedLetters.Add(Placed)
             End If
             Along += LetterWidth
-            If i < Letters.Count - 1 Then Along += ReturnLetterSpacing(Graphic, i) * MyScale
         Next
         If PlacedLetters.Count = 0 Then Exit Sub
 
@@ -2505,11 +2504,15 @@ Partial Public Class CanvasControl
     End Sub
 
     ''' <summary>
-    ''' The space after letter i: its own TextSpacing, else TextSpacingValue.
+    ''' The space before letter i, which moves it and the letters after it: its own TextSpacing,
+    ''' else TextSpacingValue. The first letter moves only by what its row differs from
+    ''' TextSpacingValue, so the text still starts at the line's start.
     ''' </summary>
     Private Function ReturnLetterSpacing(Graphic As GraphicOject, i As Integer) As Single
-        If i < Graphic.TextSpacing.Count Then Return Graphic.TextSpacing(i)
-        Return Graphic.TextSpacingValue
+        Dim Spacing As Single = Graphic.TextSpacingValue
+        If i < Graphic.TextSpacing.Count Then Spacing = Graphic.TextSpacing(i)
+        If i = 0 Then Return Spacing - Graphic.TextSpacingValue
+        Return Spacing
     End Function
 
     ''' <summary>

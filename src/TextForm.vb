@@ -75,8 +75,8 @@ Public Class TextForm
     End Sub
 
     ''' <summary>
-    ''' Fills FigurePoints and FigureTypes with one entry per figure of the text's outline, centred
-    ''' on (0, 0). Every figure starts and ends with an "EndPoint" at the same place, so it is
+    ''' Fills FigurePoints and FigureTypes with one entry per figure of the text's outline, Height
+    ''' high and centred on (0, 0). Every figure starts and ends with an "EndPoint" at the same place, so it is
     ''' closed.
     ''' </summary>
     Public Shared Sub TextToFigures(MyText As String, MyFamily As FontFamily, MyStyle As FontStyle, Height As Single, ByRef FigurePoints As List(Of List(Of PointF)), ByRef FigureTypes As List(Of List(Of String)))
@@ -86,7 +86,9 @@ Public Class TextForm
             MyPath.AddString(MyText, MyFamily, CInt(MyStyle), Height, New PointF(0, 0), StringFormat.GenericDefault)
             If MyPath.PointCount = 0 Then Exit Sub
             Dim Bounds As RectangleF = MyPath.GetBounds()
+            ' AddString takes the em size; the outline is scaled so the text is Height high.
             Using MyMatrix As New Matrix
+                MyMatrix.Scale(Height / Bounds.Height, Height / Bounds.Height)
                 MyMatrix.Translate(-(Bounds.Left + Bounds.Width / 2), -(Bounds.Top + Bounds.Height / 2))
                 MyPath.Transform(MyMatrix)
             End Using

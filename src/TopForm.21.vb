@@ -198,10 +198,10 @@ Partial Public Class TopForm
                         AActiveMdiChild.MyCanvasControl.SetGraphicUpdateFlags(TGraphicObject)
                         TGraphicObject.AddStitchesToLines = True
                         TGraphicObject.AddStitchesToLinesType = AddStitchesToLinesType
-                        ' Only an empty Filename gets the fixed default pattern path. An object
-                        ' that already names a pattern file keeps it.
+                        ' Only an empty Filename gets the default pattern. An object that
+                        ' already names a pattern file keeps it.
                         If TGraphicObject.Filename = "" Then
-                            TGraphicObject.Filename = "C:\ProgramData\Zalvito\EmbroideryWare\Defaults\FillPatterns\DefaultFillPattern.filpat"
+                            TGraphicObject.Filename = CommonApplicationDataFolderLocation & "\FillPatterns\DefaultFillPattern.filpat"
                         End If
                     End If
                 Next

@@ -127,6 +127,52 @@ Public Class JobsDrawingAndStitchTests
         GetType(DataGridView).GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Grid, {New DataGridViewCellEventArgs(Column, Row)})
     End Sub
 
+    ''' <summary>
+    ''' A 60 mm line lettered with Text in the first lettering set of the lettering panel.
+    ''' </summary>
+    Private Shared Function LetterALine(Document As MyDocument, Text As String) As GraphicOject
+        Dim Canvas = Document.MyCanvasControl
+        Dim Line = AddGraphic(Canvas, False, New PointF(0, 0), New PointF(600, 0))
+        SelectAt(Canvas, New PointF(300, 0))
+        MainForm.LetteringButton.PerformClick()
+        Dim Lettering = Document.MyLetteringFileSelectionControl
+        Lettering.LetterTextDataGrid.Item(1, 0).Value = Text
+        ClickCell(Lettering.FontSelectionControl.CustomFileThumbnailGrid, 1, 0)
+        Lettering.UpdateButton.PerformClick()
+        Lettering.OKButton.PerformClick()
+        Return Line
+    End Function
+
+    ''' <summary>
+    ''' The SpacingAuto row's panel for the selected lettering, switched to Manual.
+    ''' </summary>
+    Private Shared Function ManualLetterSpacing(Document As MyDocument) As LetteringSpacingControl
+        ClickRowButton(Document.MyPropertyGrid, "SpacingAuto")
+        Document.MyLetteringSpacingControl.ManualRadioButton.PerformClick()
+        Return Document.MyLetteringSpacingControl
+    End Function
+
+    ''' <summary>
+    ''' The stitches of a line along X, but for the first and last stitch, Length apart.
+    ''' </summary>
+    Private Shared Sub AssertInnerStitchesApart(Stitches As List(Of PointF), Length As Single)
+        For i = 2 To Stitches.Count - 2
+            Assert.Equal(Length, Stitches(i).X - Stitches(i - 1).X, 0)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A selected straight line along X, stitched as drawn without locks.
+    ''' </summary>
+    Private Shared Function AsDrawnLine(Canvas As CanvasControl, Length As Single) As GraphicOject
+        Dim Line = AddGraphic(Canvas, False, New PointF(0, 0), New PointF(Length, 0))
+        Line.TypeOfStichLine = "AsDrawnSingle"
+        Line.LockAtStart = False
+        Line.LockAtEnd = False
+        SelectAt(Canvas, New PointF(Length / 2, 0))
+        Return Line
+    End Function
+
 #End Region
 
     <Fact>
@@ -465,23 +511,13 @@ Public Class JobsDrawingAndStitchTests
         ProgramSession.Run(
             Sub()
                 Dim Document = NewDocument()
-                Dim Canvas = Document.MyCanvasControl
-                Dim Line = AddGraphic(Canvas, False, New PointF(0, 0), New PointF(600, 0))
-                SelectAt(Canvas, New PointF(300, 0))
-                MainForm.LetteringButton.PerformClick()
-                Dim Lettering = Document.MyLetteringFileSelectionControl
-                Lettering.LetterTextDataGrid.Item(1, 0).Value = "ABC"
-                ClickCell(Lettering.FontSelectionControl.CustomFileThumbnailGrid, 1, 0)
-                Lettering.UpdateButton.PerformClick()
-                Lettering.OKButton.PerformClick()
+                Dim Line = LetterALine(Document, "ABC")
                 Assert.Equal("Lettering", Line.TypeOfStichLine)
                 Assert.Equal("ABC", Line.LetteringText)
                 Dim Before = Line.StichLinePoints.ToList
                 Assert.True(Before.Count > 50)
 
-                ClickRowButton(Document.MyPropertyGrid, "SpacingAuto")
-                Dim Spacing = Document.MyLetteringSpacingControl
-                Spacing.ManualRadioButton.PerformClick()
+                Dim Spacing = ManualLetterSpacing(Document)
                 ClickCell(Spacing.LettingSpacingDataGridView, 2, 1)
                 Spacing.SpacingIncrementTextBox.Text = "50"
                 Spacing.NudgeRightButton.PerformClick()
@@ -538,12 +574,8 @@ Public Class JobsDrawingAndStitchTests
         ProgramSession.Run(
             Sub()
                 Dim Canvas = NewDocument().MyCanvasControl
-                Dim Line = AddGraphic(Canvas, False, New PointF(0, 0), New PointF(1000, 0))
-                Line.TypeOfStichLine = "AsDrawnSingle"
-                Line.LockAtStart = False
-                Line.LockAtEnd = False
+                Dim Line = AsDrawnLine(Canvas, 1000)
                 Line.StichLength = 25
-                SelectAt(Canvas, New PointF(500, 0))
                 MainForm.AddStitchesToLongLineRandomButton.PerformClick()
                 Assert.Equal("Random", Line.AddStitchesToLinesType)
                 Dim Stitches = Line.StichLinePoints
@@ -553,9 +585,7 @@ Public Class JobsDrawingAndStitchTests
                 ' shifted by one random part of a stitch.
                 Assert.Equal(42, Stitches.Count)
                 Assert.InRange(Stitches(1).X, 0, 25)
-                For i = 2 To Stitches.Count - 2
-                    Assert.Equal(25, Stitches(i).X - Stitches(i - 1).X, 0)
-                Next
+                AssertInnerStitchesApart(Stitches, 25)
             End Sub)
     End Sub
 
@@ -683,6 +713,79 @@ Public Class JobsDrawingAndStitchTests
                 TypeRow.GetType().GetMethod("SetValue", {GetType(Object), GetType(String).MakeByRefType()}).Invoke(TypeRow, {"Triple", Nothing})
                 Assert.Equal("Triple", Second.TypeOfStichLine)
                 Assert.True(Second.StichLinePoints.Count > 2 * Once)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NudgingALettersRowMovesThatLetterAndNotTheOneBefore()
+        ProgramSession.Run(
+            Sub()
+                Dim Document = NewDocument()
+                Dim Line = LetterALine(Document, "AB")
+                Dim Left = Line.StichLinePoints.Min(Function(P) P.X)
+                Dim Right = Line.StichLinePoints.Max(Function(P) P.X)
+                Dim Spacing = ManualLetterSpacing(Document)
+                Spacing.SpacingIncrementTextBox.Text = "50"
+                ' Row A moves A (and B after it), row B moves B but leaves A.
+                ClickCell(Spacing.LettingSpacingDataGridView, 2, 0)
+                Spacing.NudgeRightButton.PerformClick()
+                Assert.Equal(Left + 50, Line.StichLinePoints.Min(Function(P) P.X), 1)
+                ClickCell(Spacing.LettingSpacingDataGridView, 2, 1)
+                Spacing.NudgeRightButton.PerformClick()
+                Spacing.OKButton.PerformClick()
+                Assert.Equal(Left + 50, Line.StichLinePoints.Min(Function(P) P.X), 1)
+                Assert.Equal(Right + 100, Line.StichLinePoints.Max(Function(P) P.X), 1)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TextAskedAt20MillimetresIs20MillimetresHigh()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = NewDocument().MyCanvasControl
+                Using WhenModal(Sub(Dialog)
+                                    CType(Dialog, TextForm).TextTextBox.Text = "AB"
+                                    CType(Dialog, TextForm).HeightNumericUpDown.Value = 20
+                                    CType(Dialog, TextForm).OKButton.PerformClick()
+                                End Sub)
+                    MainForm.TextButton.PerformClick()
+                End Using
+                Dim Points = Canvas.MyGraphicObjects.SelectMany(Function(Outline) Outline.PathPoints).ToList
+                ' The canvas works in tenths of a millimetre.
+                Assert.InRange(Points.Max(Function(P) P.Y) - Points.Min(Function(P) P.Y), 199, 201)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FillPatternStitchesSplitALongLineByTheShippedDefaultPattern()
+        ProgramSession.Run(
+            Sub()
+                Dim Canvas = NewDocument().MyCanvasControl
+                Dim Line = AsDrawnLine(Canvas, 800)
+                MainForm.AddStitchesToLongLineFillPatternButton.PerformClick()
+                Assert.Equal(StartUp.CommonApplicationDataFolderLocation & "\FillPatterns\DefaultFillPattern.filpat", Line.Filename)
+                ' The default pattern's rows are 40 units (4 mm) long.
+                Dim Stitches = Line.StichLinePoints
+                Assert.Equal(800, Stitches.Last.X)
+                Assert.True(Stitches.Count > 20)
+                AssertInnerStitchesApart(Stitches, 40)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnEditedDesignIsArchivedAndTheArchivedCopyOpensWithTheEdit()
+        ProgramSession.Run(
+            Sub()
+                Dim Document = NewDocument()
+                AsDrawnLine(Document.MyCanvasControl, 300)
+                MainForm.AddStitchesToLongLineRandomButton.PerformClick()
+                ' File, Open Archived File lists the .stich files of this folder.
+                Dim Archived = IO.Directory.GetFiles((StartUp.CommonApplicationDataFolderLocation & "\ArchivedFiles").Replace("\", "/"), "*.stich").
+                    Single(Function(Name) Name.EndsWith(Document.DocumentGUID.ToString.Substring(0, 8) & ".stich"))
+                MainForm.OpenFile(Archived)
+                Dim Opened = CType(MainForm.ActiveMdiChild, MyDocument)
+                Assert.NotSame(Document, Opened)
+                Assert.Equal("Random", Opened.MyCanvasControl.MyGraphicObjects.Single().AddStitchesToLinesType)
             End Sub)
     End Sub
 
