@@ -136,14 +136,14 @@ Partial Public Class CanvasControl
 
     ''' <summary>
     ''' Writes the committed design into ArchivedFiles, which File, Open Archived File lists, as
-    ''' the document's name and the start of its DocumentGUID. MySavingBufferClass holds the copy
-    ''' last written: the graphics changed since (AddToUndoBuffer) replace theirs by ID, and after
-    ''' graphics were added or removed the whole design is copied.
+    ''' the document's name and the start of its DocumentGUID. MySavingBufferClass is given the
+    ''' whole design each time, since Undo, Redo and the ordering commands replace or renumber
+    ''' graphics without flagging them (AddToUndoBuffer).
     ''' </summary>
     Private Sub ArchiveDesign()
         If IsNothing(MyLocalCurrentDocument) Or MyGraphicObjects.Count = 0 Then Exit Sub
         Dim ChangedGraphics As List(Of GraphicOject) = MyGraphicObjects.Where(Function(Graphic) Graphic.AddToUndoBuffer).ToList
-        If MySavingBufferClass.GraphicObjects.Count <> MyGraphicObjects.Count Then MySavingBufferClass.GraphicObjects = CopyClasses.CopyClass(MyGraphicObjects)
+        MySavingBufferClass.GraphicObjects = CopyClasses.CopyClass(MyGraphicObjects)
         Dim ArchiveFileName As String = StartUp.CommonApplicationDataFolderLocation & "\ArchivedFiles\" &
             Path.GetFileNameWithoutExtension(Replace(MyLocalCurrentDocument.Text, "\", "/")) & " " & MyLocalCurrentDocument.DocumentGUID.ToString.Substring(0, 8) & ".stich"
         MySavingBufferClass.Save(ChangedGraphics, ArchiveFileName)

@@ -777,15 +777,25 @@ Public Class JobsDrawingAndStitchTests
         ProgramSession.Run(
             Sub()
                 Dim Document = NewDocument()
-                AsDrawnLine(Document.MyCanvasControl, 300)
+                Dim Canvas = Document.MyCanvasControl
+                AddGraphic(Canvas, False, New PointF(0, 0), New PointF(300, 0))
+                AddGraphic(Canvas, False, New PointF(0, 100), New PointF(300, 100))
+                SelectAt(Canvas, New PointF(150, 0))
                 MainForm.AddStitchesToLongLineRandomButton.PerformClick()
+                ' Undo puts line 1 back without flagging it; the next edit writes the archive.
+                MainForm.UndoButton.PerformClick()
+                SelectAt(Canvas, New PointF(150, 100))
+                Dim TypeRow = GridRow(Document.MyPropertyGrid, "Type")
+                TypeRow.GetType().GetMethod("SetValue", {GetType(Object), GetType(String).MakeByRefType()}).Invoke(TypeRow, {"Triple", Nothing})
                 ' File, Open Archived File lists the .stich files of this folder.
                 Dim Archived = IO.Directory.GetFiles((StartUp.CommonApplicationDataFolderLocation & "\ArchivedFiles").Replace("\", "/"), "*.stich").
                     Single(Function(Name) Name.EndsWith(Document.DocumentGUID.ToString.Substring(0, 8) & ".stich"))
                 MainForm.OpenFile(Archived)
                 Dim Opened = CType(MainForm.ActiveMdiChild, MyDocument)
                 Assert.NotSame(Document, Opened)
-                Assert.Equal("Random", Opened.MyCanvasControl.MyGraphicObjects.Single().AddStitchesToLinesType)
+                Dim Shown = Function(Graphics As List(Of GraphicOject)) Graphics.Select(Function(Graphic) Graphic.TypeOfStichLine & " " & Graphic.AddStitchesToLinesType & " " & String.Join(" ", Graphic.StichLinePoints)).ToList
+                Assert.Equal(Shown(Canvas.MyGraphicObjects), Shown(Opened.MyCanvasControl.MyGraphicObjects))
+                Assert.Equal("Triple", Opened.MyCanvasControl.MyGraphicObjects(1).TypeOfStichLine)
             End Sub)
     End Sub
 
