@@ -138,15 +138,14 @@ Partial Public Class CanvasControl
     ''' Writes the committed design into ArchivedFiles, which File, Open Archived File lists, as
     ''' the document's name and the start of its DocumentGUID. MySavingBufferClass is given the
     ''' whole design each time, since Undo, Redo and the ordering commands replace or renumber
-    ''' graphics without flagging them (AddToUndoBuffer).
+    ''' graphics without flagging them (AddToUndoBuffer), so no graphic is left to replace.
     ''' </summary>
     Private Sub ArchiveDesign()
         If IsNothing(MyLocalCurrentDocument) Or MyGraphicObjects.Count = 0 Then Exit Sub
-        Dim ChangedGraphics As List(Of GraphicOject) = MyGraphicObjects.Where(Function(Graphic) Graphic.AddToUndoBuffer).ToList
         MySavingBufferClass.GraphicObjects = CopyClasses.CopyClass(MyGraphicObjects)
         Dim ArchiveFileName As String = StartUp.CommonApplicationDataFolderLocation & "\ArchivedFiles\" &
             Path.GetFileNameWithoutExtension(Replace(MyLocalCurrentDocument.Text, "\", "/")) & " " & MyLocalCurrentDocument.DocumentGUID.ToString.Substring(0, 8) & ".stich"
-        MySavingBufferClass.Save(ChangedGraphics, ArchiveFileName)
+        MySavingBufferClass.Save(New List(Of GraphicOject), ArchiveFileName)
     End Sub
 
     Private Function SerializeGraphics(ByVal Graphics As List(Of GraphicOject)) As String

@@ -116,6 +116,14 @@ Public Class JobsDrawingAndStitchTests
     End Function
 
     ''' <summary>
+    ''' A value typed into a property grid row, committed as the grid does it.
+    ''' </summary>
+    Private Shared Sub SetRowValue(Grid As PropertyGrid, Name As String, Value As String)
+        Dim Row = GridRow(Grid, Name)
+        Row.GetType().GetMethod("SetValue", {GetType(Object), GetType(String).MakeByRefType()}).Invoke(Row, {Value, Nothing})
+    End Sub
+
+    ''' <summary>
     ''' The "..." button of a property grid row.
     ''' </summary>
     Private Shared Sub ClickRowButton(Grid As PropertyGrid, Name As String)
@@ -709,8 +717,7 @@ Public Class JobsDrawingAndStitchTests
                 Document.MoveUpToTopOfStitchOrderButton.PerformClick()
                 Assert.Same(Second, Canvas.MyGraphicObjects(0))
                 Dim Once = Second.StichLinePoints.Count
-                Dim TypeRow = GridRow(Document.MyPropertyGrid, "Type")
-                TypeRow.GetType().GetMethod("SetValue", {GetType(Object), GetType(String).MakeByRefType()}).Invoke(TypeRow, {"Triple", Nothing})
+                SetRowValue(Document.MyPropertyGrid, "Type", "Triple")
                 Assert.Equal("Triple", Second.TypeOfStichLine)
                 Assert.True(Second.StichLinePoints.Count > 2 * Once)
             End Sub)
@@ -785,8 +792,7 @@ Public Class JobsDrawingAndStitchTests
                 ' Undo puts line 1 back without flagging it; the next edit writes the archive.
                 MainForm.UndoButton.PerformClick()
                 SelectAt(Canvas, New PointF(150, 100))
-                Dim TypeRow = GridRow(Document.MyPropertyGrid, "Type")
-                TypeRow.GetType().GetMethod("SetValue", {GetType(Object), GetType(String).MakeByRefType()}).Invoke(TypeRow, {"Triple", Nothing})
+                SetRowValue(Document.MyPropertyGrid, "Type", "Triple")
                 ' File, Open Archived File lists the .stich files of this folder.
                 Dim Archived = IO.Directory.GetFiles((StartUp.CommonApplicationDataFolderLocation & "\ArchivedFiles").Replace("\", "/"), "*.stich").
                     Single(Function(Name) Name.EndsWith(Document.DocumentGUID.ToString.Substring(0, 8) & ".stich"))
