@@ -291,6 +291,7 @@ Partial Public Class CanvasControl
         myMatrix.Translate(CanvasStartX, CanvasStartY)
         myMatrix.Scale(CurrentZoomValue, CurrentZoomValue)
         PatternGraphicsPath.Transform(myMatrix)
+        myMatrix.Dispose()
     End Sub
 
     ''' <summary>
