@@ -43,10 +43,11 @@ Partial Public Class CanvasControl
                 If MultiStepIsChild1 = True Then
                     If ThisObject.TypeOfStichLine = "Fill" Or ThisObject.TypeOfStichLine = "MotifFill" Then
                         ' The fill angle moves by the negative of the angle given to RotatePoints.
-                        ' Only the upper wrap is applied: with a rotation of -20, an angle of 350
+                        ' The angle is wrapped into 0-360: with a rotation of -20, an angle of 350
                         ' becomes 370 and then 10.
                         ThisObject.Angle = ThisObject.Angle - AppSettings.Defaults.RotationAngle
                         If ThisObject.Angle >= 360 Then ThisObject.Angle -= 360.0F
+                        If ThisObject.Angle < 0 Then ThisObject.Angle += 360.0F
                     End If
                     ' The pivot is read again for each object, yet it does not move. A curve
                     ' rotated about one of its own handles leaves that handle where it was.
@@ -66,6 +67,7 @@ Partial Public Class CanvasControl
                     If ThisObject.TypeOfStichLine = "Fill" Or ThisObject.TypeOfStichLine = "MotifFill" Then
                         ThisObject.Angle = ThisObject.Angle - AppSettings.Defaults.RotationAngle
                         If ThisObject.Angle >= 360 Then ThisObject.Angle -= 360.0F
+                        If ThisObject.Angle < 0 Then ThisObject.Angle += 360.0F
                     End If
                     ThisObject.PathPoints = (RotatePoints(ThisObject.PathPoints, New PointF(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X, MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y), AppSettings.Defaults.RotationAngle))
                     ThisObject.JumpAnchorPoints = (RotatePoints(ThisObject.JumpAnchorPoints, New PointF(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X, MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y), AppSettings.Defaults.RotationAngle))
@@ -311,7 +313,7 @@ Partial Public Class CanvasControl
             If SelectedObject.Selected Then
                 If MultiStepIndex = 3 Then
                     MultiStepIndex = 1
-                    UpdateInstructionStatusBar(My.Resources.ChildScaleStep3)
+                    UpdateInstructionStatusBar(My.Resources.ChildScaleStep2)
                     For j As Integer = 0 To MyGraphicObjects.Count - 1
                         If MyGraphicObjects(j).Selected = True And MyGraphicObjects(j).ConstructionLine = False Then
                             SetGraphicUpdateFlags(j)
@@ -344,10 +346,9 @@ Partial Public Class CanvasControl
                                     Exit Sub
                                 End If
                                 If MyGraphicObjects(ParentCurveIndex).ConstructionLine = False Then
-                                    ' Only the handle index and the parent curve are compared. Two
-                                    ' children of one parent that share a handle index also count
-                                    ' as the same point.
-                                    If HandleIndex = MultiStepHandle1 And ParentCurveIndex = MultiStepParentCurve1 Then
+                                    ' The handle index, the parent curve, the child flag and the
+                                    ' child index are compared to find the same point.
+                                    If HandleIndex = MultiStepHandle1 And ParentCurveIndex = MultiStepParentCurve1 And IsChild = MultiStepIsChild1 And (IsChild = False OrElse ChildCurveIndex = MultiStepChildCurve1) Then
                                         MsgBox("The scale around point And scale handle point cannot be the same point.  Choose a different scale handle point.")
                                         Exit Sub
                                     End If
@@ -412,9 +413,9 @@ Partial Public Class CanvasControl
                                 IsFinished = True
                             Case 1
                                 If MyGraphicObjects(ParentCurveIndex).ConstructionLine = False Then
-                                    ' The child index and IsChild are not compared. Matching
-                                    ' handle and parent indices alone reject the pick.
-                                    If HandleIndex = MultiStepHandle1 And ParentCurveIndex = MultiStepParentCurve1 Then
+                                    ' Matching handle, parent, child flag and child indices
+                                    ' reject the pick.
+                                    If HandleIndex = MultiStepHandle1 And ParentCurveIndex = MultiStepParentCurve1 And IsChild = MultiStepIsChild1 And (IsChild = False OrElse ChildCurveIndex = MultiStepChildCurve1) Then
                                         MsgBox("The scale around point And scale handle point cannot be the same point.  Choose a different scale handle point.")
                                         Exit Sub
                                     End If
@@ -460,11 +461,11 @@ Partial Public Class CanvasControl
         Dim points As PointF()
         Dim FirstObject As Boolean = True
         ScaleRectangle = New RectangleF()
-        ' The bounds take in every selected object, construction lines included, even though
-        ' construction lines are not scaled below.
+        ' The bounds take in every selected object except construction lines, which are not
+        ' scaled below.
         For j As Integer = 0 To MyGraphicObjects.Count - 1
             Dim ThisObject As GraphicOject = MyGraphicObjects(j)
-            If ThisObject.Selected = True Then
+            If ThisObject.Selected = True AndAlso ThisObject.ConstructionLine = False Then
                 GetMaxRectangle(ScaleRectangle, ThisObject, FirstObject)
                 FirstObject = FALSE
             End If
@@ -526,6 +527,9 @@ Partial Public Class CanvasControl
                 Next
             End If
         Next
+        FirstMatrix.Dispose()
+        LastMatrix.Dispose()
+        ScaleMatrix.Dispose()
         ' Undo is recorded once, after all selected objects have been scaled.
         UpdateUndoBuffer(True, False)
     End Sub
