@@ -79,6 +79,7 @@ Partial Public Class CanvasControl
             End If
         Next
 
+        mx.Dispose()
         ' The undo step is recorded once, after every point has moved, so one undo reverts the
         ' whole skew.
         UpdateUndoBuffer(True, False)
