@@ -55,7 +55,7 @@ Partial Public Class CanvasControl
                     ' Both satin children are filtered with the parent's node index j, so their
                     ' lists must line up with the parent's.
                     If TempGraphic1.SatinManual Then
-                        If j > 2 And TempGraphic1.PathPoints.Count > 0 Then
+                        If j > 2 And TempGraphic1.PathPoints.Count > 1 Then
                             If GraphicToBeCut.PointTypes(j - 1) = "ControlPoint" Then
                                 For k As Integer = 0 To 1
                                     TempGraphic1.ChildGraphic(k).PathPoints.Add(CopyClass(GraphicToBeCut.ChildGraphic(k).PathPoints(j - 2)))
@@ -88,9 +88,10 @@ Partial Public Class CanvasControl
             Next
         End If
 
-        ' This loop covers every child, including the two satin children already rebuilt above.
+        ' This loop covers every child except the two satin children already rebuilt above.
         ' TempGraphic1 is reused as a scratch buffer for each child.
         For j As Integer = 0 To GraphicToBeCut.ChildGraphic.Count - 1
+            If GraphicToBeCut.SatinManual And j < 2 Then Continue For
             TempGraphic2 = GraphicToBeCut.ChildGraphic(j)
             ' When the fill path handles menu item is unchecked, section start paths keep all
             ' their nodes.
@@ -123,6 +124,7 @@ Partial Public Class CanvasControl
             TempGraphic2.PointTypes = CopyClass(TempGraphic1.PointTypes)
             TempGraphic2.NodeSnaps = CopyClass(TempGraphic1.NodeSnaps)
         Next
+        MyBoundingRegion.Dispose()
 
     End Sub
     ''' <summary>
@@ -177,10 +179,11 @@ Partial Public Class CanvasControl
                 If FoundStart Then
                     Dim DistanceBetweenPoints As Single = DistanceTwoPoints(CurrentPoint, LastEndPoint)
                     ' Samples i = 0, 1, 2 and so on up to the gap length and keeps the first one
-                    ' outside every hole. If none passes, neither that sample nor CurrentPoint is
-                    ' added.
+                    ' outside every hole. If none passes, CurrentPoint, which is outside, is used
+                    ' as the last sample.
                     For i As Single = 0 To DistanceBetweenPoints
                         MyPoint = ReturnPoint(LastEndPoint, i, CurrentPoint)
+                        If i + 1 > DistanceBetweenPoints And InAnyOfMyRegions(HoleRegions, MyPoint) Then MyPoint = CurrentPoint
                         If Not InAnyOfMyRegions(HoleRegions, MyPoint) Then
                             ' OnlyOnce stays True until the first point outside the holes, so a
                             ' stitch line that starts inside a hole never draws a connection from
@@ -218,6 +221,7 @@ Partial Public Class CanvasControl
                     Dim DistanceBetweenPoints As Single = DistanceTwoPoints(CurrentPoint, LastEndPoint)
                     For i As Single = 0 To DistanceBetweenPoints
                         StartPoint = ReturnPoint(CurrentPoint, i, LastEndPoint)
+                        If i + 1 > DistanceBetweenPoints And InAnyOfMyRegions(HoleRegions, StartPoint) Then StartPoint = LastEndPoint
                         If Not InAnyOfMyRegions(HoleRegions, StartPoint) Then
                             MyChildPoints.Add(New PointF(StartPoint.X, StartPoint.Y))
                             MyChildInfo.Add(CopyClass(MyGraphic.StitchLineInfo(CurrentPointIndexValue)))
@@ -232,6 +236,9 @@ Partial Public Class CanvasControl
         Next
         MyGraphic.StichLinePoints = CopyClass(MyChildPoints)
         MyGraphic.StitchLineInfo = CopyClass(MyChildInfo)
+        For Each HoleRegion As Region In HoleRegions
+            HoleRegion.Dispose()
+        Next
 
     End Sub
 
@@ -245,6 +252,7 @@ Partial Public Class CanvasControl
         mat.Translate(0, 0)
         mat.Scale(1, 1)
         MyGraphic.MainPathFlattened.Flatten(mat, Smoothness)
+        mat.Dispose()
         Return CopyClass(MyGraphic.MainPathFlattened.PathPoints).ToList
 
     End Function
