@@ -305,6 +305,7 @@ Partial Public Class CanvasControl
                 ChildList = MyGraphicObjects
             End If
 
+            If CurveIndex1 = CurveIndex2 Then Exit Sub
             If CheckIfAnObject(ChildList(CurveIndex1)) Or CheckIfAnObject(ChildList(CurveIndex2)) Then
                 Exit Sub
             End If
@@ -390,7 +391,7 @@ Partial Public Class CanvasControl
                 If IsSatinOrLineColumns(ChildList(CurveIndex1)) And IsSatinOrLineColumns(ChildList(CurveIndex2)) And ChildList(CurveIndex1).SatinManual And ChildList(CurveIndex2).SatinManual Then
                     SatinPoint = New PointF(ChildList(CurveIndex2).ChildGraphic(0).PathPoints(i).X, ChildList(CurveIndex2).ChildGraphic(0).PathPoints(i).Y)
                     SatinPoint2 = New PointF(ChildList(CurveIndex2).ChildGraphic(1).PathPoints(i).X, ChildList(CurveIndex2).ChildGraphic(1).PathPoints(i).Y)
-                ElseIf IsSatinOrLineColumns(ChildList(CurveIndex1)) And Not IsSatinOrLineColumns(ChildList(CurveIndex2)) And ChildList(CurveIndex1).SatinManual Then
+                ElseIf IsSatinOrLineColumns(ChildList(CurveIndex1)) And ChildList(CurveIndex1).SatinManual Then
                     SatinPoint = New PointF(ChildList(CurveIndex2).PathPoints(i).X, ChildList(CurveIndex2).PathPoints(i).Y)
                     SatinPoint2 = New PointF(ChildList(CurveIndex2).PathPoints(i).X, ChildList(CurveIndex2).PathPoints(i).Y)
                 End If
@@ -419,7 +420,7 @@ Partial Public Class CanvasControl
                     ChildList(CurveIndex1).PathPoints.Add(MyPoint)
                     ChildList(CurveIndex1).PointTypes.Add(ChildList(CurveIndex2).PointTypes(i))
                     ChildList(CurveIndex1).NodeSnaps.Add(ChildList(CurveIndex2).NodeSnaps(i))
-                    If IsSatinOrLineColumns(ChildList(CurveIndex1)) Then
+                    If IsSatinOrLineColumns(ChildList(CurveIndex1)) And ChildList(CurveIndex1).SatinManual Then
                         ChildList(CurveIndex1).ChildGraphic(0).PathPoints.Add(SatinPoint)
                         ChildList(CurveIndex1).ChildGraphic(0).PointTypes.Add(ChildList(CurveIndex2).PointTypes(i))
                         ChildList(CurveIndex1).ChildGraphic(0).NodeSnaps.Add(ChildList(CurveIndex2).NodeSnaps(i))
@@ -459,8 +460,8 @@ Partial Public Class CanvasControl
                 If CheckIfAnObject(MyGraphicObjects(ParentCurve)) Then Exit Sub
                 Select Case MultiStepIndex
 
-                    ' The first click fixes the handle. Later clicks reuse MultiStepHandle1 and
-                    ' only take the curve from the new hit test.
+                    ' The first click fixes the handle and curve. Later clicks reuse MultiStepHandle1
+                    ' and the curve stored by the first click.
                     Case 0
                         MultiStepHandle1 = Handle
                         MultiStepParentCurve1 = ParentCurve
@@ -477,10 +478,10 @@ Partial Public Class CanvasControl
                     ' the previous point. With previous (0,0) and handle (8,0), clicks add (4,0),
                     ' then (2,0), then (1,0).
                     Case 1
-                        If IsChildCurve Then
-                            InsertLineBeforePoint(ChildCurve, MyGraphicObjects(ParentCurve).ChildGraphic)
+                        If MultiStepIsChild1 Then
+                            InsertLineBeforePoint(MultiStepChildCurve1, MyGraphicObjects(MultiStepParentCurve1).ChildGraphic)
                         Else
-                            InsertLineBeforePoint(ParentCurve, MyGraphicObjects)
+                            InsertLineBeforePoint(MultiStepParentCurve1, MyGraphicObjects)
                         End If
 
                 End Select
@@ -506,7 +507,9 @@ Partial Public Class CanvasControl
                 ThisX = .PathPoints(MultiStepHandle1).X
                 ThisY = .PathPoints(MultiStepHandle1).Y
                 ' At handle 0 there is no previous point. The lookup error is swallowed and the
-                ' previous point stays (0,0).
+                ' previous point stays the handle itself, so the new node starts on it.
+                PreviousX = ThisX
+                PreviousY = ThisY
                 Try
                     PreviousX = .PathPoints(MultiStepHandle1 - 1).X
                     PreviousY = .PathPoints(MultiStepHandle1 - 1).Y
