@@ -18,6 +18,9 @@ Partial Public Class CanvasControl
     ''' </summary>
     Sub TurnLineIntoCurve()
 
+        Static FirstCurveIndex As Integer
+        Static FirstChildIndex As Integer
+        Static FirstIsSatinInside As Boolean
         Dim Graphics1 As GraphicOject
         Dim CurveIndex As Integer
         Dim HandleIndex As Integer
@@ -47,10 +50,16 @@ Partial Public Class CanvasControl
         Select Case MultiStepIndex
             Case 0
                 MultiStepHandle1 = HandleIndex
+                FirstCurveIndex = CurveIndex
+                FirstChildIndex = ChildIndex
+                FirstIsSatinInside = IsSatinInside
                 MultiStepIndex = 1
                 UpdateInstructionStatusBar(My.Resources.Resources.TurnLineIntoCurve2)
             Case 1
                 MultiStepHandle2 = HandleIndex
+                If CurveIndex <> FirstCurveIndex OrElse IsSatinInside <> FirstIsSatinInside OrElse (IsSatinInside AndAlso ChildIndex <> FirstChildIndex) Then
+                    Exit Select
+                End If
                 ' A rejected second pick leaves MultiStepIndex at 1. The next click is then tested
                 ' against the same first handle.
                 If MultiStepHandle1 = MultiStepHandle2 Then
@@ -139,6 +148,9 @@ Partial Public Class CanvasControl
     ''' Control, End.
     ''' </summary>
     Sub TurnCurveIntoLine()
+        Static FirstCurveIndex As Integer
+        Static FirstChildIndex As Integer
+        Static FirstIsSatinInside As Boolean
         Dim Graphics1 As GraphicOject
         Dim CurveIndex As Integer
         Dim HandleIndex As Integer
@@ -167,10 +179,16 @@ Partial Public Class CanvasControl
         Select Case MultiStepIndex
             Case 0
                 MultiStepHandle1 = HandleIndex
+                FirstCurveIndex = CurveIndex
+                FirstChildIndex = ChildIndex
+                FirstIsSatinInside = IsSatinInside
                 MultiStepIndex = 1
                 UpdateInstructionStatusBar(My.Resources.Resources.TurnCurveIntoLine2)
             Case 1
                 MultiStepHandle2 = HandleIndex
+                If CurveIndex <> FirstCurveIndex OrElse IsSatinInside <> FirstIsSatinInside OrElse (IsSatinInside AndAlso ChildIndex <> FirstChildIndex) Then
+                    Exit Select
+                End If
                 If MultiStepHandle1 = MultiStepHandle2 Then
                     Exit Select
                 End If
