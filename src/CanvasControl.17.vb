@@ -26,7 +26,7 @@ Partial Public Class CanvasControl
         ' Kind 7's second click is checked before the hover test, so the line's end is wherever
         ' the mouse is, over a handle or not. When Count is 0 the And gives False and AndAlso
         ' skips AutoEqOption(0).
-        If AutoEqOption.Count > 0 And MultiStepIndex = 1 AndAlso AutoEqOption(0) = "7" Then
+        If AutoEqOption.Count > 0 And MultiStepIndex = 1 AndAlso AutoEqOption(0) = "7" AndAlso EQBox.AutoRadioButton.Checked = True Then
             ' One entry goes to each per-point list, PathPoints, PointTypes and NodeSnaps, so the
             ' three keep the same length.
             CV.MyCurrentGraphObject.PathPoints.Add(CurrentTransformedMousePoint)
@@ -43,6 +43,7 @@ Partial Public Class CanvasControl
             ' it.
             StartUp.MyTopForm.DoneDrawingAddGraphicToList(CV, False, True, False, False)
             CV.CurrentMode = "EquationEditor"
+            MultiStepIndex += 1
             UpdateInstructionStatusBar(My.Resources.EquationEditorEditing)
             CurrentGraphicIndex = GetFirstSatinGraphic(MyGraphicObjects)
             ' CurrentGraphicPoint and EQPoints are never assigned in this method and IsChild is
@@ -373,6 +374,9 @@ Partial Public Class CanvasControl
                                             EQBox.PointEquationYDataGrid.Item(0, 7).Value = "L(y)"
                                             UpdateInstructionStatusBar(My.Resources.EquationEditorEditing)
                                     End Select
+                                    EQBox.UpdateGraphics()
+                                    EQBox.SelectRadioButton.Checked = True
+                                    UpdateInstructionStatusBar(My.Resources.EquationEditorEditing)
                             End Select
                     End Select
                 Else
