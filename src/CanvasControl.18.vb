@@ -37,8 +37,8 @@ Partial Public Class CanvasControl
 
         '----- Find out if over curve and Handle (call returns true if over and CurveIndex and HandleIndex are set) -------------
         Select Case MultiStepIndex
-            ' The first click records the handle. Later clicks reuse MultiStepHandle1 from that
-            ' click, while the curve index comes from the current click.
+            ' The first click records the handle. Later clicks reuse MultiStepHandle1 and the
+            ' curve indexes from that click.
             Case 0
                 MultiStepHandle1 = Handle
                 MultiStepParentCurve1 = ParentCurve
@@ -52,12 +52,12 @@ Partial Public Class CanvasControl
                     InsertCurveBeforePoint(ParentCurve, MyGraphicObjects)
                 End If
             Case 1
-                If IsChild = True Then   '-- We are manipulating the Child (Satin Column outside edge)
+                If MultiStepIsChild1 = True Then   '-- We are manipulating the Child (Satin Column outside edge)
                     '-- Insert this curve before the curve clicked on.
-                    InsertCurveBeforePoint(ChildCurve, MyGraphicObjects(ParentCurve).ChildGraphic)
+                    InsertCurveBeforePoint(MultiStepChildCurve1, MyGraphicObjects(MultiStepParentCurve1).ChildGraphic)
                 Else  '-- We are manipulating the Parent
                     '-- Insert this curve before the curve clicked on.
-                    InsertCurveBeforePoint(ParentCurve, MyGraphicObjects)
+                    InsertCurveBeforePoint(MultiStepParentCurve1, MyGraphicObjects)
                 End If
         End Select
     End Sub
@@ -76,7 +76,9 @@ Partial Public Class CanvasControl
                 StartX = .PathPoints(MultiStepHandle1).X
                 StartY = .PathPoints(MultiStepHandle1).Y
                 ' When the clicked point is the first one, index -1 throws, the exception is
-                ' ignored and EndX/EndY keep their default of 0.
+                ' ignored and EndX/EndY keep the clicked point.
+                EndX = StartX
+                EndY = StartY
                 Try
                     EndX = .PathPoints(MultiStepHandle1 - 1).X
                     EndY = .PathPoints(MultiStepHandle1 - 1).Y
@@ -189,10 +191,10 @@ Partial Public Class CanvasControl
             ' The second step keeps the advanced MultiStepHandle1; the handle from this click is
             ' not used.
             Case 1
-                If IsChild = True Then   '-- We are manipulating the Child (Satin Column outside edge)
-                    AddLineAfterThisPoint(ChildCurve, MyGraphicObjects(ParentCurve).ChildGraphic)
+                If MultiStepIsChild1 = True Then   '-- We are manipulating the Child (Satin Column outside edge)
+                    AddLineAfterThisPoint(MultiStepChildCurve1, MyGraphicObjects(MultiStepParentCurve1).ChildGraphic)
                 Else  '-- We are manipulating the Parent
-                    AddLineAfterThisPoint(ParentCurve, MyGraphicObjects)
+                    AddLineAfterThisPoint(MultiStepParentCurve1, MyGraphicObjects)
                 End If
         End Select
     End Sub
@@ -286,19 +288,17 @@ Partial Public Class CanvasControl
                 MultiStepParentCurve1 = ParentCurve
                 MultiStepChildCurve1 = ChildCurve
                 MultiStepIsChild1 = IsChild    '-- To see if we are manipulating the parent or the child
-                ' The step moves to 1 here, before AddCurveAfterThisPoint checks the point type,
-                ' so a first click on a control point still advances the step.
-                MultiStepIndex = 1
+                ' The step moves to 1 only when AddCurveAfterThisPoint accepts an end point.
                 If IsChild = True Then   '-- We are manipulating the Child (Satin Column outside edge)
                     AddCurveAfterThisPoint(ChildCurve, MyGraphicObjects(ParentCurve).ChildGraphic)
                 Else  '-- We are manipulating the Parent
                     AddCurveAfterThisPoint(ParentCurve, MyGraphicObjects)
                 End If
             Case 1
-                If IsChild = True Then   '-- We are manipulating the Child (Satin Column outside edge)
-                    AddCurveAfterThisPoint(ChildCurve, MyGraphicObjects(ParentCurve).ChildGraphic)
+                If MultiStepIsChild1 = True Then   '-- We are manipulating the Child (Satin Column outside edge)
+                    AddCurveAfterThisPoint(MultiStepChildCurve1, MyGraphicObjects(MultiStepParentCurve1).ChildGraphic)
                 Else  '-- We are manipulating the Parent
-                    AddCurveAfterThisPoint(ParentCurve, MyGraphicObjects)
+                    AddCurveAfterThisPoint(MultiStepParentCurve1, MyGraphicObjects)
                 End If
         End Select
     End Sub
