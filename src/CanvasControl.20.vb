@@ -33,6 +33,7 @@ Partial Public Class CanvasControl
 
     End Sub
     Public Sub RemoveLine(ParentCurve As Integer, ChildCurve As Integer, HandleIndex As Integer, IsChildCurve As Boolean, UpdateUndoBufferNow As Boolean)
+        Dim ParentGraphic As GraphicOject = MyGraphicObjects(ParentCurve)
         If IsChildCurve Then
             ' The parent's child list is passed so that an emptied child is removed from its
             ' parent, not from the top-level list.
@@ -40,7 +41,7 @@ Partial Public Class CanvasControl
         Else
             RemovePointInParentOrChild((MyGraphicObjects(ParentCurve)), ParentCurve, HandleIndex, UpdateUndoBufferNow, MyGraphicObjects)
         End If
-        SetGraphicUpdateFlags(MyGraphicObjects(ParentCurve))
+        SetGraphicUpdateFlags(ParentGraphic)
         ' Passing False leaves the undo step to the caller.
         If UpdateUndoBufferNow Then
             UpdateUndoBuffer(True, True)
