@@ -44,13 +44,16 @@ Partial Public Class CanvasControl
     Public Sub DrawGraphicBeingCreated(Graphic As GraphicOject)
         Try
             If Not PlayingMovieNow Then
-                Dim g As Graphics
-                g = CreateGraphics()
+                Using g As Graphics = CreateGraphics()
                 ' Works on a copy of the cached layer, so the preview drawn on each call is
                 ' discarded on the next one instead of piling up. The cache itself is left
                 ' untouched.
+                Dim PreviousBitmap As IDisposable = OffScreenBitmap
+                Dim PreviousGraphics As IDisposable = OffScreenGraphics
                 OffScreenBitmap = CopyClasses.CopyBySerialization(OffScreenBitmapAlreadyDrawn)
                 OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
+                If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
+                If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
                 OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
                 OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
                 ' A fill pattern redraws the grid at its program width and height over the cached
@@ -84,7 +87,7 @@ Partial Public Class CanvasControl
                 End If
                 g.Clip = New Region(New Rectangle(0, 0, Width, Height))
                 g.DrawImageUnscaled(OffScreenBitmap, 0, 0)
-                g.Dispose()
+                End Using
             End If
         Catch ex As Exception
 
@@ -96,8 +99,12 @@ Partial Public Class CanvasControl
         Try
             Dim g As Graphics
             g = CreateGraphics()
+            Dim PreviousBitmap As IDisposable = OffScreenBitmap
+            Dim PreviousGraphics As IDisposable = OffScreenGraphics
             OffScreenBitmap = New Bitmap(Width, Height)
             OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
+            If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
+            If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
             OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
             OffScreenGraphics.Clear(AppSettings.CanvasColor)
             OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
@@ -115,7 +122,9 @@ Partial Public Class CanvasControl
             g.Clip = New Region(New Rectangle(0, 0, Width, Height))
             ' The cache is stored after the start path preview is drawn, so later copies of it
             ' include that preview.
+            Dim PreviousAlreadyDrawn As IDisposable = OffScreenBitmapAlreadyDrawn
             OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
+            If PreviousAlreadyDrawn IsNot Nothing Then PreviousAlreadyDrawn.Dispose()
             g.DrawImageUnscaled(OffScreenBitmap, 0, 0)
             g.Dispose()
         Catch ex As Exception
@@ -128,8 +137,12 @@ Partial Public Class CanvasControl
         Try
             Dim g As Graphics
             g = CreateGraphics()
+            Dim PreviousBitmap As IDisposable = OffScreenBitmap
+            Dim PreviousGraphics As IDisposable = OffScreenGraphics
             OffScreenBitmap = New Bitmap(Width, Height)
             OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
+            If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
+            If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
             OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
             OffScreenGraphics.Clear(AppSettings.CanvasColor)
             OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
@@ -146,7 +159,9 @@ Partial Public Class CanvasControl
             End If
             g.Clip = New Region(New Rectangle(0, 0, Width, Height))
             ' The jump anchor preview is part of the cached layer from here on.
+            Dim PreviousAlreadyDrawn As IDisposable = OffScreenBitmapAlreadyDrawn
             OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
+            If PreviousAlreadyDrawn IsNot Nothing Then PreviousAlreadyDrawn.Dispose()
             g.DrawImageUnscaled(OffScreenBitmap, 0, 0)
             g.Dispose()
         Catch ex As Exception
@@ -159,8 +174,12 @@ Partial Public Class CanvasControl
 
             Dim g As Graphics
             g = CreateGraphics()
+            Dim PreviousBitmap As IDisposable = OffScreenBitmap
+            Dim PreviousGraphics As IDisposable = OffScreenGraphics
             OffScreenBitmap = New Bitmap(Width, Height)
             OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
+            If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
+            If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
             OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
             OffScreenGraphics.Clear(AppSettings.CanvasColor)
             OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
@@ -176,7 +195,9 @@ Partial Public Class CanvasControl
             End If
             g.Clip = New Region(New Rectangle(0, 0, Width, Height))
             ' The equation preview is part of the cached layer from here on.
+            Dim PreviousAlreadyDrawn As IDisposable = OffScreenBitmapAlreadyDrawn
             OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
+            If PreviousAlreadyDrawn IsNot Nothing Then PreviousAlreadyDrawn.Dispose()
             g.DrawImageUnscaled(OffScreenBitmap, 0, 0)
             g.Dispose()
         Catch ex As Exception
@@ -326,9 +347,11 @@ Partial Public Class CanvasControl
                 ' Stored only after every object has been drawn, so later passes layer selected or
                 ' in-progress shapes over a complete background.
                 OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
+                OffScreenGraphics2.Dispose()
 
 
             Catch ex As Exception
+                System.Diagnostics.Debug.WriteLine(ex.ToString())
 
             End Try
 
@@ -362,9 +385,13 @@ Partial Public Class CanvasControl
                 ' Starts from the cached unselected layer, so DrawUnselectedGraphics (or one of
                 ' the other full redraws) must have run first. Only selected objects are drawn on
                 ' top of it.
+                Dim PreviousBitmap As IDisposable = OffScreenBitmap
+                Dim PreviousGraphics As IDisposable = OffScreenGraphics
                 OffScreenBitmap = CopyClasses.CopyBySerialization(OffScreenBitmapAlreadyDrawn)
 
                 OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
+                If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
+                If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
                 OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
                 OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
 
@@ -375,7 +402,7 @@ Partial Public Class CanvasControl
                     MyGraphic = MyGraphicObjects.Item(0)
                     If MyGraphic.TypeOfStichLine = "FillPattern" Then
                         UpdateGrid = True
-                        DrawGrid(OffScreenGraphics2, MyGraphic.ProgWidth, MyGraphic.ProgHeight)
+                        DrawGrid(OffScreenGraphics, MyGraphic.ProgWidth, MyGraphic.ProgHeight)
 
                     End If
                     If Not IsNothing(MyLocalCurrentDocument) Then
