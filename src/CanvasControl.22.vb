@@ -73,8 +73,8 @@ Partial Public Class CanvasControl
                     GridCenterLine.AddLine(gridLocation(0), gridLocation(1))
                     '---------------------------------------------------------
                     'if in multi-hoop mode then add the separate hoop boundaries
+                    MultiHoopGridLine.Clear()
                     If MyGraphicObjects.Count > 0 Then
-                        MultiHoopGridLine.Clear()
                         Dim myZoomTextBoxFontFamily As FontFamily = TopForm.ZoomTextBox.Font.FontFamily
                         Dim myZoomTextBoxFontStyle As FontStyle = TopForm.ZoomTextBox.Font.Style
                         ' Text size and label offset are divided by the zoom because the whole
@@ -129,10 +129,13 @@ Partial Public Class CanvasControl
                 Dim GridDrawingPen As New Pen(Brushes.LightBlue, 1)
                 ' Minor lines are left out at zoom 1 or less.
                 If CurrentZoomValue > 1 Then OffScreenGraphics.DrawPath(GridDrawingPen, GridMinorLine)
+                GridDrawingPen.Dispose()
                 GridDrawingPen = New Pen(Brushes.CadetBlue, 1)
                 OffScreenGraphics.DrawPath(GridDrawingPen, GridMajorLine)
+                GridDrawingPen.Dispose()
                 GridDrawingPen = New Pen(Brushes.CadetBlue, 2)
                 OffScreenGraphics.DrawPath(GridDrawingPen, GridCenterLine)
+                GridDrawingPen.Dispose()
 
                 'draw the multi-hoop indicator lines
                 Dim ColorCounter As Integer = 0
@@ -149,12 +152,14 @@ Partial Public Class CanvasControl
                     ' Six colours cycle, so the seventh hoop boundary is red again.
                     If ColorCounter > 5 Then ColorCounter = 0
                     OffScreenGraphics.DrawPath(GridDrawingPen, MyMultiHoopGridLine)
+                    GridDrawingPen.Dispose()
                 Next
 
                 'draw the guide lines
                 For Each myGuideLinesGraphicsPath In GuideLines
                     GridDrawingPen = New Pen(AppSettings.SectionColors(10), 2)
                     OffScreenGraphics.DrawPath(GridDrawingPen, myGuideLinesGraphicsPath)
+                    GridDrawingPen.Dispose()
                 Next
             End If
         Catch ex As Exception
@@ -202,6 +207,7 @@ Partial Public Class CanvasControl
                 GridDrawingPen = New Pen(Brushes.DarkBlue, 1)
                 GridDrawingPen.DashStyle = Drawing.Drawing2D.DashStyle.Dot
                 OffScreenGraphics.DrawPath(GridDrawingPen, GridPatternLine)
+                GridDrawingPen.Dispose()
             End If
         Catch ex As Exception
         End Try
@@ -229,12 +235,15 @@ Partial Public Class CanvasControl
             MyMatrix.Translate(CanvasStartX, CanvasStartY)
             MyMatrix.Scale(CurrentZoomValue, CurrentZoomValue)
             MyZoomToAreaRectanglePath.Transform(MyMatrix)
+            MyMatrix.Dispose()
             ' Clearing UpdateGrid here means a pending grid rebuild is skipped if DrawGrid runs
             ' after this call.
             UpdateGrid = False
             Dim GridDrawingPen As New Pen(Brushes.DarkBlue, 1)
             GridDrawingPen.DashStyle = Drawing.Drawing2D.DashStyle.Dot
             OffScreenGraphics.DrawPath(GridDrawingPen, MyZoomToAreaRectanglePath)
+            GridDrawingPen.Dispose()
+            MyZoomToAreaRectanglePath.Dispose()
         Catch ex As Exception
         End Try
     End Sub
@@ -342,6 +351,7 @@ Partial Public Class CanvasControl
                         Dim rulerdrawingline As New Pen(Brushes.Black, 1)
                         OffScreenGraphics.DrawPath(rulerdrawingline, MyHorizontalRulerGridLine)
                         OffScreenGraphics.DrawPath(rulerdrawingline, MyVerticalRulerGridLine)
+                        rulerdrawingline.Dispose()
                     Else
                         'draw the Mouse indicators
                         If MyTopForm.SnapToHoop = True Then
@@ -385,8 +395,13 @@ Partial Public Class CanvasControl
                         Dim rulerdrawingline As New Pen(Brushes.Red, 1)
                         OffScreenGraphics.DrawPath(rulerdrawingline, MyHorizontalSelectionIndicatorLine)
                         OffScreenGraphics.DrawPath(rulerdrawingline, MyVerticalSelectionIndicatorLine)
+                        rulerdrawingline.Dispose()
                     End If
                 End If
+                MyHorizontalRulerGridLine.Dispose()
+                MyVerticalRulerGridLine.Dispose()
+                MyHorizontalSelectionIndicatorLine.Dispose()
+                MyVerticalSelectionIndicatorLine.Dispose()
             End If
         Catch ex As Exception
         End Try
