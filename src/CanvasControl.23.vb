@@ -8,14 +8,15 @@ Partial Public Class CanvasControl
     Public Sub DrawNewPathBeingCreated(Graphic As GraphicOject, OffScreenGraphics As Graphics)
         ' No preview is drawn while a movie is playing.
         If PlayingMovieNow Then Exit Sub
+        Dim MyMatrix = New Matrix
+        Dim mygraphicspath As New GraphicsPath
+        Dim mygraphicspath2 As New GraphicsPath
+        Dim mygraphicspath3 As GraphicsPath = Nothing
         Try
             ' Marker size is divided by zoom because the matrix later multiplies it back, so
             ' markers stay 6 pixels wide at any zoom; at zoom 2 this is 3 design units.
             Dim TempMark = 6 / CurrentZoomValue
 
-            Dim MyMatrix = New Matrix
-            Dim mygraphicspath As New GraphicsPath
-            Dim mygraphicspath2 As New GraphicsPath
             ' Each call prepends, so scaling runs before translation: with zoom 2 and canvas start
             ' (10, 20), design point (5, 5) lands at (20, 30).
             MyMatrix.Translate(CanvasStartX, CanvasStartY)
@@ -136,7 +137,7 @@ Partial Public Class CanvasControl
                 OffScreenGraphics.DrawPath(CreationPen, mygraphicspath)
                 If StartUp.MyTopForm.IsControlKeyPressed Then
 
-                    Dim mygraphicspath3 As New GraphicsPath
+                    mygraphicspath3 = New GraphicsPath
 
 
                     ' This path never goes through MyMatrix, so SnapToPointX, SnapToPointY and
@@ -161,6 +162,11 @@ Partial Public Class CanvasControl
 
         Catch ex As Exception
 
+        Finally
+            MyMatrix.Dispose()
+            mygraphicspath.Dispose()
+            mygraphicspath2.Dispose()
+            If mygraphicspath3 IsNot Nothing Then mygraphicspath3.Dispose()
         End Try
 
     End Sub
