@@ -141,6 +141,9 @@ Partial Public Class CanvasControl
                 If Point2 = Point1 Then
                     Return
                 End If
+                If StepsMaybe < 1 Then
+                    Return
+                End If
                 Dim NewPoint11 = CopyClass(Point1)
                 Dim NewPoint22 = CopyClass(Point2)
                 For I = 0 To StepsMaybe - 1
@@ -288,6 +291,7 @@ Partial Public Class CanvasControl
                 MyCurrentGraphObject.NodeSnaps.Clear()
 
                 MyCurrentGraphObject.PathPoints = CopyClass(MyPathForPoints.PathData.Points).ToList
+                MyPathForPoints.Dispose()
 
                 For I = 0 To MyCurrentGraphObject.PathPoints.Count - 1
                     ' Unlike the circle and spiral, every point of a polygon or star is an
@@ -574,7 +578,7 @@ Partial Public Class CanvasControl
                 ' unchanged.
                 For I = 0 To UserDefinedShapes.MyShapes.Count - 1
                     Temp1 = Split(UserDefinedShapes.MyShapes(I), ";")
-                    If "Creating" & Temp1(0) = TypeOfShape Then
+                    If Replace("Creating" & Temp1(0), "Closed", "") = TypeOfShape Then
                         KeyDelimRadius = True
                         Exit For
                     End If
