@@ -139,10 +139,10 @@ Partial Public Class CanvasControl
 
         If Not PlayingMovieNow Then
             Try
-                Dim PathMatrix As New Matrix
+                Using PathMatrix As New Matrix
                 PathMatrix.Translate(CanvasStartX, CanvasStartY)
                 PathMatrix.Scale(CurrentZoomValue, CurrentZoomValue)
-                Dim MyPath As New Drawing2D.GraphicsPath
+                Using MyPath As New Drawing2D.GraphicsPath
                 If Graphic.PathPoints.Count > 1 Then
                     For x = 0 To Graphic.PathPoints.Count - 2
                         MyPath.AddLine(Graphic.PathPoints(x), Graphic.PathPoints(x + 1))
@@ -155,6 +155,8 @@ Partial Public Class CanvasControl
                 CreationPen.DashStyle = Drawing2D.DashStyle.Dash
                 CreationPen.EndCap = LineCap.DiamondAnchor
                 OffScreenGraphics.DrawPath(CreationPen, MyPath)
+                End Using
+                End Using
             Catch ex As Exception
 
             End Try
@@ -172,11 +174,11 @@ Partial Public Class CanvasControl
             If TempGraphic.TypeOfStichLine = "ObjectPattern" Then
                 For Each MyOBJ As GraphicOject In TempGraphic.ChildGraphic
                     If MyOBJ.LinkObjectToFileName Then
-                        Dim stream As FileStream = New FileStream(MyOBJ.LinkObjectFileName, FileMode.Open, FileAccess.Read)
+                        Using stream As FileStream = New FileStream(MyOBJ.LinkObjectFileName, FileMode.Open, FileAccess.Read)
                         Dim formatter As BinaryFormatter = New BinaryFormatter()
                         Dim MyCollection As List(Of GraphicOject) = formatter.Deserialize(stream)
                         MyOBJ.ChildGraphic = CopyClass(MyCollection(0).ChildGraphic)
-                        stream.Close()
+                        End Using
                         MyOBJ.PathNeedsUpdate = True
                         MyOBJ.StitchesNeedUpdate = True
                     End If
@@ -191,10 +193,10 @@ Partial Public Class CanvasControl
 
         If Not PlayingMovieNow Then
             Try
-                Dim PathMatrix As New Matrix
+                Using PathMatrix As New Matrix
                 PathMatrix.Translate(CanvasStartX, CanvasStartY)
                 PathMatrix.Scale(CurrentZoomValue, CurrentZoomValue)
-                Dim MyPath As New Drawing2D.GraphicsPath
+                Using MyPath As New Drawing2D.GraphicsPath
                 If Graphic.PathPoints.Count > 0 Then
                     If FromGraphicId = -1 Then
                         MyPath.AddLine(New PointF(0, 0), Graphic.PathPoints(0))
@@ -218,6 +220,8 @@ Partial Public Class CanvasControl
                 CreationPen.DashStyle = Drawing2D.DashStyle.Dash
                 CreationPen.EndCap = LineCap.DiamondAnchor
                 OffScreenGraphics.DrawPath(CreationPen, MyPath)
+                End Using
+                End Using
             Catch ex As Exception
 
             End Try
@@ -229,10 +233,10 @@ Partial Public Class CanvasControl
 
         If Not PlayingMovieNow Then
             Try
-                Dim PathMatrix As New Matrix
+                Using PathMatrix As New Matrix
                 PathMatrix.Translate(CanvasStartX, CanvasStartY)
                 PathMatrix.Scale(CurrentZoomValue, CurrentZoomValue)
-                Dim MyPath As New Drawing2D.GraphicsPath
+                Using MyPath As New Drawing2D.GraphicsPath
                 If Graphic.PathPoints.Count > 0 Then
                     MyPath.AddLine(Graphic.PathPoints(0), CurrentTransformedMousePoint)
                 End If
@@ -240,6 +244,8 @@ Partial Public Class CanvasControl
                 CreationPen.DashStyle = Drawing2D.DashStyle.Dash
                 CreationPen.EndCap = LineCap.DiamondAnchor
                 OffScreenGraphics.DrawPath(CreationPen, MyPath)
+                End Using
+                End Using
             Catch ex As Exception
 
             End Try
