@@ -30,19 +30,11 @@ Partial Public Class CanvasControl
             sizeoftext = 18 / CurrentZoomValue
         End If
         If Graphic.TypeOfStichLine = "Construction" Then
-            Graphic.StitchPath.Reset()
-            Graphic.StitchPathList.Clear()
-            Graphic.StitchPathPenList.Clear()
-            Graphic.JumpPath.Reset()
-            Graphic.SectionPath.Clear()
+            ClearStitchPaths(Graphic)
         Else
-            ' With no stitch points, the paths from the previous build are left as they were.
+            ' With no stitch points, the paths from the previous build are cleared.
             If Graphic.StichLinePoints.Count > 0 Then
-                Graphic.StitchPath.Reset()
-                Graphic.StitchPathList.Clear()
-                Graphic.StitchPathPenList.Clear()
-                Graphic.JumpPath.Reset()
-                Graphic.SectionPath.Clear()
+                ClearStitchPaths(Graphic)
 
                 ' There is one path per SectionOrdering entry, so each SectionID used below must
                 ' be below SectionOrdering.Count. A SectionID of -1 means the point belongs to no
@@ -176,8 +168,26 @@ Partial Public Class CanvasControl
                 For Each gppath In Graphic.StitchPathList
                     gppath.Transform(mymatrix)
                 Next
+            Else
+                ClearStitchPaths(Graphic)
             End If
         End If
+    End Sub
+    Private Sub ClearStitchPaths(ByVal Graphic As GraphicOject)
+        Graphic.StitchPath.Reset()
+        For Each gppath In Graphic.StitchPathList
+            gppath.Dispose()
+        Next
+        Graphic.StitchPathList.Clear()
+        For Each gppen In Graphic.StitchPathPenList
+            gppen.Dispose()
+        Next
+        Graphic.StitchPathPenList.Clear()
+        Graphic.JumpPath.Reset()
+        For Each gppath In Graphic.SectionPath
+            gppath.Dispose()
+        Next
+        Graphic.SectionPath.Clear()
     End Sub
     Public Sub ShowTheHightlightHandles(ByRef Graphic As GraphicOject, ByRef OffScreenGraphics As Graphics)
         If Not MyLocalCurrentDocument.MySectionOrderingControl.Visible Then
@@ -250,6 +260,7 @@ Partial Public Class CanvasControl
             If Not MyLocalCurrentDocument.MySectionOrderingControl.ShowOutlineCheckBox.Checked Then Exit Sub
         End If
 
+        If MyPathPen IsNot Nothing Then MyPathPen.Dispose()
         MyPathPen = New Pen(Graphic.Color, 1)
         If Graphic.TypeOfStichLine = "Construction" Then
             MyPathPen.DashStyle = Drawing2D.DashStyle.Dash
@@ -284,6 +295,7 @@ Partial Public Class CanvasControl
                 If FoundX = True Or FoundY = True Then
                     OffScreenGraphics.DrawPath(MyPathPen, SnapPointsPath)
                 End If
+                SnapPointsPath.Dispose()
             End If
 
             For Each childgraphic In Graphic.ChildGraphic
@@ -306,6 +318,7 @@ Partial Public Class CanvasControl
                     If FoundX = True Or FoundY = True Then
                         OffScreenGraphics.DrawPath(MyPathPen, SnapPointsPath)
                     End If
+                    SnapPointsPath.Dispose()
                 End If
                 For Each childgraphic In Graphic.ChildGraphic
                     If Not IsNothing(childgraphic.MainPath) Then
@@ -323,7 +336,6 @@ Partial Public Class CanvasControl
         Dim trwidth As Integer = CurrentZoomValue * Graphic.Image.Width
         Dim ptLowerLeft2(2) As PointF
         Dim trheight As Integer = CurrentZoomValue * Graphic.Image.Height
-        Dim ielement As New ImageAttributes
         ' DrawImage with three points takes upper-left, upper-right and lower-left corners, so
         ' PathPoints 0, 1 and 3 must hold those corners. The image can then be stretched or skewed
         ' to fit them.
