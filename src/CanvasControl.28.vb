@@ -256,7 +256,6 @@ Partial Public Class CanvasControl
             Circles.AddRectangle(New RectangleF(Graphic.PathPoints(HandleIndex).X - PointWidthl / 2, Graphic.PathPoints(HandleIndex).Y - PointWidthl / 2, PointWidthl, PointWidthl))
 
             Circles.Transform(myMatrix)
-            Graphic.StitchEndPath.Transform(myMatrix)
             If IsNothing(OffScreenGraphics) = False Then
                 OffScreenGraphics.DrawPath(SelectedPen, Circles)
             End If
@@ -288,6 +287,7 @@ Partial Public Class CanvasControl
         End If
         If MyLocalCurrentDocument.MySectionOrderingControl.Visible = True Then
             Dim G As GraphicsPath
+            Dim SectionPen As Pen = Nothing
             Dim SectionCounter As Integer = 0
             ' One flag per section path. Every SectionID and every entry of
             ' GraphicObjectOrderingList must be below SectionPath.Count.
@@ -316,29 +316,31 @@ Partial Public Class CanvasControl
                 ' instead.
                 Select Case SectionCounter
                     Case 0
-                        StichLinePen = New Pen(StartUp.AppSettings.SectionColors(0), 1.0F)
+                        SectionPen = New Pen(StartUp.AppSettings.SectionColors(0), 1.0F)
                     Case 1
-                        StichLinePen = New Pen(StartUp.AppSettings.SectionColors(1), 1.0F)
+                        SectionPen = New Pen(StartUp.AppSettings.SectionColors(1), 1.0F)
                     Case 2
-                        StichLinePen = New Pen(StartUp.AppSettings.SectionColors(2), 1.0F)
+                        SectionPen = New Pen(StartUp.AppSettings.SectionColors(2), 1.0F)
                     Case 3
-                        StichLinePen = New Pen(StartUp.AppSettings.SectionColors(3), 1.0F)
+                        SectionPen = New Pen(StartUp.AppSettings.SectionColors(3), 1.0F)
                     Case 4
-                        StichLinePen = New Pen(StartUp.AppSettings.SectionColors(4), 1.0F)
+                        SectionPen = New Pen(StartUp.AppSettings.SectionColors(4), 1.0F)
                     Case 5
-                        StichLinePen = New Pen(StartUp.AppSettings.SectionColors(5), 1.0F)
+                        SectionPen = New Pen(StartUp.AppSettings.SectionColors(5), 1.0F)
                     Case 6
-                        StichLinePen = New Pen(StartUp.AppSettings.SectionColors(6), 1.0F)
+                        SectionPen = New Pen(StartUp.AppSettings.SectionColors(6), 1.0F)
                 End Select
                 If Highlights(i) = 1 Then
-                    StichLinePen = New Pen(Color.Red, 1.0F)
+                    SectionPen.Dispose()
+                    SectionPen = New Pen(Color.Red, 1.0F)
                 End If
-                ' ShowSection is read by path position i, while the loop above reads
-                ' SectionOrdering by ordering position. Hidden sections still advance the colour
-                ' counter.
+                ' ShowSection of section i is kept at SectionOrdering(i), the entry whose index
+                ' equals the section ID (as SectionOrderingControlNew stores it). Hidden sections
+                ' still advance the colour counter.
                 If Graphic.SectionOrdering(i).ShowSection = True Then
-                OffScreenGraphics.DrawPath(StichLinePen, G)
+                OffScreenGraphics.DrawPath(SectionPen, G)
                 End If
+                SectionPen.Dispose()
 
                 SectionCounter += 1
                 If SectionCounter > 6 Then SectionCounter = 0
@@ -357,7 +359,7 @@ Partial Public Class CanvasControl
         Try
 
             Dim ThumbnailMainBitMap As Bitmap
-            ThumbnailMainBitMap = New System.Drawing.Bitmap(1, 1)
+            ThumbnailMainBitMap = Nothing
             Dim Rectangle As System.Drawing.RectangleF
             Dim Height As Single
             Dim Width As Single
@@ -389,6 +391,7 @@ Partial Public Class CanvasControl
                     myLineMatrix.Translate(-Rectangle.Left + 0.1 * Width, -Rectangle.Top + 0.1 * Height)
                     GraphicsP.Transform(myLineMatrix)
                     ' The 3-pixel pen is in bitmap pixels, since the thumbnail is not scaled.
+                    If StichLinePen IsNot Nothing Then StichLinePen.Dispose()
                     StichLinePen = New Pen(Graphic.Color, 3.0F)
                     OffscreenGraphics.DrawPath(StichLinePen, GraphicsP)
                 Case "Image"
@@ -400,6 +403,7 @@ Partial Public Class CanvasControl
                     OffscreenGraphics.DrawImage(Graphic.Image, 0, 0, Graphic.Image.Width, Graphic.Image.Height)
                 Case "Object"
                     Dim First As Boolean = True
+                    If MyPathPen IsNot Nothing Then MyPathPen.Dispose()
                     MyPathPen = New Pen(Graphic.Color, 1.0F)
 
                     If (Graphic.TypeOfStichLine = "Construction") Then
@@ -437,12 +441,14 @@ Partial Public Class CanvasControl
                     Dim i As Integer = 0
                     For Each ObjectPath In ObjectArray
                         ObjectPath.Transform(myLineMatrix)
+                        If StichLinePen IsNot Nothing Then StichLinePen.Dispose()
                         StichLinePen = New Pen(Graphic.ChildGraphic(0).ChildGraphic(i).Color, 3.0F)
                         OffscreenGraphics.DrawPath(StichLinePen, ObjectPath)
                         i += 1
                     Next
                 Case Else
                     Dim LineWidth As Single = 2.0F
+                    If MyPathPen IsNot Nothing Then MyPathPen.Dispose()
                     MyPathPen = New Pen(Graphic.Color, 1.0F)
                     If (Graphic.TypeOfStichLine = "Construction") Then
                         MyPathPen.DashStyle = Drawing2D.DashStyle.Dash
@@ -481,6 +487,7 @@ Partial Public Class CanvasControl
                     myLineMatrix.Translate(-Rectangle.Left + 0.1 * Width, -Rectangle.Top + 0.1 * Height)
                     GraphicsP.Transform(myLineMatrix)
 
+                    If StichLinePen IsNot Nothing Then StichLinePen.Dispose()
                     StichLinePen = New Pen(Graphic.Color, 3.0F)
 
                     OffscreenGraphics.DrawPath(StichLinePen, GraphicsP)
@@ -488,7 +495,9 @@ Partial Public Class CanvasControl
 
             End Select
 
+            OffscreenGraphics.Dispose()
             Graphic.ThumbnailBitmap = CopyBySerialization(ThumbnailMainBitMap)
+            ThumbnailMainBitMap.Dispose()
         Catch ex As Exception
 
         End Try
