@@ -31,7 +31,7 @@ Partial Public Class CanvasControl
 
             Dim boundsofpath As New RectangleF
             boundsofpath = GP.GetBounds
-            ThumbNailBitMap = New Bitmap(CInt(1.2 * boundsofpath.Width), CInt(1.2 * boundsofpath.Height))
+            ThumbNailBitMap = New Bitmap(Math.Max(1, CInt(1.2 * boundsofpath.Width)), Math.Max(1, CInt(1.2 * boundsofpath.Height)))
             Dim GR As Graphics = Graphics.FromImage(ThumbNailBitMap)
             GR.SmoothingMode = Drawing2D.SmoothingMode.None
             GR.Clear(BackColor)
@@ -69,7 +69,9 @@ Partial Public Class CanvasControl
                         Try
                             MyLinearGradientBrush = New LinearGradientBrush(Pt1, Pt2, Color.Black, Color.Black)
                             MyLinearGradientBrush.InterpolationColors = cb
+                            MyPen.Dispose()
                             MyPen = New Pen(MyLinearGradientBrush, 6 * CurrentZoomValue)
+                            MyLinearGradientBrush.Dispose()
 
                             GR.DrawLine(MyPen, Pt1, Pt2)
 
@@ -83,6 +85,9 @@ Partial Public Class CanvasControl
                 PlayingMovieNow = False
 
             End If
+            MyPen.Dispose()
+            GR.Dispose()
+            GP.Dispose()
         Catch ex As Exception
 
         End Try
@@ -94,8 +99,9 @@ Partial Public Class CanvasControl
         For i = 0 To MyGraphicObjects.Count - 1
             If MyGraphicObjects(i).FillState = "Manual" And MyGraphicObjects(i).TypeOfStichLine = "FillPattern" Then
                 Dim OriginalGraphic As EmbroideryWare.GraphicOject
-                OriginalGraphic = CopyClasses.CopyClass(MyGraphicObjects(0))
+                OriginalGraphic = CopyClasses.CopyClass(MyGraphicObjects(i))
                 For Each Graphic In MyGraphicObjects
+                    If Graphic IsNot MyGraphicObjects(i) Then Continue For
                     Graphic.StichObjectPoints.Clear()
                     Graphic.FillState = "Manual"
                     Graphic.PathNeedsUpdate = True
@@ -103,7 +109,7 @@ Partial Public Class CanvasControl
                 Next
                 For j As Integer = 0 To OriginalGraphic.StichObjectPoints.Count - 1
                     If OriginalGraphic.StichObjectPoints(j).X < OriginalGraphic.ProgWidth And OriginalGraphic.StichObjectPoints(j).Y < OriginalGraphic.ProgHeight Then
-                        MyGraphicObjects(0).StichObjectPoints.Add(New PointF(OriginalGraphic.StichObjectPoints(j).X, OriginalGraphic.StichObjectPoints(j).Y))
+                        MyGraphicObjects(i).StichObjectPoints.Add(New PointF(OriginalGraphic.StichObjectPoints(j).X, OriginalGraphic.StichObjectPoints(j).Y))
                     End If
                 Next
                 RedrawObjectsOnTheCanvas(False)
@@ -117,6 +123,7 @@ Partial Public Class CanvasControl
     Public Sub SetMaxEndOffset(ByRef MyGraphic As GraphicOject)
         Try
             MyGraphic.TextEndOffset = CInt(MyGraphic.ChildGraphic(0).StichLinePoints(0).X)
+            MyGraphic.TextStartOffset = CInt(MyGraphic.ChildGraphic(0).StichLinePoints(0).X)
             For i = 0 To MyGraphic.ChildGraphic.Count - 1
                 Dim Temp As EmbroideryWare.GraphicOject = MyGraphic.ChildGraphic(i)
                 For k = 0 To Temp.StichLinePoints.Count - 1
@@ -124,7 +131,9 @@ Partial Public Class CanvasControl
                         MyGraphic.TextEndOffset = CInt(Temp.StichLinePoints(k).X)
                     End If
 
-                    MyGraphic.TextStartOffset = CInt(Temp.StichLinePoints(k).X)
+                    If MyGraphic.TextStartOffset > Temp.StichLinePoints(k).X Then
+                        MyGraphic.TextStartOffset = CInt(Temp.StichLinePoints(k).X)
+                    End If
                 Next
             Next
 
