@@ -79,8 +79,8 @@ Partial Public Class CanvasControl
                             .Item(.Item.Count - 1).Choices = New CustomChoices(PESThreadColorDescriptions, False)
                             ' ColorNumber indexes straight into the 1 to 64 table. Slot 0 is never
                             ' filled, so 0 gives a Nothing value. A number above 64 throws, and
-                            ' the outer Catch then ends the method with the grid half built and
-                            ' not refreshed.
+                            ' the outer Catch then reports the error and refreshes the half built
+                            ' grid.
                             .Item(.Item.Count - 1).Value = PESThreadColorDescriptions(MyEmbGraphic.ColorNumber)
                         End If
 
@@ -773,11 +773,16 @@ Partial Public Class CanvasControl
                     Exit For
                 End If
             Next
-            ' Reached only when nothing above threw. Any exception is swallowed by the Catch
-            ' below, and the grid is then left unrefreshed.
+            ' Reached only when nothing above threw. Any exception is reported by the Catch
+            ' below, which then refreshes the grid with the rows added so far.
             MyLocalCurrentDocument.MyPropertyGrid.Refresh()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            ' The Refresh above may be what threw, so a second failure here is not let out.
+            Try
+                If Not IsNothing(MyLocalCurrentDocument) AndAlso Not IsNothing(MyLocalCurrentDocument.MyPropertyGrid) Then MyLocalCurrentDocument.MyPropertyGrid.Refresh()
+            Catch
+            End Try
         End Try
     End Sub
 
