@@ -159,7 +159,8 @@ Partial Public Class CanvasControl
                            MyNewList.Add(MyPoint)
                         End If
                      Next
-                     MyNewList.Add(CopyClass(MyMotifGraphicList(m0).StichLinePoints(m1 + 1)))
+                  Else
+                     MyNewList.Add(CopyClass(MyMotifGraphicList(m0).StichLinePoints(m1)))
                   End If
                Else
                   MyNewList.Add(CopyClass(MyMotifGraphicList(m0).StichLinePoints(m1)))
@@ -361,6 +362,7 @@ Partial Public Class CanvasControl
             Line.HandlePath(m2).Transform(MyMatrix)
          Next
       Next
+      MyMatrix.Dispose()
 
 
    End Sub
