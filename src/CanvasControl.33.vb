@@ -199,6 +199,7 @@ Partial Public Class CanvasControl
                                 PathFunctions.CreatePaths(HoleGraphic)
                                 Dim RegionOfHole As New Region(HoleGraphic.MainPathFlattened)
                                 RegionToAdd.Exclude(RegionOfHole)
+                                RegionOfHole.Dispose()
                             End If
                         Next
                         ' RegionList and the lists filled after it are parallel and indexed by
@@ -223,7 +224,10 @@ Partial Public Class CanvasControl
                 Next
                 ' The result of opening the main pattern is only checked here, after the emboss
                 ' regions are built. False leaves the graphic's points unchanged.
-                If BooleanThatIsNotUsed = False Then Exit Sub
+                If BooleanThatIsNotUsed = False Then
+                    RegionList.ForEach(Sub(RegionToDispose) RegionToDispose.Dispose())
+                    Exit Sub
+                End If
                 TempPointList.Add(New PointF(Graphic.StichLinePoints(0).X, Graphic.StichLinePoints(0).Y))
                 TempStitchPointPropertiesList.Add(New StitchPointProperties(-1, 0, False, False, False, GeometryAndPointFunctions.ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber, Graphic.Comments))
                 Dim AddLeadingStitch As Boolean = False
@@ -396,6 +400,7 @@ Partial Public Class CanvasControl
                         End If
                     Next
                 Next Count
+                RegionList.ForEach(Sub(RegionToDispose) RegionToDispose.Dispose())
                 Graphic.StichLinePoints = CopyClasses.CopyClass(TempPointList)
                 Graphic.StitchLineInfo = CopyClasses.CopyClass(TempStitchPointPropertiesList)
             Case "FillPatternWithGuideCurve"
@@ -426,6 +431,7 @@ Partial Public Class CanvasControl
                         Exit For
                     End If
                 Next
+                If SatinShapeCurve.IsSatinShapeCurve = False Then Exit Sub
 
                 Dim TempAllowedNodeListForPointAtX As List(Of Integer)
 
@@ -549,9 +555,8 @@ Partial Public Class CanvasControl
                             ' segment end. A sample at 10 with length 4 and NextDouble 0.5 gives
                             ' 12. WhichGraphicIsItIn keeps the last region found even when the
                             ' sample lies outside every region. With no emboss children,
-                            ' TempLengthsList(0) is out of range once a segment is 1 unit or
-                            ' longer.
-                            TempNewTotalDist = ThisTotalDist + MyRandom.NextDouble * TempLengthsList(WhichGraphicIsItIn)
+                            ' no offset is added, since no sample can lie in a region.
+                            TempNewTotalDist = ThisTotalDist + If(TempLengthsList.Count > 0, MyRandom.NextDouble * TempLengthsList(WhichGraphicIsItIn), 0)
                             If TempNewTotalDist > TotalDist Then TempNewTotalDist = TotalDist
                             TempPointF = New PointF(Graphic.StichLinePoints(Count - 1).X + dx * TempNewTotalDist / TotalDist, Graphic.StichLinePoints(Count - 1).Y + dy * TempNewTotalDist / TotalDist)
 
@@ -588,7 +593,7 @@ Partial Public Class CanvasControl
                                 End If
                             Next
                             Dim TempNewTotalDist As Single
-                            TempNewTotalDist = ThisTotalDist + MyRandom.NextDouble * TempLengthsList(WhichGraphicIsItIn)
+                            TempNewTotalDist = ThisTotalDist + If(TempLengthsList.Count > 0, MyRandom.NextDouble * TempLengthsList(WhichGraphicIsItIn), 0)
                             If TempNewTotalDist > TotalDist Then TempNewTotalDist = TotalDist
                             TempPointF = New PointF(Graphic.StichLinePoints(Count - 1).X + dx * TempNewTotalDist / TotalDist, Graphic.StichLinePoints(Count - 1).Y + dy * TempNewTotalDist / TotalDist)
 
@@ -612,6 +617,7 @@ Partial Public Class CanvasControl
                         TempStitchPointPropertiesList.Add(New StitchPointProperties(-1, 0, False, False, False, GeometryAndPointFunctions.ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber, Graphic.Comments))
                     End If
                 Next
+                TempRegionList.ForEach(Sub(RegionToDispose) RegionToDispose.Dispose())
                 Graphic.StichLinePoints = CopyClasses.CopyClass(TempPointList)
                 Graphic.StitchLineInfo = CopyClasses.CopyClass(TempStitchPointPropertiesList)
         End Select
