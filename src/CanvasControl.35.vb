@@ -16,8 +16,11 @@ Partial Public Class CanvasControl
                 Dim bfmt As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 ' Create overwrites any existing file at this path.
                 m_stream = New System.IO.FileStream(Filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-                bfmt.Serialize(m_stream, Me.GraphicObjects)
-                m_stream.Close()
+                Try
+                    bfmt.Serialize(m_stream, Me.GraphicObjects)
+                Finally
+                    m_stream.Close()
+                End Try
                 ' Reached only after a successful write, so a failed save keeps the pending
                 ' changes.
                 GraphicObjectsToUpdate.Clear()
