@@ -302,11 +302,15 @@ Partial Public Class CanvasControl
         Dim InputValue As String
         ' InputBox returns "" on Cancel, which ends the reorder with nothing changed.
         InputValue = InputBox("Enter the desired ID for the anchor object.")
-        If InputValue = "" Then
+        If InputValue = "" OrElse Not IsNumeric(InputValue) OrElse Math.Abs(CDbl(InputValue)) > MyGraphicObjects.Count + 1 Then
             Exit Sub
         End If
-        ' CInt rounds decimal text and throws on text that is not a number.
+        ' CInt rounds decimal text. Text that is not a number, or a number too large for CInt, has
+        ' ended the reorder above.
         IDValue = CInt(InputValue)
+        If IDValue < 1 OrElse IDValue > MyGraphicObjects.Count Then
+            Exit Sub
+        End If
         If IDValue < MyGraphicObjects(GraphicIndex).ID Then
             ' Moving to a lower ID lands just below it, otherwise just above it. So the anchor
             ' sorts next to the object that already holds the typed ID. Example: an object with ID
@@ -327,7 +331,7 @@ Partial Public Class CanvasControl
         MyLocalCurrentDocument.OrderGraphicObjectsButton.PerformClick()
         ' The typed ID minus one is used as a list index after the sort and the ordering button
         ' click. This holds only if IDs run 1..N in list order; a typed ID outside that range
-        ' fails when the index is used.
+        ' ends the reorder before anything changes.
         UpdateSelectItemsOrder(IDValue - 1)
 
     End Sub
