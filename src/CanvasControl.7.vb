@@ -169,7 +169,9 @@ Partial Public Class CanvasControl
             If MultiStepIsChild1 Then
                 ' Only EndPoint handles are smoothed; other point types leave the curve and the
                 ' undo buffer untouched.
-                If MyGraphicObjects.Item(ParentCurve).ChildGraphic.Item(ChildCurve).PointTypes(TempHandle) =
+                If TempHandle > 0 AndAlso
+                    TempHandle < MyGraphicObjects.Item(ParentCurve).ChildGraphic.Item(ChildCurve).PathPoints.Count - 1 AndAlso
+                    MyGraphicObjects.Item(ParentCurve).ChildGraphic.Item(ChildCurve).PointTypes(TempHandle) =
                     "EndPoint" Then
                     DXY(0) = New PointF(MyGraphicObjects.Item(ParentCurve).ChildGraphic.Item(ChildCurve).
                                                 PathPoints(TempHandle - 1).X,
@@ -194,7 +196,8 @@ Partial Public Class CanvasControl
                     UpdateUndoBuffer(True, False)
                 End If
             Else
-                If MyGraphicObjects.Item(ParentCurve).PointTypes(TempHandle) = "EndPoint" Then
+                If TempHandle > 0 AndAlso TempHandle < MyGraphicObjects.Item(ParentCurve).PathPoints.Count - 1 AndAlso
+                    MyGraphicObjects.Item(ParentCurve).PointTypes(TempHandle) = "EndPoint" Then
                     DXY(0) = New PointF(MyGraphicObjects.Item(ParentCurve).PathPoints(TempHandle - 1).X,
                         MyGraphicObjects.Item(ParentCurve).PathPoints(TempHandle - 1).Y)
                     DXY(1) = New PointF(MyGraphicObjects.Item(ParentCurve).PathPoints(TempHandle).X,
@@ -229,6 +232,8 @@ Partial Public Class CanvasControl
             If MyGraphicObjects.Item(ParentCurve).ConstructionLine Then Exit Sub
 
             If MultiStepIsChild1 Then
+                If TempHandle < 1 OrElse
+                    TempHandle > MyGraphicObjects.Item(ParentCurve).ChildGraphic.Item(ChildCurve).PathPoints.Count - 2 Then Exit Sub
                 DXY(0) = New PointF(MyGraphicObjects.Item(ParentCurve).ChildGraphic.Item(ChildCurve).
                                             PathPoints(TempHandle - 1).X,
                     MyGraphicObjects.Item(ParentCurve).ChildGraphic.Item(ChildCurve).
@@ -257,6 +262,7 @@ Partial Public Class CanvasControl
                 SetGraphicUpdateFlags(MyGraphicObjects.Item(ParentCurve))
                 UpdateUndoBuffer(True, False)
             Else
+                If TempHandle < 1 OrElse TempHandle > MyGraphicObjects.Item(ParentCurve).PathPoints.Count - 2 Then Exit Sub
 
                 DXY(0) = New PointF(MyGraphicObjects.Item(ParentCurve).PathPoints(TempHandle - 1).X,
                     MyGraphicObjects.Item(ParentCurve).PathPoints(TempHandle - 1).Y)
@@ -368,10 +374,11 @@ Partial Public Class CanvasControl
                 RemoveNodeType(MyGraphicObjects.Item(ParentCurve).NodeSnaps(TempHandle), "T0")
                 RemoveNodeType(MyGraphicObjects.Item(ParentCurve).NodeSnaps(TempHandle), "T1")
                 RemoveNodeType(MyGraphicObjects.Item(ParentCurve).NodeSnaps(TempHandle), "T2")
+            Next
 
-                ' Children are indexed with the parent's point index, so each child needs at least
-                ' as many NodeSnaps as the parent has path points.
-                For Each Curve As GraphicOject In MyGraphicObjects.Item(ParentCurve).ChildGraphic
+            ' Each child curve is cleared on its own point count, independently of the parent.
+            For Each Curve As GraphicOject In MyGraphicObjects.Item(ParentCurve).ChildGraphic
+                For TempHandle = 0 To Curve.PathPoints.Count - 1
                     RemoveNodeType(Curve.NodeSnaps(TempHandle), "T0")
                     RemoveNodeType(Curve.NodeSnaps(TempHandle), "T1")
                     RemoveNodeType(Curve.NodeSnaps(TempHandle), "T2")
