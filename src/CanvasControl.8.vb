@@ -355,6 +355,7 @@ Partial Public Class CanvasControl
                             Next
                         End If
                     Next
+                    FinalRegion.Dispose()
                     MultiPointSelectPointStep = 0
                     ' The cleared rectangle and step 0 make the next empty-space click start a new
                     ' rectangle.
@@ -507,6 +508,7 @@ Partial Public Class CanvasControl
                     Dim TempMatrix() As PointF = MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiPointIndexes(listindex).ChildCurve).PathPoints.ToArray()
                     Dim pts() As PointF = CopyClass(TempMatrix)
                     TransformSettingsMatrix.TransformPoints(pts)
+                    TransformSettingsMatrix.Dispose()
                     MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiPointIndexes(listindex).ChildCurve).PathPoints = CopyClass(pts.ToList)
                     'if an emboss also translate children
                     If MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiPointIndexes(listindex).ChildCurve).IsEmboss Then
@@ -516,6 +518,7 @@ Partial Public Class CanvasControl
                             Dim TempMatrix2() As PointF = ThisChildGraphic.PathPoints.ToArray()
                             Dim pts2() As PointF = CopyClass(TempMatrix2)
                             TransformSettingsMatrix2.TransformPoints(pts2)
+                            TransformSettingsMatrix2.Dispose()
                             ThisChildGraphic.PathPoints = CopyClass(pts2.ToList)
                         Next
                     End If
