@@ -384,7 +384,7 @@ Partial Public Class CanvasControl
                 Next
                 If Graphic.IsEmboss = True Then    ' Current moving tool is embossing lets process adding the embossing as well
                     For Each GraphicEmbossing In Graphic.ChildGraphic
-                        For SubCTR As Integer = 0 To Graphic.PathPoints.Count - 1
+                        For SubCTR As Integer = 0 To GraphicEmbossing.PathPoints.Count - 1
                             GraphicEmbossing.PathPoints(SubCTR) = New PointF(CType(GraphicEmbossing.PathPoints(SubCTR).X + XOffset, Single), CType(GraphicEmbossing.PathPoints(SubCTR).Y + YOffset, Single))
                         Next
                     Next
@@ -419,7 +419,7 @@ Partial Public Class CanvasControl
                     Next
                     If Graphic.IsEmboss = True Then    ' Current moving tool is embossing lets process adding the embossing as well
                         For Each GraphicEmbossing In Graphic.ChildGraphic
-                            For SubCTR As Integer = 0 To Graphic.PathPoints.Count - 1
+                            For SubCTR As Integer = 0 To GraphicEmbossing.PathPoints.Count - 1
                                 GraphicEmbossing.PathPoints(SubCTR) = New PointF(CType(GraphicEmbossing.PathPoints(SubCTR).X + XOffset, Single), CType(GraphicEmbossing.PathPoints(SubCTR).Y + YOffset, Single))
                             Next
                         Next
