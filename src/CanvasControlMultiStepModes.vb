@@ -38,6 +38,13 @@ Partial Public Class CanvasControl
                 ' MyIndex walks the old lists; J only counts how many points have been taken.
                 Dim MyIndex As Integer = MyHandle
                 For J = 0 To MyParent.PathPoints.Count - 1
+                    ' Reaching the last stored point means the wrap. Jump back to 0 without
+                    ' copying it, and advance J once more because that slot is skipped. Changing J
+                    ' inside a For loop does affect the loop in Visual Basic.
+                    If MyIndex = MyParent.PathPoints.Count - 1 Then
+                        MyIndex = 0
+                        J += 1
+                    End If
                     NewPathPoints.Add(CopyClass(MyParent.PathPoints(MyIndex)))
                     NewPointTypes.Add(MyParent.PointTypes(MyIndex))
                     NewNodeSnaps.Add(CopyClass(MyParent.NodeSnaps(MyIndex)))
@@ -67,13 +74,6 @@ Partial Public Class CanvasControl
                             NewPointTypesSatin1.Add(MyParent.ChildGraphic(1).PointTypes(MyIndex))
                             NewNodeSnapsSatin1.Add(CopyClass(MyParent.ChildGraphic(1).NodeSnaps(MyIndex)))
                         End If
-                    End If
-                    ' Reaching the last stored point means the wrap. Jump back to 0 without
-                    ' copying it, and advance J once more because that slot is skipped. Changing J
-                    ' inside a For loop does affect the loop in Visual Basic.
-                    If MyIndex = MyParent.PathPoints.Count - 1 Then
-                        MyIndex = 0
-                        J += 1
                     End If
                 Next
 
