@@ -42,7 +42,7 @@ Partial Public Class CanvasControl
       Next
     End If
 
-    LocalGraphicObjects(GraphicIndex).GroupGUID = Guid.Empty
+    TempGraphic.GroupGUID = Guid.Empty
     LocalGraphicObjects.Add(CopyClass(TempGraphic))
 
     ' The copy appended to the list, and each of its children, have their non-serializable
@@ -315,6 +315,7 @@ Partial Public Class CanvasControl
         OrginalPoint = New PointF(TempPoint.X, TempPoint.Y)
       End If
     Next
+    BoundingRegion.Dispose()
 
     ' Separate inside runs follow one another in a single point list. If no point lies inside, the
     ' graphic ends up with no points.
@@ -391,6 +392,7 @@ Partial Public Class CanvasControl
         OrginalPoint = New PointF(TempPoint.X, TempPoint.Y)
       End If
     Next
+    BoundingRegion.Dispose()
 
     GraphicToBeCut.PathPoints = CopyClass(PathPointsOnCurve)
 
@@ -453,6 +455,7 @@ Partial Public Class CanvasControl
     For w = 0 To GraphicToBeCut.PathPoints.Count - 1
       GraphicToBeCut.NodeSnaps.Add(New NodeSnapsClass)
     Next
+    BoundingRegion.Dispose()
     ' Unlike the line versions, the curve versions record an undo step themselves.
     UpdateUndoBuffer(True, False)
   End Sub
@@ -496,6 +499,7 @@ Partial Public Class CanvasControl
     For w = 0 To GraphicToBeCut.PathPoints.Count - 1
       GraphicToBeCut.NodeSnaps.Add(New NodeSnapsClass)
     Next
+    BoundingRegion.Dispose()
     UpdateUndoBuffer(True, False)
 
   End Sub
