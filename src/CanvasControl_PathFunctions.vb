@@ -133,9 +133,9 @@ Partial Public Class CanvasControl
                         MultiStepChildCurve2 = ChildCurve
                         MultiStepIndex = 0
                         MultiStepGroupGUID = MyGraphicObjects(ParentCurve).GroupGUID
-                        If IsChild Then
-                            ' ChildCurve comes from this second click, but it is looked up under
-                            ' the parent stored at step 0.
+                        If IsChild AndAlso ParentCurve = MultiStepParentCurve1 Then
+                            ' ChildCurve comes from this second click and is looked up under
+                            ' the parent stored at step 0, which this click must also have hit.
                             MultiStepGroupGUID = MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve2).GroupGUID
                             ' An empty GroupGUID means the child is ungrouped, so only that one
                             ' child is detached. Otherwise every child sharing the GUID is
