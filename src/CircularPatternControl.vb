@@ -25,6 +25,8 @@ Public Class CircularPatternControl
         If Not IsNothing(MyDocument) Then
             Try
 
+                GraphicsCreated = False
+
                 ' The loops below read MyCutCopyPasteGraphic, so this runs first.
                 StartUp.MyTopForm.CopyGraphics()
 
@@ -52,8 +54,8 @@ Public Class CircularPatternControl
                         MyDocument.SplitContainer1.SplitterDistance = (MyDocument.SplitContainer1.Width - XDimension)
                     End If
 
-                    If MyDocument.SplitContainer2.SplitterDistance > (MyDocument.SplitContainer1.Height - YDimension) Then
-                        MyDocument.SplitContainer2.SplitterDistance = (MyDocument.SplitContainer1.Height - YDimension)
+                    If MyDocument.SplitContainer2.SplitterDistance > (MyDocument.SplitContainer2.Height - YDimension) Then
+                        MyDocument.SplitContainer2.SplitterDistance = (MyDocument.SplitContainer2.Height - YDimension)
                     End If
                 Catch ex As Exception
                 End Try
@@ -77,6 +79,7 @@ Public Class CircularPatternControl
                 ' GraphicsCreated is True only after Cancel, which skips creating copies. False,
                 ' the default and the value after each preview, makes OK create them.
                 If GraphicsCreated = False Then
+                    UpdateVariables()
                     PatternOjects(MyDocument.MyCanvasControl)
                 End If
 
@@ -309,10 +312,10 @@ Public Class CircularPatternControl
 
                 ' set the angle.
                 If My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).TypeOfStichLine = "Fill" Or My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).TypeOfStichLine = "MotifFill" Then
-                    My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).Angle += CurrentAngle
+                    Dim PreviewAngle As Single = My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).Angle + CurrentAngle
 
-                    If My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).Angle >= 360.0 Then
-                        My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).Angle -= 360.0
+                    If PreviewAngle >= 360.0 Then
+                        PreviewAngle -= 360.0
                     End If
                 End If
 
@@ -339,6 +342,7 @@ Public Class CircularPatternControl
         myMatrix.Scale(MyCanvasControl.CurrentZoomValue, MyCanvasControl.CurrentZoomValue)
         ' then update the region
         MyCanvasControl.PatternGraphicsPath.Transform(myMatrix)
+        myMatrix.Dispose()
 
     End Sub
 
