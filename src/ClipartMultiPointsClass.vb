@@ -103,7 +103,7 @@ Friend Class RenderingClass
             Dim _rect As System.Drawing.RectangleF = MyGraphicsPath.GetBounds()
             ' The bitmap is 20% larger than the path bounds. For example, bounds of 100 x 50 give
             ' a 120 x 60 bitmap.
-            ThumbNailBitMap = New System.Drawing.Bitmap(CInt(1.2 * _rect.Width), CInt(1.2 * _rect.Height))
+            ThumbNailBitMap = New System.Drawing.Bitmap(Math.Max(1, CInt(1.2 * _rect.Width)), Math.Max(1, CInt(1.2 * _rect.Height)))
             g = System.Drawing.Graphics.FromImage(ThumbNailBitMap)
             g.SmoothingMode = Drawing2D.SmoothingMode.None
             g.Clear(System.Drawing.Color.White)
@@ -154,12 +154,18 @@ Friend Class RenderingClass
                             myBrush.InterpolationColors = MyColor
                             myPen2 = New System.Drawing.Pen(myBrush, 6)
                             g.DrawLine(myPen2, LinePoint1, LinePoint2)
+                            myPen2.Dispose()
+                            myBrush.Dispose()
                         Catch ex As Exception
                             System.Threading.Thread.Sleep(100)
                         End Try
                     End If
                 Next Zelle
             End If
+            myPen.Dispose()
+            g.Dispose()
+            translateMatrix.Dispose()
+            MyGraphicsPath.Dispose()
         Catch ex As Exception
 
         End Try
