@@ -849,7 +849,7 @@ Module CopyClasses
     ''' The argument must not be Nothing.
     ''' </summary>
     Public Function CopyClass(ByRef MyIntegerArray(,) As Integer) As Integer(,)
-        Dim NewIntegerArray = New Integer(MyIntegerArray.GetLength(0), MyIntegerArray.GetLength(1)) {}
+        Dim NewIntegerArray = New Integer(MyIntegerArray.GetLength(0) - 1, MyIntegerArray.GetLength(1) - 1) {}
         For I = 0 To MyIntegerArray.GetLength(0) - 1
             For K = 0 To MyIntegerArray.GetLength(1) - 1
                 NewIntegerArray(I, K) = MyIntegerArray(I, K)
