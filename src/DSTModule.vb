@@ -84,6 +84,7 @@ Module DSTModule
                 ' The colour file is always opened, because both passes take this stream; it is
                 ' removed at the end when OutputEDR is False.
                 Dim MyWriter2 As System.IO.FileStream = System.IO.File.OpenWrite(mynews4(0))
+                Try
                 ' Counting pass: it only tallies st and co, which the header needs before any
                 ' stitch bytes are written.
                 DoStitchToFile(MyGraphicObjects, MyWriter, negx, posx, negy, posy, st, mystep, True, HoopNumber, MyWriter2)
@@ -136,9 +137,11 @@ Module DSTModule
                 ' Writing pass, over the same graphics as the counting pass, now emitting bytes.
                 DoStitchToFile(MyGraphicObjects, MyWriter, negx, posx, negy, posy, st, mystep, False, HoopNumber, MyWriter2)
 
+                Finally
                 MyWriter.Close()
                 ' Both streams must be closed before the colour file can be deleted.
                 MyWriter2.Close()
+                End Try
                 If Not OutputEDR Then
                     Try
                         IO.File.Delete(mynews4(0))
@@ -183,7 +186,7 @@ Module DSTModule
             CurrentDSTXPos = 0
             CurrentDSTYPos = 0
             If OnlyCount Then
-                st += 1
+                st += 2
             Else
                 ' Two zero-length records with flag 2 (DST_JUMP) open the stitch data.
                 EncodeRecord(mycoord, 0, 0, 2)
