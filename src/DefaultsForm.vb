@@ -308,7 +308,7 @@ Public Class DefaultsForm
         ' Edits are stored only while an MDI child document is active. With none active, the grid
         ' shows the new value but the slot in DefaultFileGraphicObject is left as it was.
         If IsNothing(MyDocument) Then Return
-        ' Any exception in this block is caught and dropped without a message. Because the
+        ' Any exception in this block is caught and its text is shown in a message. Because the
         ' write-back comes last, the slot then keeps its previous value.
         Try
             Dim MyGraphic As New GraphicOject
@@ -553,6 +553,7 @@ Public Class DefaultsForm
                     StartUp.DefaultFileGraphicObject(4) = Copyclass(MyGraphic)
             End Select
         Catch ex As Exception
+            MessageBox.Show("Exception:" & ex.ToString, "Update error:")
         End Try
     End Sub
 
