@@ -37,10 +37,10 @@ Public Class DisplayImagePES
             For m = 0 To MyMazeMap.GetLength(0) - 1
                 For n = 0 To MyMazeMap.GetLength(1) - 1
                     'Outline the cell
-                    memgraphics.DrawRectangle(New Pen(Color.Black), n * MyCellSize, m * MyCellSize, MyCellSize, MyCellSize)
+                    memgraphics.DrawRectangle(Pens.Black, n * MyCellSize, m * MyCellSize, MyCellSize, MyCellSize)
 
                     'Fill the cell
-                    If MyMazeMap(m, n) = True Then memgraphics.FillRectangle(New SolidBrush(Color.DarkGray), n * MyCellSize + 1, m * MyCellSize + 1, MyCellSize - 1, MyCellSize - 1)
+                    If MyMazeMap(m, n) = True Then memgraphics.FillRectangle(Brushes.DarkGray, n * MyCellSize + 1, m * MyCellSize + 1, MyCellSize - 1, MyCellSize - 1)
                 Next
             Next
         Catch ex As Exception
@@ -52,6 +52,7 @@ Public Class DisplayImagePES
         clientgraphics.DrawImageUnscaled(bm, 0, 0)
 
         memgraphics.Dispose()
+        bm.Dispose()
         clientgraphics.Dispose()
     End Sub
 End Class
