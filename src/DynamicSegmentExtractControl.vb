@@ -26,12 +26,14 @@ Public Class DynamicSegmentExtractControl
                     If MyLocalCurrentDocument.SplitContainer1.SplitterDistance > MyLocalCurrentDocument.SplitContainer1.Width - XDimension Then
                         MyLocalCurrentDocument.SplitContainer1.SplitterDistance = MyLocalCurrentDocument.SplitContainer1.Width - XDimension
                     End If
-                    If MyLocalCurrentDocument.SplitContainer2.SplitterDistance > MyLocalCurrentDocument.SplitContainer1.Height - YDimension Then
-                        MyLocalCurrentDocument.SplitContainer2.SplitterDistance = MyLocalCurrentDocument.SplitContainer1.Height - YDimension
+                    If MyLocalCurrentDocument.SplitContainer2.SplitterDistance > MyLocalCurrentDocument.SplitContainer2.Height - YDimension Then
+                        MyLocalCurrentDocument.SplitContainer2.SplitterDistance = MyLocalCurrentDocument.SplitContainer2.Height - YDimension
                     End If
                 Catch ex As Exception
 
                 End Try
+                ' Rebuilt once the panel is shown, so the first redraw already shows the preview.
+                UpdateDynamicView()
             Catch ex As Exception
 
             End Try
@@ -110,7 +112,6 @@ Public Class DynamicSegmentExtractControl
                     Next
                     For K = I + 1 To tmpDoc.MyCanvasControl.MyGraphicObjects.Count - 1
                         tmpDoc.MyCanvasControl.MyGraphicObjects.Item(K).Selected = False
-                        Exit For
                     Next
                     Exit For
                 End If
@@ -134,6 +135,7 @@ Public Class DynamicSegmentExtractControl
 
 
     Private Sub CreateSegmentButton_Click(sender As Object, e As EventArgs) Handles CreateSegmentButton.Click
+        Dim AddedGraphic As GraphicOject = Nothing
         Try
             Dim tmpPathList As New List(Of PointF)
             Dim tmpPointTypes As New List(Of String)
@@ -142,6 +144,7 @@ Public Class DynamicSegmentExtractControl
             ' then replaced by the chosen range.
             MyLocalCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(CopyClass(MyGraphic))
             Dim NewGraphic As GraphicOject = MyLocalCurrentDocument.MyCanvasControl.MyGraphicObjects.Last
+            AddedGraphic = NewGraphic
             ' The ID is the new object's 1-based position in the list: with 3 objects before the
             ' copy, it gets 4.
             NewGraphic.ID = MyLocalCurrentDocument.MyCanvasControl.MyGraphicObjects.Count
@@ -160,10 +163,13 @@ Public Class DynamicSegmentExtractControl
             ' This runs after the trimmed lists are in place, so the shortened object is what the
             ' undo step records.
             MyLocalCurrentDocument.MyCanvasControl.UpdateUndoBuffer(True, True)
+            AddedGraphic = Nothing
             NewGraphic.Selected = False
             MyLocalCurrentDocument.MyCanvasControl.UpdatePathsOnlyAndRedrawObjectsOnTheCanvas()
         Catch ex As Exception
-
+            If Not IsNothing(AddedGraphic) Then
+                MyLocalCurrentDocument.MyCanvasControl.MyGraphicObjects.Remove(AddedGraphic)
+            End If
         End Try
 
     End Sub
