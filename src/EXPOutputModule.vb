@@ -124,6 +124,7 @@ Module EXPOutputModule
         Dim PatternBitmap As New Bitmap(100, 100)
         SetPixelsOfImage(PatternBitmap, GridPattern)
         PatternBitmap.Save(fileName, ImageFormat.Bmp)
+        PatternBitmap.Dispose()
     End Sub
 
     Public Sub EXPEncode(ByVal file As FileStream, ByVal dx As SByte, ByVal dy As SByte, ByVal flags As Integer)
@@ -290,8 +291,11 @@ Module EXPOutputModule
 
                 End Try
                 destFile = IO.File.OpenWrite(tokens(0))
-                Call WriteExp(ThisStitchBlock, destFile, filename)
-                destFile.Close()
+                Try
+                    Call WriteExp(ThisStitchBlock, destFile, filename)
+                Finally
+                    destFile.Close()
+                End Try
 
                 ' The .inf thread file and the .bmp preview are written only when this flag is
                 ' set.
@@ -309,8 +313,11 @@ Module EXPOutputModule
 
                     End Try
                     destFile = IO.File.OpenWrite(tokens(0))
-                    Call WriteInf(ThisStitchBlock, destFile, filename)
-                    destFile.Close()
+                    Try
+                        Call WriteInf(ThisStitchBlock, destFile, filename)
+                    Finally
+                        destFile.Close()
+                    End Try
                 End If
 
                 If OutputUSBEXP = True Then
