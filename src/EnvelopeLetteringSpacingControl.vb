@@ -69,9 +69,9 @@ Public Class EnvelopeLetteringSpacingControl
             End If
 
             ' Keeps YDimension (297) pixels below the second splitter, measured against
-            ' SplitContainer1's height. For example, a height of 900 caps it at 603.
-            If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer1.Height - YDimension Then
-                MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer1.Height - YDimension
+            ' SplitContainer2's own height. For example, a height of 900 caps it at 603.
+            If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer2.Height - YDimension Then
+                MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer2.Height - YDimension
             End If
 
         Catch ex As Exception
@@ -124,6 +124,7 @@ Public Class EnvelopeLetteringSpacingControl
         If ResetRows Then
             ' Set number of rows if not correct.
             LettingSpacingDataGridView.RowCount = 0
+            CurrentRow = 0
             ' Setting zero first drops every old row, so the grid is rebuilt with one row per
             ' character of LetteringText.
             LettingSpacingDataGridView.RowCount = MyDocument.MyCanvasControl.MyGraphicObjects(MyDocument.MyCanvasControl.CurrentEditingGraphic).LetteringText.Length
@@ -229,6 +230,7 @@ Public Class EnvelopeLetteringSpacingControl
             If AllRadioButton.Checked = True Then
                 MyTopForm.SetAndDraw3DView(bmp, MyDocument.MyCanvasControl, False, 2)
             End If
+            bmp.Dispose()
 
         Else
             ' Turn off 3D mode.
@@ -245,6 +247,7 @@ Public Class EnvelopeLetteringSpacingControl
         ' The cell value is text, and VB converts it to a number before adding. For example, "2.5"
         ' plus an increment of 0.5 gives 3. CurrentRow starts at 0, so the first row is nudged
         ' until a cell is clicked.
+        If LettingSpacingDataGridView.RowCount = 0 Then Exit Sub
         LettingSpacingDataGridView.Item(2, CurrentRow).Value = LettingSpacingDataGridView.Item(2, CurrentRow).EditedFormattedValue + AppSettings.Defaults.TextSpaceIncrement
 
         UpdateGraphics()
@@ -254,6 +257,7 @@ Public Class EnvelopeLetteringSpacingControl
     Private Sub NudgeLeftButton_Click(sender As Object, e As EventArgs) Handles NudgeLeftButton.Click
 
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
+        If LettingSpacingDataGridView.RowCount = 0 Then Exit Sub
         LettingSpacingDataGridView.Item(2, CurrentRow).Value = LettingSpacingDataGridView.Item(2, CurrentRow).EditedFormattedValue - AppSettings.Defaults.TextSpaceIncrement
 
         UpdateGraphics()
