@@ -48,8 +48,8 @@ Public Class FillPatternSelectionControl
                     If MyDoc.SplitContainer1.SplitterDistance > (MyDoc.SplitContainer1.Width - XDimension) Then
                         MyDoc.SplitContainer1.SplitterDistance = MyDoc.SplitContainer1.Width - XDimension
                     End If
-                    If MyDoc.SplitContainer2.SplitterDistance > (MyDoc.SplitContainer1.Height - YDimension) Then
-                        MyDoc.SplitContainer2.SplitterDistance = MyDoc.SplitContainer1.Height - YDimension
+                    If MyDoc.SplitContainer2.SplitterDistance > (MyDoc.SplitContainer2.Height - YDimension) Then
+                        MyDoc.SplitContainer2.SplitterDistance = MyDoc.SplitContainer2.Height - YDimension
                     End If
                 Catch ex As Exception
                 End Try
@@ -270,6 +270,7 @@ Public Class FillPatternSelectionControl
     Private Sub CustomFileThumbnailGrid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles CustomFileThumbnailGrid.CellContentClick
         ' The cached key is split on Chr(31). Only the path part goes to the text box, not the
         ' timestamp.
+        If e.RowIndex < 0 Then Exit Sub
         Dim words() As String = Split(StartUp.AppSettings.FillPatternImageName(e.RowIndex), Chr(31))
         FileNameTextBox.Text = words(0)
         HighlightRow(FileNameTextBox.Text)
