@@ -110,9 +110,11 @@ Module GeometryAndPointFunctions
                         ' The loop stops half a spacing short of KnotEnd, so no auto knot sits
                         ' closer than that to the closing point added next. The Single bounds and
                         ' step are rounded to Integer for l.
-                        For l As Integer = LoopStart + OldKnotNumber To (KnotEnd - OldKnotNumber * 0.5) Step OldKnotNumber
-                            If AutoKnots Then MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(l).X, MyGraphicObjectLocal.PathPoints(l).Y))
-                        Next
+                        If CInt(OldKnotNumber) <> 0 Then
+                            For l As Integer = LoopStart + OldKnotNumber To (KnotEnd - OldKnotNumber * 0.5) Step OldKnotNumber
+                                If AutoKnots Then MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(l).X, MyGraphicObjectLocal.PathPoints(l).Y))
+                            Next
+                        End If
                         MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(m).X, MyGraphicObjectLocal.PathPoints(m).Y))
                         ' The group closed on the last point, so jumping k there ends the outer
                         ' scan.
@@ -127,9 +129,11 @@ Module GeometryAndPointFunctions
                             OldKnotNumber = (KnotEnd - LoopStart) Mod KnotFrequencyInput
                             OldKnotNumber = CInt(OldKnotNumber + KnotFrequencyInput)
                         End If
-                        For l As Integer = LoopStart + OldKnotNumber To (KnotEnd - OldKnotNumber * 0.5) Step OldKnotNumber
-                            If AutoKnots Then MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(l).X, MyGraphicObjectLocal.PathPoints(l).Y))
-                        Next
+                        If CInt(OldKnotNumber) <> 0 Then
+                            For l As Integer = LoopStart + OldKnotNumber To (KnotEnd - OldKnotNumber * 0.5) Step OldKnotNumber
+                                If AutoKnots Then MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(l).X, MyGraphicObjectLocal.PathPoints(l).Y))
+                            Next
+                        End If
                         MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(m).X, MyGraphicObjectLocal.PathPoints(m).Y))
                         ' k = m - 1 makes the outer loop's next pass land on this EndPoint, so it
                         ' closes one group and opens the next.
@@ -144,9 +148,11 @@ Module GeometryAndPointFunctions
                             OldKnotNumber = (KnotEnd - LoopStart) Mod KnotFrequencyInput
                             OldKnotNumber = CInt(OldKnotNumber + KnotFrequencyInput)
                         End If
-                        For l As Integer = LoopStart + OldKnotNumber To (KnotEnd - OldKnotNumber * 0.5) Step OldKnotNumber
-                            If AutoKnots Then MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(l).X, MyGraphicObjectLocal.PathPoints(l).Y))
-                        Next
+                        If CInt(OldKnotNumber) <> 0 Then
+                            For l As Integer = LoopStart + OldKnotNumber To (KnotEnd - OldKnotNumber * 0.5) Step OldKnotNumber
+                                If AutoKnots Then MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(l).X, MyGraphicObjectLocal.PathPoints(l).Y))
+                            Next
+                        End If
                         MyKnotsList.Last.Knots.Add(New PointF(MyGraphicObjectLocal.PathPoints(m).X, MyGraphicObjectLocal.PathPoints(m).Y))
                         ' A StopPoint ends knot placement for the whole path; points after it are
                         ' never scanned.
@@ -514,6 +520,7 @@ Module GeometryAndPointFunctions
                 End If
             Next j
         Next i
+        If FirstPointsListIndex = -1 Then Return
         MyMinDistance = 1000000
         For j As Integer = 0 To OutlinesGraphicsList(FirstPointsListIndex).StichLinePoints.Count - 1
             Dim MyDistance As Single = DistanceTwoPoints(OutlinesGraphicsList(FirstPointsListIndex).StichLinePoints(j), Point2)
@@ -614,6 +621,7 @@ Module GeometryAndPointFunctions
                 End If
             Next j
         Next i
+        If FirstPointsListIndex = -1 Then Return
         MyMinDistance = 1000000
         For j As Integer = 0 To OutlinesGraphicsList(FirstPointsListIndex).StichLinePoints.Count - 1
             Dim MyDistance As Single = DistanceTwoPoints(OutlinesGraphicsList(FirstPointsListIndex).StichLinePoints(j), Point2)
@@ -2066,6 +2074,7 @@ Module GeometryAndPointFunctions
         Dim myTempArray() As PointF = MyPointArray.ToArray
         myMatrix.Shear(ShearValueX, ShearValueY)
         myMatrix.TransformPoints(myTempArray)
+        myMatrix.Reset()
         myMatrix.Translate(CSng(RotationPoint.X - (LetteringWidth / 2) + MySin * LetteringYOffset), CSng(RotationPoint.Y + MyCos * LetteringYOffset))
         myMatrix.TransformPoints(myTempArray)
         myMatrixCurve.RotateAt(RotationAngle, RotationPoint)
