@@ -9,6 +9,7 @@ Public Class Hypotrochoid
         StartUp.MyTopForm.Spirograph.Clear()
 
         If Me.dataGridViewParms.RowCount = 0 Then
+            PanelDrawGraphics.Dispose()
             Exit Sub
         End If
 
@@ -63,7 +64,7 @@ Public Class Hypotrochoid
         ScaleToCanvasY = CSng(Me.panelDraw.Height / 2)
 
         Theta = 0
-        Do While Theta < MaxTheta
+        Do While Theta < MaxTheta AndAlso Theta >= 0
             PosX = 0
             PosY = 0
             For iCircle = 0 To NumCircles - 1
@@ -102,6 +103,8 @@ Public Class Hypotrochoid
         PanelDrawGraphics.DrawLine(MyPen, StartX, StartY, BeginX, BeginY)
         StartUp.MyTopForm.Spirograph.Add(New PointF(BeginX, BeginY))
         Cursor.Current = Cursors.Default
+        MyPen.Dispose()
+        PanelDrawGraphics.Dispose()
     End Sub
 
     Private Sub DefaultButton_Click(sender As Object, e As EventArgs) Handles DefaultButton.Click
@@ -184,7 +187,7 @@ Public Class Hypotrochoid
         Dim b As Double = A_Rose_TrackBar.Value / B_Rose_TrackBar.Value
         Dim h = H_Rose_TrackBar.Value / 100
 
-        While (PosX < MaxTheta)
+        While (PosX < MaxTheta AndAlso PosX >= 0)
             PosY = (a - b) * Math.Cos(PosX) + h * Math.Cos((a - b) / b * PosX)
             Dim PosZ As Single = (a - b) * Math.Sin(PosX) - h * Math.Sin((a - b) / b * PosX)
 
@@ -215,6 +218,8 @@ Public Class Hypotrochoid
         End While
         PanelDrawGraphics.DrawLine(MyPen, StartX, StartY, BeginX, BeginY)
         StartUp.MyTopForm.Spirograph.Add(New PointF(BeginX, BeginY))
+        MyPen.Dispose()
+        PanelDrawGraphics.Dispose()
     End Sub
 
     Private Sub DrawHypotrochoid2()
@@ -254,7 +259,7 @@ Public Class Hypotrochoid
         Dim ratio As Single = CSng(n1Prime / n2Prime)
 
         ' About Steps × n2Prime points are stored, plus the closing point.
-        While (PosX < MaxTheta * n2Prime)
+        While (PosX < MaxTheta * n2Prime AndAlso PosX >= 0)
             ' 2 ^ b with M from 0 to 1000 ranges from 1 to 1024; M = 100 gives 2. P is added to
             ' the angle as is, in radians.
             PosY = a * ((ratio + 1) * Math.Cos(PosX + phi) - 2 ^ b * Math.Cos((ratio + 1) * PosX + phi))
@@ -287,6 +292,8 @@ Public Class Hypotrochoid
         End While
         PanelDrawGraphics.DrawLine(MyPen, StartX, StartY, BeginX, BeginY)
         StartUp.MyTopForm.Spirograph.Add(New PointF(BeginX, BeginY))
+        MyPen.Dispose()
+        PanelDrawGraphics.Dispose()
     End Sub
 
     ''' <summary>
@@ -337,13 +344,18 @@ ByVal b As Integer) As Integer
     End Sub
 
     Private Sub textBoxScale_TextChanged(sender As Object, e As EventArgs) Handles textBoxScale.TextChanged
-        UpdateDialog()
+        If TextBoxesParse() Then UpdateDialog()
 
     End Sub
 
     Private Sub textBoxSteps_TextChanged(sender As Object, e As EventArgs) Handles textBoxSteps.TextChanged
-        UpdateDialog()
+        If TextBoxesParse() Then UpdateDialog()
     End Sub
+
+    Private Function TextBoxesParse() As Boolean
+        Dim Value As Single
+        Return Single.TryParse(Me.textBoxSteps.Text, Value) AndAlso Single.TryParse(Me.textBoxScale.Text, Value)
+    End Function
 
 
     ''' <summary>
