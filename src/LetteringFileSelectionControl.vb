@@ -11,7 +11,7 @@ Public Class LetteringFileSelectionControl
     If IsNothing(MyDoc) Then Exit Sub
     Try
       ' Grid edits are written to the objects before UpdateDesign rebuilds them. Any exception
-      ' skips the remaining steps, including removing the handler.
+      ' skips the remaining steps, but the handler is still removed.
       UpdateGraphics()
       UpdateDesign()
       MyDoc.MyCanvasControl.RedrawObjectsOnTheCanvas(True)
@@ -24,6 +24,9 @@ Public Class LetteringFileSelectionControl
       MyDoc.MyCanvasControl.UpdateUndoBuffer(True, False)
       StartUp.MyTopForm.SelectingItems()
     Catch ex As Exception
+      MsgBox(ex.Message)
+    Finally
+      RemoveHandler FontSelectionControl.UpdatedFileNameTextBox, AddressOf UpdateFilenameTextBox
     End Try
   End Sub
   Public Sub LoadMe()
@@ -34,7 +37,7 @@ Public Class LetteringFileSelectionControl
       ' Keeps at least XDimension pixels (412) for this panel. For example, a 1200-wide container
       ' caps the splitter at 788.
       If (MyDoc.SplitContainer1.SplitterDistance > (MyDoc.SplitContainer1.Width - XDimension)) Then MyDoc.SplitContainer1.SplitterDistance = (MyDoc.SplitContainer1.Width - XDimension)
-      If (MyDoc.SplitContainer2.SplitterDistance > (MyDoc.SplitContainer1.Height - YDimension)) Then MyDoc.SplitContainer2.SplitterDistance = (MyDoc.SplitContainer1.Height - YDimension)
+      If (MyDoc.SplitContainer2.SplitterDistance > (MyDoc.SplitContainer2.Height - YDimension)) Then MyDoc.SplitContainer2.SplitterDistance = (MyDoc.SplitContainer2.Height - YDimension)
     Catch ex As Exception
     End Try
     SetPropertyControls("MyLetteringFileSelectionControl")
@@ -255,6 +258,7 @@ Public Class LetteringFileSelectionControl
   Public Sub UpdateDesign()
     Dim MyDoc As MyDocument = StartUp.MyTopForm.ActiveMdiChild
     If IsNothing(MyDoc) Then Exit Sub
+    Dim UserScale As Double = Val(ScaleTextBox.Text)
     For Each GraphicObject In MyDoc.MyCanvasControl.MyGraphicObjects
       If GraphicObject.Selected Then
         MyDoc.UpdateStitchType(GraphicObject, StitchType)
@@ -283,7 +287,7 @@ Public Class LetteringFileSelectionControl
             GraphicObject.LetteringScale = 1
           Else
             GraphicObject.FitToLine = False
-            GraphicObject.LetteringScale = Val(ScaleTextBox.Text)
+            GraphicObject.LetteringScale = UserScale
           End If
         End If
         ' Both flags are set before DrawPathAlreadyCreated so it regenerates the path and
@@ -316,6 +320,7 @@ Public Class LetteringFileSelectionControl
       If AllRadioButton.Checked Then
         StartUp.MyTopForm.SetAndDraw3DView(myBitmap, MyDoc.MyCanvasControl, False, 2)
       End If
+      myBitmap.Dispose()
     Else
       StartUp.MyTopForm.Unset3DView(MyDoc.MyCanvasControl)
     End If
