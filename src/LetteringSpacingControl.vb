@@ -1,7 +1,7 @@
 Public Class LetteringSpacingControl
     ''' <summary>
-    ''' Row the nudge buttons change. It starts at 0 and is set only by a click on a data row, so
-    ''' header clicks (row -1) leave it as it was.
+    ''' Row the nudge buttons change. It starts at 0, returns to 0 when the rows are rebuilt, and is
+    ''' otherwise set only by a click on a data row, so header clicks (row -1) leave it as it was.
     ''' </summary>
     Public CurrentRow As Integer
     Public XDimension As Integer = 521 ' minimum x placement for the splitter to prevent this control from being cut off on the right since it docks to the right side.
@@ -58,9 +58,9 @@ Public Class LetteringSpacingControl
                     MyDoc.SplitContainer1.SplitterDistance = MyDoc.SplitContainer1.Width - XDimension
                 End If
 
-                ' The cap is taken from SplitContainer1's height, for example 800 - 297 = 503.
-                If MyDoc.SplitContainer2.SplitterDistance > (MyDoc.SplitContainer1.Height - YDimension) Then
-                    MyDoc.SplitContainer2.SplitterDistance = MyDoc.SplitContainer1.Height - YDimension
+                ' The cap is taken from SplitContainer2's own height, for example 800 - 297 = 503.
+                If MyDoc.SplitContainer2.SplitterDistance > (MyDoc.SplitContainer2.Height - YDimension) Then
+                    MyDoc.SplitContainer2.SplitterDistance = MyDoc.SplitContainer2.Height - YDimension
                 End If
             Catch ex As Exception
             End Try
@@ -115,6 +115,7 @@ Public Class LetteringSpacingControl
                 ' stay behind when the new count is set.
                 LettingSpacingDataGridView.RowCount = 0
                 LettingSpacingDataGridView.RowCount = MyDoc.MyCanvasControl.MyGraphicObjects(MyDoc.MyCanvasControl.CurrentEditingGraphic).LetteringText.Length
+                CurrentRow = 0
             End If
             For I As Integer = 0 To LettingSpacingDataGridView.RowCount - 1
                 LettingSpacingDataGridView.Item(0, I).Value = Not MyDoc.MyCanvasControl.MyGraphicObjects(MyDoc.MyCanvasControl.CurrentEditingGraphic).LetterIsNotStitched(I)
@@ -207,6 +208,7 @@ Public Class LetteringSpacingControl
                 MyColorBitMap = New Bitmap(1, 1)
                 If SelectedRadioButton.Checked = True Then MyTopForm.SetAndDraw3DView(MyColorBitMap, MyDoc.MyCanvasControl, False, 1)
                 If AllRadioButton.Checked = True Then MyTopForm.SetAndDraw3DView(MyColorBitMap, MyDoc.MyCanvasControl, False, 2)
+                MyColorBitMap.Dispose()
             Else
                 MyTopForm.Unset3DView(MyDoc.MyCanvasControl)
             End If
@@ -214,6 +216,7 @@ Public Class LetteringSpacingControl
     End Sub
 
     Private Sub NudgeRightButton_Click(sender As Object, e As EventArgs) Handles NudgeRightButton.Click
+        If CurrentRow >= LettingSpacingDataGridView.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         ' The increment is saved on every nudge so it is kept for next time. The cell value is
         ' text and is added to a number, for example "1.5" + 0.5 = 2.
@@ -222,6 +225,7 @@ Public Class LetteringSpacingControl
     End Sub
 
     Private Sub NudgeLeftButton_Click(sender As Object, e As EventArgs) Handles NudgeLeftButton.Click
+        If CurrentRow >= LettingSpacingDataGridView.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         LettingSpacingDataGridView.Item(2, CurrentRow).Value = LettingSpacingDataGridView.Item(2, CurrentRow).EditedFormattedValue - AppSettings.Defaults.TextSpaceIncrement
         UpdateGraphics()
@@ -234,18 +238,21 @@ Public Class LetteringSpacingControl
     End Sub
 
     Private Sub NudgeUpButton_Click(sender As Object, e As EventArgs) Handles NudgeUpButton.Click
+        If CurrentRow >= LettingSpacingDataGridView.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         LettingSpacingDataGridView.Item(3, CurrentRow).Value = LettingSpacingDataGridView.Item(3, CurrentRow).EditedFormattedValue + AppSettings.Defaults.TextSpaceIncrement
         UpdateGraphics()
     End Sub
 
     Private Sub NudgeDownButton_Click(sender As Object, e As EventArgs) Handles NudgeDownButton.Click
+        If CurrentRow >= LettingSpacingDataGridView.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         LettingSpacingDataGridView.Item(3, CurrentRow).Value = LettingSpacingDataGridView.Item(3, CurrentRow).EditedFormattedValue - AppSettings.Defaults.TextSpaceIncrement
         UpdateGraphics()
     End Sub
 
     Private Sub NudgeRotateCCWButton_Click(sender As Object, e As EventArgs) Handles NudgeRotateCCWButton.Click
+        If CurrentRow >= LettingSpacingDataGridView.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         ' Rotation is nudged by the same increment as spacing. Counter-clockwise subtracts,
         ' clockwise adds.
@@ -254,6 +261,7 @@ Public Class LetteringSpacingControl
     End Sub
 
     Private Sub NudgeRotateCWButton_Click(sender As Object, e As EventArgs) Handles NudgeRotateCWButton.Click
+        If CurrentRow >= LettingSpacingDataGridView.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         LettingSpacingDataGridView.Item(6, CurrentRow).Value = LettingSpacingDataGridView.Item(6, CurrentRow).EditedFormattedValue + AppSettings.Defaults.TextSpaceIncrement
         UpdateGraphics()
