@@ -27,11 +27,12 @@ Public Class LinearPatternControl
                 SetPropertyControls("MyLinearPatternControl")
                 ' Stitch generation stays off while the panel is open. CloseMe turns it back on.
                 MyBox.MyCanvasControl.SupressStitchGeneration = True
+                GraphicsCreated = False
                 Try
                     ' Moves the splitters so the panel gets at least XDimension by YDimension.
                     ' These values match the designer size of 281 by 410.
                     If MyBox.SplitContainer1.SplitterDistance > (MyBox.SplitContainer1.Width - XDimension) Then MyBox.SplitContainer1.SplitterDistance = (MyBox.SplitContainer1.Width - XDimension)
-                    If MyBox.SplitContainer2.SplitterDistance > (MyBox.SplitContainer1.Height - YDimension) Then MyBox.SplitContainer2.SplitterDistance = (MyBox.SplitContainer1.Height - YDimension)
+                    If MyBox.SplitContainer2.SplitterDistance > (MyBox.SplitContainer2.Height - YDimension) Then MyBox.SplitContainer2.SplitterDistance = (MyBox.SplitContainer2.Height - YDimension)
                 Catch ex As Exception
                 End Try
                 UpdateMe()
@@ -97,6 +98,7 @@ Public Class LinearPatternControl
 
     End Sub
     Public Sub OKButton_Click(sender As Object, e As EventArgs) Handles OKButton.Click
+        UpdateVariables()
 
         CloseMe()
     End Sub
@@ -198,6 +200,7 @@ Public Class LinearPatternControl
         m.Translate(MyCanvasControl.CanvasStartX, MyCanvasControl.CanvasStartY)
         m.Scale(MyCanvasControl.CurrentZoomValue, MyCanvasControl.CurrentZoomValue)
         MyCanvasControl.PatternGraphicsPath.Transform(m)
+        m.Dispose()
     End Sub
     Public Sub UpdateButton_Click(sender As Object, e As EventArgs) Handles PreviewButton.Click
         PreviewUpdate()
