@@ -40,19 +40,19 @@ Public Class MazeForm
         ' Draw the cells.
         For y As Integer = 0 To MyMaze.NumberOfRows - 1
             For x As Integer = 0 To MyMaze.NumberOfColumns - 1
-                gr.DrawRectangle(New Pen(Color.Black), _
+                gr.DrawRectangle(Pens.Black, _
                     x * MyCellSize, y * MyCellSize, _
                     MyCellSize, MyCellSize)
 
                 If MyMazeMap(y, x) = 1 Then
-                    gr.FillRectangle(New SolidBrush(Color.DarkGray), x * MyCellSize + 1, y * MyCellSize + 1, MyCellSize - 1, MyCellSize - 1)
+                    gr.FillRectangle(Brushes.DarkGray, x * MyCellSize + 1, y * MyCellSize + 1, MyCellSize - 1, MyCellSize - 1)
                 End If
                 If MyMazeMap(y, x) = 100 Then
-                    gr.FillRectangle(New SolidBrush(Color.Cyan), x * MyCellSize + 1, y * MyCellSize + 1, MyCellSize - 1, MyCellSize - 1)
+                    gr.FillRectangle(Brushes.Cyan, x * MyCellSize + 1, y * MyCellSize + 1, MyCellSize - 1, MyCellSize - 1)
                 End If
             Next x
         Next y
-        gr.FillEllipse(New SolidBrush(Color.DarkCyan), XStartingPoint * MyCellSize + 5, YStartingPoint * MyCellSize + 5, MyCellSize - 10, MyCellSize - 10)
+        gr.FillEllipse(Brushes.DarkCyan, XStartingPoint * MyCellSize + 1, YStartingPoint * MyCellSize + 1, MyCellSize - 1, MyCellSize - 1)
     End Sub
 
     Private Sub OutputPictureBox_MouseDown(sender As Object, e As MouseEventArgs) Handles OutputPictureBox.MouseDown
