@@ -771,13 +771,14 @@ Module Misc
                 matrix.Matrix33 = opacity
 
                 'create image attributes  
-                Dim attributes As ImageAttributes = New ImageAttributes()
+                Using attributes As ImageAttributes = New ImageAttributes()
 
                 'set the color(opacity) of the image  
                 attributes.SetColorMatrix(matrix, ColorMatrixFlag.[Default], ColorAdjustType.Bitmap)
 
                 'now draw the image  
                 gfx.DrawImage(image, New Rectangle(0, 0, bmp.Width, bmp.Height), 0, 0, image.Width, image.Height, GraphicsUnit.Pixel, attributes)
+                End Using
             End Using
             Return bmp
         Catch ex As Exception
@@ -860,7 +861,9 @@ Module Misc
             ' relative to the one nearest point 0. With 6 offset points, nearest indices 4 and 5
             ' give the order 4, 5, 0, 1, 2, 3. If both are nearest the same index, the walk goes
             ' backwards.
-            If (MyPointClosest2 - MyPointClosest1) > 0 Then
+            If (((MyPointClosest2 - MyPointClosest1) > 0) And
+                Not ((MyPointClosest1 = 0) And (MyPointClosest2 = MyOffsetCurvePoints.Count - 1))) Or
+                ((MyPointClosest1 = MyOffsetCurvePoints.Count - 1) And (MyPointClosest2 = 0)) Then
                 isForwards = True
             Else
                 isForwards = False
