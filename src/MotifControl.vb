@@ -83,8 +83,8 @@ Public Class MotifControl
                 If MyDocument.SplitContainer1.SplitterDistance > MyDocument.SplitContainer1.Width - XDimension Then
                     MyDocument.SplitContainer1.SplitterDistance = MyDocument.SplitContainer1.Width - XDimension
                 End If
-                If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer1.Height - YDimension Then
-                    MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer1.Height - YDimension
+                If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer2.Height - YDimension Then
+                    MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer2.Height - YDimension
                 End If
             Catch ex As Exception
             End Try
@@ -435,6 +435,7 @@ Public Class MotifControl
         End If
     End Sub
     Private Sub NudgeRightButton_Click(sender As Object, e As EventArgs) Handles NudgeRightButton.Click
+        If CurrentRow < 0 Or CurrentRow >= MultiMotifsDataGrid.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         ' The step is stored as the default and added to the row's GapAfter cell.
         ' UpdateDesign(True) then takes it into the list without reloading the pattern.
@@ -443,12 +444,14 @@ Public Class MotifControl
         Call UpdateDialog()
     End Sub
     Private Sub NudgeLeftButton_Click(sender As Object, e As EventArgs) Handles NudgeLeftButton.Click
+        If CurrentRow < 0 Or CurrentRow >= MultiMotifsDataGrid.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         MultiMotifsDataGrid(3, CurrentRow).Value = MultiMotifsDataGrid(3, CurrentRow).EditedFormattedValue - AppSettings.Defaults.TextSpaceIncrement
         Call UpdateDesign(True)
         Call UpdateDialog()
     End Sub
     Private Sub NudgeUpButton_Click(sender As Object, e As EventArgs) Handles NudgeUpButton.Click
+        If CurrentRow < 0 Or CurrentRow >= MultiMotifsDataGrid.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         ' Same as the horizontal nudge, but on the MotifOffsetY column.
         MultiMotifsDataGrid(4, CurrentRow).Value = MultiMotifsDataGrid(4, CurrentRow).EditedFormattedValue + AppSettings.Defaults.TextSpaceIncrement
@@ -456,6 +459,7 @@ Public Class MotifControl
         Call UpdateDialog()
     End Sub
     Private Sub NudgeDownButton_Click(sender As Object, e As EventArgs) Handles NudgeDownButton.Click
+        If CurrentRow < 0 Or CurrentRow >= MultiMotifsDataGrid.RowCount Then Exit Sub
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
         MultiMotifsDataGrid(4, CurrentRow).Value = MultiMotifsDataGrid(4, CurrentRow).EditedFormattedValue - AppSettings.Defaults.TextSpaceIncrement
         Call UpdateDesign(True)
