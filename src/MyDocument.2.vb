@@ -39,8 +39,9 @@ Partial Public Class MyDocument
     End Property
 
     Private Sub Document_GotFocus(sender As Object, e As EventArgs) Handles Me.GotFocus
-        ' Any exception ends the handler with no message, so the steps after the failing one, such
-        ' as icon sizing and the pattern reload, are skipped for this focus.
+        ' Any exception other than a failed pattern reload ends the handler with no message, so the
+        ' steps after the failing one, such as icon sizing and the pattern reload, are skipped for
+        ' this focus.
         Try
             ' The save buttons and the canvas belong to the shared top form. Each document
             ' registers itself and reapplies its own saved state when it gains focus, so the icon
@@ -67,19 +68,24 @@ Partial Public Class MyDocument
 
             MoveDownInStitchOrderButton.Image = CopyClasses.CopyBySerialization(StartUp.MyTopForm.ToolZoomList.Images(3))
 
-            ' Both flags are cleared before the reload, so a later focus does not reload again. If
-            ' both were set, only the stitch file is reloaded and the edge flag is still dropped.
-            If EditingStitchPattern Then
-                EditingStitchPattern = False
-                EditingEdgePattern = False
-                ' The file name shown in the selection control decides which pattern file is
-                ' reread.
-                MyStitchPatternSelectionControl.MyStitchPatternControl.UpdateStitchFileThatChanged(MyStitchPatternSelectionControl.FileNameTextBox.Text)
-            ElseIf EditingEdgePattern Then
-                EditingStitchPattern = False
-                EditingEdgePattern = False
-                MyEdgePatternSelectionControl.MyStitchPatternControl.UpdateEdgeFileThatChanged(MyEdgePatternSelectionControl.FileNameTextBox.Text)
-            End If
+            ' Both flags are cleared after a successful reload, so a later focus does not reload
+            ' again. If both were set, only the stitch file is reloaded and the edge flag is still
+            ' dropped.
+            Try
+                If EditingStitchPattern Then
+                    ' The file name shown in the selection control decides which pattern file is
+                    ' reread.
+                    MyStitchPatternSelectionControl.MyStitchPatternControl.UpdateStitchFileThatChanged(MyStitchPatternSelectionControl.FileNameTextBox.Text)
+                    EditingStitchPattern = False
+                    EditingEdgePattern = False
+                ElseIf EditingEdgePattern Then
+                    MyEdgePatternSelectionControl.MyStitchPatternControl.UpdateEdgeFileThatChanged(MyEdgePatternSelectionControl.FileNameTextBox.Text)
+                    EditingStitchPattern = False
+                    EditingEdgePattern = False
+                End If
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
+            End Try
         Catch ex As Exception
         End Try
     End Sub
