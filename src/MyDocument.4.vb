@@ -80,10 +80,7 @@ Partial Public Class MyDocument
             If Graphic.PathPoints.Count <= 2 And NewType = "Fill" And Ignore2DWarning = False Then
                 MsgBox("Cannot create a fill with a two point graphic.")
                 Graphic.TypeOfStichLine = "Single"
-            Else
-                Graphic.TypeOfStichLine = NewType
-            End If
-            If Graphic.PathPoints.Count <= 2 And NewType = "MotifFill" And Ignore2DWarning = False Then
+            ElseIf Graphic.PathPoints.Count <= 2 And NewType = "MotifFill" And Ignore2DWarning = False Then
                 MsgBox("Cannot create a motif fill with a two point graphic.")
                 Graphic.TypeOfStichLine = "Single"
             Else
@@ -103,8 +100,9 @@ Partial Public Class MyDocument
         Dim fs As New FileStream(Graphic.LetteringFilename, FileMode.Open, FileAccess.Read)
         Dim formatter As New BinaryFormatter
         Dim NewGraphicData As New List(Of EmbroideryWare.GraphicOject)
-        Graphic.ChildGraphic.Clear()
+        Try
         NewGraphicData = CType(formatter.Deserialize(fs), List(Of EmbroideryWare.GraphicOject))
+        Graphic.ChildGraphic.Clear()
         CopyClasses.DeleteSerializedElements(NewGraphicData)
         For Each newgraphic In NewGraphicData
             StartUp.MyTopForm.AddMissingObjects(newgraphic)
@@ -155,7 +153,9 @@ Partial Public Class MyDocument
             End If
             Graphic.ChildGraphic.Add(CopyClasses.CopyClass(newgraphic, True))
         Next
+        Finally
         fs.Close()
+        End Try
     End Sub
     Public Sub AddLetterFile(ByVal graphic As EmbroideryWare.GraphicOject, ByVal MyLetteringText As String)
         Dim OldLetteringText As String = graphic.LetteringText
@@ -226,11 +226,11 @@ Partial Public Class MyDocument
                 Next
                 graphic.TextRotation.Add(currentrotation)
 
-                Dim CurrentSkewX As Integer = 0
+                Dim CurrentSkewX As Single = 0
                 For n = m4 To OldTextSpacing.Count - 1
                     If Mid(OldLetteringText, n + 1, 1) = Mid(graphic.LetteringText, i + 1, 1) Then
                         Try
-                            CurrentSkewX = CInt(OldSkewX.Item(n))
+                            CurrentSkewX = OldSkewX.Item(n)
                         Catch ex As Exception
                         End Try
                         m4 = n + 1
@@ -239,11 +239,11 @@ Partial Public Class MyDocument
                 Next
                 graphic.TextSkewX.Add(CurrentSkewX)
 
-                Dim CurrentSkewY As Integer = 0
+                Dim CurrentSkewY As Single = 0
                 For n = m5 To OldTextSpacing.Count - 1
                     If Mid(OldLetteringText, n + 1, 1) = Mid(graphic.LetteringText, i + 1, 1) Then
                         Try
-                            CurrentSkewY = CInt(OldSkewY.Item(n))
+                            CurrentSkewY = OldSkewY.Item(n)
                         Catch ex As Exception
                         End Try
                         m5 = n + 1
