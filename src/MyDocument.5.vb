@@ -353,23 +353,22 @@ Partial Public Class MyDocument
                                 ' 3 for three selected items with higher IDs gives 2.901, 2.902
                                 ' and 2.903.
                                 GraphicOrderObjectIndex = CSng(GraphicOrderObjectIndex + 0.001)
-                                ' The new number is read from the row stored by the click
-                                ' handlers, not from e.RowIndex. Val gives 0 for text that does
-                                ' not start with a number.
-                                If Val(GraphicObjectThumbnailGrid.Item(3, CurrentRowObjectThumbnailGrid).Value) < Val(item.ID) Then
-                                    item.ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, CurrentRowObjectThumbnailGrid).Value) - 0.1 + GraphicOrderObjectIndex)
+                                ' The new number is read from the edited row, e.RowIndex. Val
+                                ' gives 0 for text that does not start with a number.
+                                If Val(GraphicObjectThumbnailGrid.Item(3, e.RowIndex).Value) < Val(item.ID) Then
+                                    item.ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, e.RowIndex).Value) - 0.1 + GraphicOrderObjectIndex)
                                 Else
-                                    item.ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, CurrentRowObjectThumbnailGrid).Value) + 0.1 + GraphicOrderObjectIndex)
+                                    item.ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, e.RowIndex).Value) + 0.1 + GraphicOrderObjectIndex)
                                 End If
                             End If
                         Next
                     Else
-                        If Val(GraphicObjectThumbnailGrid.Item(3, CurrentRowObjectThumbnailGrid).Value) < Val(MyCanvasControl.MyGraphicObjects(e.RowIndex).ID) Then
+                        If Val(GraphicObjectThumbnailGrid.Item(3, e.RowIndex).Value) < Val(MyCanvasControl.MyGraphicObjects(e.RowIndex).ID) Then
                             ' In the unselected branch the local is still 0, so the ID becomes
                             ' exactly the typed value minus or plus 0.1.
-                            MyCanvasControl.MyGraphicObjects(e.RowIndex).ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, CurrentRowObjectThumbnailGrid).Value) - 0.1 + GraphicOrderObjectIndex)
+                            MyCanvasControl.MyGraphicObjects(e.RowIndex).ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, e.RowIndex).Value) - 0.1 + GraphicOrderObjectIndex)
                         Else
-                            MyCanvasControl.MyGraphicObjects(e.RowIndex).ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, CurrentRowObjectThumbnailGrid).Value) + 0.1 + GraphicOrderObjectIndex)
+                            MyCanvasControl.MyGraphicObjects(e.RowIndex).ID = CSng(Val(GraphicObjectThumbnailGrid.Item(3, e.RowIndex).Value) + 0.1 + GraphicOrderObjectIndex)
                         End If
                     End If
                     GraphicObjectThumbnailGrid.EndEdit()
@@ -388,7 +387,7 @@ Partial Public Class MyDocument
                 Case 6 ' comments
                     ' EditedFormattedValue is read before EndEdit commits the cell, so the text
                     ' the user typed is captured.
-                    MyCanvasControl.MyGraphicObjects(e.RowIndex).Comments = CStr(GraphicObjectThumbnailGrid.Item(6, CurrentRowObjectThumbnailGrid).EditedFormattedValue)
+                    MyCanvasControl.MyGraphicObjects(e.RowIndex).Comments = CStr(GraphicObjectThumbnailGrid.Item(6, e.RowIndex).EditedFormattedValue)
                     GraphicObjectThumbnailGrid.EndEdit()
                     Try
                         GraphicObjectThumbnailGrid.CurrentCell = Nothing
