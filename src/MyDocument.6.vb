@@ -74,18 +74,20 @@ Partial Public Class MyDocument
                         GraphicObjectThumbnailGrid.CurrentCell = Nothing
                     Catch ex As Exception
                     End Try
-                ' Columns 7 and up are per-hoop stitched flags. This branch does not filter by
-                ' column, so each selected cell flips the hoop of its own column.
+                ' Columns 7 and up are per-hoop stitched flags. This branch skips cells in lower
+                ' columns but otherwise does not filter by column, so each selected cell flips the
+                ' hoop of its own column.
                 Case Else
-                    ' The hoop index is the column minus 6. For example, column 7 reads
-                    ' MultiHoop(1) and column 9 reads MultiHoop(3).
-                    NewValue = MyCanvasControl.MyGraphicObjects(GraphicObjectThumbnailGrid.SelectedCells(0).RowIndex).MultiHoop(GraphicObjectThumbnailGrid.SelectedCells(0).ColumnIndex - 6).IsStitched
+                    ' The hoop index is the column minus 7. For example, column 7 reads
+                    ' MultiHoop(0) and column 9 reads MultiHoop(2).
+                    NewValue = MyCanvasControl.MyGraphicObjects(GraphicObjectThumbnailGrid.SelectedCells(0).RowIndex).MultiHoop(GraphicObjectThumbnailGrid.SelectedCells(0).ColumnIndex - 7).IsStitched
 
                     For i As Integer = 0 To GraphicObjectThumbnailGrid.SelectedCells.Count - 1
+                        If GraphicObjectThumbnailGrid.SelectedCells(i).ColumnIndex < 7 Then Continue For
                         If NewValue = True Then
-                            MyCanvasControl.MyGraphicObjects(GraphicObjectThumbnailGrid.SelectedCells(i).RowIndex).MultiHoop(GraphicObjectThumbnailGrid.SelectedCells(i).ColumnIndex - 6).IsStitched = False
+                            MyCanvasControl.MyGraphicObjects(GraphicObjectThumbnailGrid.SelectedCells(i).RowIndex).MultiHoop(GraphicObjectThumbnailGrid.SelectedCells(i).ColumnIndex - 7).IsStitched = False
                         Else
-                            MyCanvasControl.MyGraphicObjects(GraphicObjectThumbnailGrid.SelectedCells(i).RowIndex).MultiHoop(GraphicObjectThumbnailGrid.SelectedCells(i).ColumnIndex - 6).IsStitched = True
+                            MyCanvasControl.MyGraphicObjects(GraphicObjectThumbnailGrid.SelectedCells(i).RowIndex).MultiHoop(GraphicObjectThumbnailGrid.SelectedCells(i).ColumnIndex - 7).IsStitched = True
                         End If
                     Next
                     MyCanvasControl.RedrawObjectsOnTheCanvas(True)
@@ -252,6 +254,9 @@ Partial Public Class MyDocument
             MyCanvasControl.HasSelectedStateChanged = True
             MyCanvasControl.UpdatePathsOnlyAndRedrawObjectsOnTheCanvas()
             MyCanvasControl.UpdatePropertyGrid()
+            If IsAnyGraphicSelected(MyCanvasControl.MyGraphicObjects) = False Then
+                StartUp.MyTopForm.SelectingItems()
+            End If
         Else
             For IndexI As Integer = 0 To MyCanvasControl.MyGraphicObjects.Count - 1
                 If MyCanvasControl.MyGraphicObjects(IndexI).Selected Then
