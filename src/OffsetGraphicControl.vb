@@ -4,6 +4,7 @@ Public Class OffsetGraphicControl
     Public YDimension As Integer = 205
     Public LastMouseClickPoint As New PointF(0, 0)
     Public Sub LoadMe()
+        GraphicsCreated = False
 
         ' DirectCast throws if the active child is not a MyDocument; Nothing passes through to the
         ' check below.
@@ -23,8 +24,8 @@ Public Class OffsetGraphicControl
                 If TheDrawing.SplitContainer1.SplitterDistance > (TheDrawing.SplitContainer1.Width - XDimension) Then
                     TheDrawing.SplitContainer1.SplitterDistance = TheDrawing.SplitContainer1.Width - XDimension
                 End If
-                If TheDrawing.SplitContainer2.SplitterDistance > (TheDrawing.SplitContainer1.Height - YDimension) Then
-                    TheDrawing.SplitContainer2.SplitterDistance = TheDrawing.SplitContainer1.Height - YDimension
+                If TheDrawing.SplitContainer2.SplitterDistance > (TheDrawing.SplitContainer2.Height - YDimension) Then
+                    TheDrawing.SplitContainer2.SplitterDistance = TheDrawing.SplitContainer2.Height - YDimension
                 End If
             Catch ex As Exception
             End Try
