@@ -223,6 +223,15 @@ Module PathFunctions
             Graphic.MainPath.AddLine(Graphic.StichLinePoints(j), Graphic.StichLinePoints(j + 1))
         Next
     End Sub
+    Private CursorCache As New Dictionary(Of String, Cursor)
+    Private Function GetCachedCursor(ByVal FileName As String) As Cursor
+        Dim MyCursor As Cursor = Nothing
+        If Not CursorCache.TryGetValue(FileName, MyCursor) Then
+            MyCursor = New Cursor(Application.StartupPath + "\" + FileName)
+            CursorCache.Add(FileName, MyCursor)
+        End If
+        Return MyCursor
+    End Function
     Public Sub CreateHandles(ByVal MyCanvasControl As CanvasControl, ByRef Graphic As GraphicOject, Optional IndexOfChild As Integer = -1)
         'SplitSection following creates a closed path for node
         'So you can detect if mouse is within node
@@ -552,18 +561,18 @@ Module PathFunctions
                                     If Graphic.TypeOfStichLine = "Object" Then
                                         MyCanvasControl.Cursor = Cursors.No
                                     Else
-                                        MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "SkewHorizontal.cur")
+                                        MyCanvasControl.Cursor = GetCachedCursor("SkewHorizontal.cur")
                                     End If
                                 Case 10
                                     If Graphic.TypeOfStichLine = "Object" Then
                                         MyCanvasControl.Cursor = Cursors.No
                                     Else
-                                        MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "SkewVertical.cur")
+                                        MyCanvasControl.Cursor = GetCachedCursor("SkewVertical.cur")
                                     End If
                                 Case 11
-                                    MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "Rotate.cur")
+                                    MyCanvasControl.Cursor = GetCachedCursor("Rotate.cur")
                                 Case 20
-                                    MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "Copy.cur")
+                                    MyCanvasControl.Cursor = GetCachedCursor("Copy.cur")
                             End Select
 
                             For j As Integer = 1 To Graphic.BoundingBoxHandlePath.Count - 1
@@ -627,18 +636,18 @@ Module PathFunctions
                             If Graphic.TypeOfStichLine = "Object" Then
                                 MyCanvasControl.Cursor = Cursors.No
                             Else
-                                MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "SkewHorizontal.cur")
+                                MyCanvasControl.Cursor = GetCachedCursor("SkewHorizontal.cur")
                             End If
                         Case 10
                             If Graphic.TypeOfStichLine = "Object" Then
                                 MyCanvasControl.Cursor = Cursors.No
                             Else
-                                MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "SkewVertical.cur")
+                                MyCanvasControl.Cursor = GetCachedCursor("SkewVertical.cur")
                             End If
                         Case 11
-                            MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "Rotate.cur")
+                            MyCanvasControl.Cursor = GetCachedCursor("Rotate.cur")
                         Case 20
-                            MyCanvasControl.Cursor = New Cursor(Application.StartupPath + "\" + "Copy.cur")
+                            MyCanvasControl.Cursor = GetCachedCursor("Copy.cur")
                     End Select
                     If MyCanvasControl.SelectedBoundingBoxHandlePath.Count > 0 Then
                         'Draw The handles normally
@@ -871,8 +880,9 @@ Module PathFunctions
                         IsOverWhichCurve = True
                         Exit Function
                     Else
-                        For ChildCurveIndex = 0 To 10
+                        For ChildCurveIndex = 0 To Graphic.ChildGraphic.Count - 1
                             If Graphic.ChildGraphic(ChildCurveIndex).MainPath.IsOutlineVisible(MyCanvasControl.CurrentMousePoint, MyCanvasControl.PathSelectionPen) Then
+                                ParentCurve = CurveIndex
                                 IsChildCurve = True
                                 ChildCurve = ChildCurveIndex
                                 IsOverWhichCurve = True
@@ -978,6 +988,9 @@ Module PathFunctions
 
             ' The scan starts on the point's own cell, so a point lying on a boundary gets 0 for
             ' both distances. Equal distances lead to no move.
+            ' With no boundary on a side, the edge of the map counts as the boundary there.
+            LastDistanceXToBlack1 = CurrentPoint.Y + 1
+            LastDistanceXToBlack2 = MazeSizeByX - CurrentPoint.Y
             For k As Integer = CurrentPoint.Y To 0 Step -1
                 If MazeMap(k, CurrentPoint.X) = 1 Then
                     LastDistanceXToBlack1 = CurrentPoint.Y - k
@@ -1007,6 +1020,8 @@ Module PathFunctions
 
             ' The horizontal pass runs on the Y already shifted above. It uses MarginSizeInPoints
             ' rather than the raw offset.
+            LastDistanceXToBlack1 = CurrentPoint.X + 1
+            LastDistanceXToBlack2 = MazeSizeByY - CurrentPoint.X
             For k As Integer = CurrentPoint.X To 0 Step -1
                 If MazeMap(CurrentPoint.Y, k) = 1 Then
                     LastDistanceXToBlack1 = CurrentPoint.X - k
@@ -1060,6 +1075,8 @@ Module PathFunctions
         Dim BlackStart As Integer = 0
 
         For CurrentY As Integer = 0 To YRange - 1
+            NewRowStarted = False
+            NewBlackFound = False
             For CurrentX As Integer = 0 To XRange - 1
                 If NewRowStarted Then
                     If Not NewBlackFound Then
