@@ -46,7 +46,7 @@ Public Class PointEditorForm
                             PointX = MyDocument.MyCanvasControl.MyGraphicObjects(i).PathPoints(j).X / (254.0F)
                             PointY = -MyDocument.MyCanvasControl.MyGraphicObjects(i).PathPoints(j).Y / (254.0F)
                     End Select
-                    GraphicPointsDataGrid.Item(0, j).Value = j
+                    GraphicPointsDataGrid.Item(0, j).Value = j + 1
                     GraphicPointsDataGrid.Item(1, j).Value = PointX
                     GraphicPointsDataGrid.Item(2, j).Value = PointY
                     ' This assumes PointTypes and NodeSnaps hold at least as many entries as
@@ -64,6 +64,15 @@ Public Class PointEditorForm
     Private Sub UpdateButton_Click(sender As Object, e As EventArgs) Handles UpdateButton.Click
         UpdateGraphics()
     End Sub
+
+    Private Function ReadGridNumber(Value As Object) As Double
+        Dim Text As String = CStr(Value)
+        Dim Result As Double
+        If Double.TryParse(Text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, Result) Then
+            Return Result
+        End If
+        Return Val(Text)
+    End Function
 
     ''' <summary>
     ''' This rebuilds the shape at CurrentEditingGraphic from every grid row, renumbers column 0
@@ -93,18 +102,18 @@ Public Class PointEditorForm
             For i = 0 To GraphicPointsDataGrid.RowCount - 1
                 Select Case StartUp.AppSettings.Grid.Units
                     Case GridUnitEnum.Metric
-                        ' This is the inverse of the conversion in UpdateDialog. Val reads leading
-                        ' numeric text with a period as the decimal mark, and blank or non-numeric
+                        ' This is the inverse of the conversion in UpdateDialog. Cells are read in
+                        ' the current culture, falling back to Val, and blank or non-numeric
                         ' cells become 0. For example, Metric cells "2.5" and "1" give a stored
                         ' point (25, -10).
-                        PointX = CSng(Val(GraphicPointsDataGrid.Item(1, i).EditedFormattedValue) * 10.0)
-                        PointY = CSng(-Val(GraphicPointsDataGrid.Item(2, i).EditedFormattedValue) * 10.0)
+                        PointX = CSng(ReadGridNumber(GraphicPointsDataGrid.Item(1, i).EditedFormattedValue) * 10.0)
+                        PointY = CSng(-ReadGridNumber(GraphicPointsDataGrid.Item(2, i).EditedFormattedValue) * 10.0)
                     Case GridUnitEnum.Inches
-                        PointX = CSng(Val(GraphicPointsDataGrid.Item(1, i).EditedFormattedValue) * 100.0)
-                        PointY = CSng(-Val(GraphicPointsDataGrid.Item(2, i).EditedFormattedValue) * 100.0)
+                        PointX = CSng(ReadGridNumber(GraphicPointsDataGrid.Item(1, i).EditedFormattedValue) * 100.0)
+                        PointY = CSng(-ReadGridNumber(GraphicPointsDataGrid.Item(2, i).EditedFormattedValue) * 100.0)
                     Case GridUnitEnum.Pixels
-                        PointX = CSng(Val(GraphicPointsDataGrid.Item(1, i).EditedFormattedValue) * 254.0)
-                        PointY = CSng(-Val(GraphicPointsDataGrid.Item(2, i).EditedFormattedValue) * 254.0)
+                        PointX = CSng(ReadGridNumber(GraphicPointsDataGrid.Item(1, i).EditedFormattedValue) * 254.0)
+                        PointY = CSng(-ReadGridNumber(GraphicPointsDataGrid.Item(2, i).EditedFormattedValue) * 254.0)
                 End Select
                 GraphicPointsDataGrid.Item(0, i).Value = i + 1
                 MyDocument.MyCanvasControl.MyGraphicObjects(CurrentEditingGraphic).PathPoints.Add(New PointF(PointX, PointY))
@@ -362,7 +371,6 @@ Public Class PointEditorForm
 
     Private Sub PasteButton_Click(sender As Object, e As EventArgs) Handles PasteButton.Click
         PasteToDataGridView(GraphicPointsDataGrid)
-        UpdateGraphics()
     End Sub
 
     ''' <summary>
@@ -401,7 +409,7 @@ Public Class PointEditorForm
                     PointX = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(j).X
                     PointY = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(j).Y
                     MyPointsText = MyPointsText & "New PointF(" & PointX & "," & PointY & ")"
-                    If j <> MyDocument.MyCanvasControl.MyGraphicObjects(i).PathPoints.Count - 1 Then
+                    If j <> MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints.Count - 1 Then
                         MyPointsText = MyPointsText & ", "
                     End If
                 Next j
@@ -427,7 +435,7 @@ Public Class PointEditorForm
                     PointX = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(m).X
                     PointY = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(m).Y
                     MyCenterPointsText = MyCenterPointsText & "New PointF(" & PointX & "," & PointY & ")"
-                    If m <> MyDocument.MyCanvasControl.MyGraphicObjects(i).PathPoints.Count - 1 Then
+                    If m <> MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints.Count - 1 Then
                         MyCenterPointsText = MyCenterPointsText & ", "
                     End If
                 Next m
@@ -439,7 +447,7 @@ Public Class PointEditorForm
                     PointX = (MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(n).X + MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(n).X) / 2
                     PointY = (MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(n).Y + MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(n).Y) / 2
                     MySidePointsText = MySidePointsText & "New PointF(" & PointX & "," & PointY & ")"
-                    If n <> MyDocument.MyCanvasControl.MyGraphicObjects(i).PathPoints.Count - 1 Then
+                    If n <> MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints.Count - 1 Then
                         MySidePointsText = MySidePointsText & ", "
                     End If
                 Next n
