@@ -46,7 +46,7 @@ Public Class PointEquationControl
             ' This keeps at least XDimension pixels for the panel. For example, with a width of
             ' 1200 and a splitter at 1000, the splitter moves to 840.
             If MyDocument.SplitContainer1.SplitterDistance > MyDocument.SplitContainer1.Width - XDimension Then MyDocument.SplitContainer1.SplitterDistance = MyDocument.SplitContainer1.Width - XDimension
-            If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer1.Height - YDimension Then MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer1.Height - YDimension
+            If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer2.Height - YDimension Then MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer2.Height - YDimension
 
         Catch ex As Exception
         End Try
@@ -78,9 +78,9 @@ Public Class PointEquationControl
             MyDocument.MyCanvasControl.SetGraphicUpdateFlags(ParentCurve)
             MyDocument.MyCanvasControl.UpdateUndoBuffer(False, False)
         End If
-        ' Only Add and Select reload the grids from the node. Other modes leave the grid rows as
+        ' Add, Select and Delete reload the grids from the node. Other modes leave the grid rows as
         ' they were.
-        If AddRadioButton.Checked Or SelectRadioButton.Checked Then
+        If AddRadioButton.Checked Or SelectRadioButton.Checked Or DeleteRadioButton.Checked Then
             Dim RowCount As Integer = MyGraphic.NodeSnaps(HandleIndex).EqListX.Count
             PointEquationXDataGrid.RowCount = RowCount
             For i = 0 To RowCount - 1
@@ -190,6 +190,7 @@ Public Class PointEquationControl
         XorYGridSelected = 0
         ' The new row takes the selected index and pushes the selected row down, so CurrentCell
         ' lands on the new blank row.
+        If PointEquationXDataGrid.SelectedCells.Count = 0 Then Return
         CurrentXRow = PointEquationXDataGrid.SelectedCells.Item(0).RowIndex
         PointEquationXDataGrid.Rows.Insert(PointEquationXDataGrid.SelectedCells.Item(0).RowIndex, 1)
 
@@ -255,12 +256,13 @@ Public Class PointEquationControl
             PointEquationYDataGrid.CurrentCell = PointEquationYDataGrid.Item(0, CurrentYRow)
             PointEquationYDataGrid.BeginEdit(True)
         Catch ex As Exception
-            CurrentXRow = -1
+            CurrentYRow = -1
         End Try
     End Sub
 
     Private Sub InsertEqYButton_Click(sender As Object, e As EventArgs) Handles InsertEqYButton.Click
         XorYGridSelected = 1
+        If PointEquationYDataGrid.SelectedCells.Count = 0 Then Return
         CurrentYRow = PointEquationYDataGrid.SelectedCells.Item(0).RowIndex
         PointEquationYDataGrid.Rows.Insert(PointEquationYDataGrid.SelectedCells.Item(0).RowIndex, 1)
         PointEquationYDataGrid.CurrentCell = PointEquationYDataGrid.Item(0, CurrentYRow)
@@ -386,13 +388,31 @@ Public Class PointEquationControl
         Dim MyDocument As MyDocument = StartUp.MyTopForm.ActiveMdiChild
         If IsNothing(MyDocument) Then Return
         MyDocument.MyCanvasControl.UndoOperation()
-        UpdateGraphics()
+        LoadGridsFromNode()
+    End Sub
+
+    Private Sub LoadGridsFromNode()
+        Dim MyDocument As MyDocument = StartUp.MyTopForm.ActiveMdiChild
+        If IsNothing(MyDocument) Then Return
+        Dim i As Integer
+        Dim MyGraphic As GraphicOject = MyDocument.MyCanvasControl.MyGraphicObjects.Item(ParentCurve)
+        If IsChildCurve Then MyGraphic = MyDocument.MyCanvasControl.MyGraphicObjects.Item(ParentCurve).ChildGraphic(ChildCurve)
+        Dim RowCount As Integer = MyGraphic.NodeSnaps(HandleIndex).EqListX.Count
+        PointEquationXDataGrid.RowCount = RowCount
+        For i = 0 To RowCount - 1
+            PointEquationXDataGrid.Item(0, i).Value = MyGraphic.NodeSnaps(HandleIndex).EqListX.Item(i)
+        Next
+        RowCount = MyGraphic.NodeSnaps(HandleIndex).EqListY.Count
+        PointEquationYDataGrid.RowCount = RowCount
+        For i = 0 To RowCount - 1
+            PointEquationYDataGrid.Item(0, i).Value = MyGraphic.NodeSnaps(HandleIndex).EqListY.Item(i)
+        Next
     End Sub
 
     Private Sub RedoButton_Click(sender As Object, e As EventArgs) Handles RedoButton.Click
         Dim MyDocument As MyDocument = StartUp.MyTopForm.ActiveMdiChild
         If IsNothing(MyDocument) Then Return
         MyDocument.MyCanvasControl.RedoOperation()
-        UpdateGraphics()
+        LoadGridsFromNode()
     End Sub
 End Class
