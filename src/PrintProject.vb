@@ -107,6 +107,7 @@ Public Class PrintProject
         PreviewingDocument = True 'if previewing then PrintPage is called when the design is created and the number of page is counted, when printing PrintPagedoes not receive a call until PrintPreviewControl1.Document = docToPrint
         PageHoop.Clear()
         PageStitchBlock.Clear()
+        PrintPreviewControl1.InvalidatePreview()
         If IsNothing(mymdichild) Then
             Exit Sub
         End If
@@ -301,6 +302,9 @@ Public Class PrintProject
                     For j = 0 To CopyPoints.Count - 2
                         ev.Graphics.DrawLine(myPen, CopyPoints(j), CopyPoints(j + 1))
                     Next
+                    myPen.Dispose()
+                    matScale.Dispose()
+                    matTrans.Dispose()
                 Next
                 If PreviewingDocument Then
                     ' Records the first block drawn on this page so a print job can start the same
@@ -339,7 +343,10 @@ Public Class PrintProject
                     Dim ColorStitch As New Pen(Misc.GetColorFromIndex(ColorStitchBlocks(I).ColorIndex), 1.0)
                     ' A 70 square thumbnail fits inside the 72 row with one unit to spare above
                     ' it.
-                    ev.Graphics.DrawImage(CreateThumbnails(ColorStitchBlocks(I)), RightSideDesignInfo - 71, NextStitch + 1, 70, 70)
+                    Using Thumb As Bitmap = CreateThumbnails(ColorStitchBlocks(I))
+                        ev.Graphics.DrawImage(Thumb, RightSideDesignInfo - 71, NextStitch + 1, 70, 70)
+                    End Using
+                    ColorStitch.Dispose()
                     PrintString = "# " & I + 1
                     ev.Graphics.DrawString(PrintString, PrintFont, Brushes.Black, LeftSideDesignInfo, NextStitch, New StringFormat())
                     PrintString = Misc.PESThreadColors(ColorStitchBlocks(I).ColorIndex).Description
@@ -376,9 +383,11 @@ Public Class PrintProject
 
                     Dim ExternalPen As New Pen(Color.Black)
                     ev.Graphics.DrawLine(ExternalPen, New Point(LeftSideDesignInfo, NextStitch + StitchOrderHeight), New Point(RightSideDesignInfo, NextStitch + StitchOrderHeight))
+                    ExternalPen.Dispose()
                 Next
             End If
         Catch e As Exception
+            Throw
         End Try
         ' The hoop's blocks are all drawn, so the next call moves on to the next hoop. The search
         ' at the top skips any hoop with nothing stitched.
@@ -387,7 +396,7 @@ Public Class PrintProject
                 CurrrentStitchBlock = 0
             Else
                 CurrentHoop += 1
-                ev.HasMorePages = True
+                ev.HasMorePages = StitchedHoopFollows(SortedList, CurrentHoop)
                 CurrrentStitchBlock = 0
             End If
         End If
@@ -462,8 +471,26 @@ Public Class PrintProject
         Hmm.Transform(AMatrix)
         Dim MyRedPen As New Pen(Misc.GetColorFromIndex(MyStitchBlock.ColorIndex), 3)
         newGraphic.DrawPath(MyRedPen, Hmm)
+        MyRedPen.Dispose()
+        newGraphic.Dispose()
+        ColorStitch.Dispose()
+        ThumbNailImage.Dispose()
+        AMatrix.Dispose()
+        Hmm.Dispose()
 
         CreateThumbnails = CopyClasses.CopyBySerialization(TempBit)
+        TempBit.Dispose()
+    End Function
+
+    Private Function StitchedHoopFollows(Objects As List(Of GraphicOject), FromHoop As Integer) As Boolean
+        For MyHoop As Integer = FromHoop To Objects(0).MultiHoop.Count - 1
+            For Each graphicobj In Objects
+                If graphicobj.MultiHoop(MyHoop).IsStitched Then
+                    Return True
+                End If
+            Next
+        Next
+        Return False
     End Function
 
     Private Sub PrintProject_Load(sender As Object, e As EventArgs) Handles MyBase.Load
