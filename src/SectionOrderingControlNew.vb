@@ -33,7 +33,7 @@ Public Class SectionOrderingControlNew
     ''' </summary>
     Public MyLastItem As Integer = -1
     ''' <summary>
-    ''' Set only by SplitSectionButton_Click. PercentTextbox_KeyUp reuses this section number and
+    ''' Set by SplitSectionButton_Click, and by PercentTextbox_KeyUp from the stored split before it
     ''' overwrites the percent.
     ''' </summary>
     Public SectionNumberToSplit As Integer
@@ -68,14 +68,14 @@ Public Class SectionOrderingControlNew
                     Try
                         ' Keeps at least XDimension pixels to the right of SplitContainer1's
                         ' splitter; a width of 1200 caps the splitter at 730. The second check
-                        ' limits SplitContainer2's splitter to SplitContainer1's height minus
+                        ' limits SplitContainer2's splitter to its own height minus
                         ' YDimension. If a result is out of range, such as a container narrower
                         ' than XDimension, the Catch leaves the layout as it was.
                         If MyTempDocument.SplitContainer1.SplitterDistance > MyTempDocument.SplitContainer1.Width - XDimension Then
                             MyTempDocument.SplitContainer1.SplitterDistance = MyTempDocument.SplitContainer1.Width - XDimension
                         End If
-                        If MyTempDocument.SplitContainer2.SplitterDistance > MyTempDocument.SplitContainer1.Height - YDimension Then
-                            MyTempDocument.SplitContainer2.SplitterDistance = MyTempDocument.SplitContainer1.Height - YDimension
+                        If MyTempDocument.SplitContainer2.SplitterDistance > MyTempDocument.SplitContainer2.Height - YDimension Then
+                            MyTempDocument.SplitContainer2.SplitterDistance = MyTempDocument.SplitContainer2.Height - YDimension
                         End If
                     Catch ex As Exception
                     End Try
@@ -563,6 +563,7 @@ Public Class SectionOrderingControlNew
         Dim SectionIDP As New List(Of String)
         Dim DirectionP As New List(Of String)
         Dim AddDeleteStart As New List(Of String)
+        Dim StartStopP As New List(Of String)
         ' A header click leaves CurrentRowIndex at -1; in that case the top row is the one moved.
         If CurrentRowIndex < 1 Then
             CurrentRowIndex = 0
@@ -573,15 +574,18 @@ Public Class SectionOrderingControlNew
                 SectionIDP.Add(SectionsDataGridView(1, I).Value)
                 DirectionP.Add(SectionsDataGridView(2, I).Value)
                 AddDeleteStart.Add(SectionsDataGridView(3, I).Value)
+                StartStopP.Add(SectionsDataGridView(4, I).Value)
             Next
             Dim TempShow As String
             Dim TempSectionID As String
             Dim TempDirection As String
             Dim TempAddDelete As String
+            Dim TempStartStop As String
             TempShow = ShowP.Item(CurrentRowIndex)
             TempSectionID = SectionIDP.Item(CurrentRowIndex)
             TempDirection = DirectionP.Item(CurrentRowIndex)
             TempAddDelete = AddDeleteStart.Item(CurrentRowIndex)
+            TempStartStop = StartStopP.Item(CurrentRowIndex)
             ShowP.RemoveAt(CurrentRowIndex)
             ShowP.Insert(CurrentRowIndex + Increment, TempShow)
             SectionIDP.RemoveAt(CurrentRowIndex)
@@ -591,12 +595,15 @@ Public Class SectionOrderingControlNew
 
             AddDeleteStart.RemoveAt(CurrentRowIndex)
             AddDeleteStart.Insert(CurrentRowIndex + Increment, TempAddDelete)
+            StartStopP.RemoveAt(CurrentRowIndex)
+            StartStopP.Insert(CurrentRowIndex + Increment, TempStartStop)
             For I = 0 To SectionsDataGridView.RowCount - 1
                 SectionsDataGridView(0, I).Value = ShowP.Item(I)
                 SectionsDataGridView(1, I).Value = SectionIDP.Item(I)
                 SectionsDataGridView(1, I).Style.BackColor = Color.White
                 SectionsDataGridView(2, I).Value = DirectionP.Item(I)
                 SectionsDataGridView(3, I).Value = AddDeleteStart.Item(I)
+                SectionsDataGridView(4, I).Value = StartStopP.Item(I)
             Next
             SectionsDataGridView.ClearSelection()
             ' CurrentRowIndex follows the moved row, so repeated clicks keep moving the same
@@ -640,6 +647,7 @@ Public Class SectionOrderingControlNew
                 If AllRadioButton.Checked Then
                     StartUp.MyTopForm.SetAndDraw3DView(NewBitmap, MyTempDocument.MyCanvasControl, False, 2)
                 End If
+                NewBitmap.Dispose()
             End If
             UpdateMe(True)
             UpdateCanvas()
@@ -991,9 +999,11 @@ Public Class SectionOrderingControlNew
         If SectionIsSplit(Graphic) Then
             Graphic.CombineSections = ""
         Else
-            SectionNumberToSplit = InputBox("Enter section number")
+            If Not Integer.TryParse(InputBox("Enter section number"), SectionNumberToSplit) Then
+                SectionNumberToSplit = -1
+            End If
             If SectionNumberToSplit >= 0 And SectionNumberToSplit < Graphic.SectionOrdering.Count Then
-                PercentSectionToSplit = InputBox("Enter percent of split")
+                PercentSectionToSplit = Val(InputBox("Enter percent of split"))
                 If PercentSectionToSplit > 0 And PercentSectionToSplit < 100 Then
                     Graphic.CombineSections = "SPLIT:" & SectionNumberToSplit & ":" & PercentSectionToSplit
                 Else
@@ -1052,7 +1062,11 @@ Public Class SectionOrderingControlNew
                     SectionsDataGridView(1, ii).Style.BackColor = Color.White
                 Next
                 For ii = 0 To GraphicObjectOrderingList.Count - 1
-                    SectionsDataGridView(1, GraphicObjectOrderingList(ii)).Style.BackColor = Color.LightPink
+                    For I = 0 To SectionsDataGridView.RowCount - 1
+                        If SectionsDataGridView(1, I).Value = GraphicObjectOrderingList(ii) Then
+                            SectionsDataGridView(1, I).Style.BackColor = Color.LightPink
+                        End If
+                    Next
                 Next
                 MyTempDocument.MyCanvasControl.RedrawObjectsOnTheCanvas(False)
             End If
@@ -1078,9 +1092,11 @@ Public Class SectionOrderingControlNew
     ''' <summary>
     ''' Runs on every key release, so the stored split follows each keystroke: typing 4 then 5
     ''' stores percent 4 and then 45. Val gives 0 for an empty box or leading non-digits. The
-    ''' section number is whatever SectionNumberToSplit last held on this control.
+    ''' section number is taken from the split stored on Graphic.
     ''' </summary>
     Private Sub PercentTextbox_KeyUp(sender As Object, e As KeyEventArgs) Handles PercentTextbox.KeyUp
+        Dim SplitString() As String = Split(Graphic.CombineSections, ":")
+        SectionNumberToSplit = SplitString(1)
         PercentSectionToSplit = Val(PercentTextbox.Text)
         Graphic.CombineSections = "SPLIT:" & SectionNumberToSplit & ":" & PercentSectionToSplit
     End Sub
