@@ -40,6 +40,7 @@ Module StartUp
     End Sub
     Public Sub DeleteArchiveFiles()
 
+        Try
         Do Until DirectorySize(New DirectoryInfo(CommonApplicationDataFolderLocation & "\ArchivedFiles"), False) <= 1000
             For i = 1 To 10
                 Dim oldestFile As FileInfo = FindOldestFile()
@@ -51,6 +52,8 @@ Module StartUp
 
             Next
         Loop
+        Catch ex As Exception
+        End Try
     End Sub
     Private Function DirectorySize(MyDirectoryInfo As DirectoryInfo, IncludeSubDir As Boolean) As Long
         ' Get array of all file names
@@ -132,7 +135,7 @@ Module StartUp
             Dim MsgString As String = ""
             Dim MyFileNames() As FileInfo = My.Computer.FileSystem.GetDirectoryInfo(FilesToInstallDirectoryPath).GetFiles("*.zip")
             For i = 0 To MyFileNames.Count - 1
-                Dim archive As ZipArchive = ZipFile.OpenRead(MyFileNames(i).FullName)
+                Using archive As ZipArchive = ZipFile.OpenRead(MyFileNames(i).FullName)
                 For Each Entry As ZipArchiveEntry In archive.Entries
                     If Entry.Name.EndsWith(".filpat", StringComparison.OrdinalIgnoreCase) Then
                         ' Obviously you can change the target filename here if you want
@@ -165,6 +168,7 @@ Module StartUp
                         MsgString = MsgString & Entry.Name & vbCrLf
                     End If
                 Next
+                End Using
             Next
             MyFileNames = My.Computer.FileSystem.GetDirectoryInfo(FilesToInstallDirectoryPath).GetFiles("*.filpat")
             For i = 0 To MyFileNames.Count - 1
@@ -199,7 +203,7 @@ Module StartUp
 
             MsgBox("The following files were installed. Restart EmbroideryWare after installing all your files." & vbCr & vbCr & MsgString)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
@@ -208,7 +212,6 @@ Module StartUp
 
         Try
             Dim serialiser As New BinaryFormatter
-            Dim MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
             AppSettings.Defaults.ObjectScale = Val(MyTopForm.ScaleThisAmountXTextBox.Text)
             AppSettings.Defaults.RotationAngle = Val(MyTopForm.RotateAngleTextBox.Text)
             AppSettings.Defaults.ShowStitchLine = MyTopForm.StitchLines
@@ -261,8 +264,10 @@ Module StartUp
                 If i <> 3 Then AppSettings.Defaults.UserMenuItems &= ";"
                 AppSettings.Defaults.UserMenuItems &= MyTopForm.UsersToolStrip4.Items(i).Tag
             Next
-            serialiser.Serialize(MyStream, AppSettings)
-            MyStream.Close()
+            Using MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
+                serialiser.Serialize(MyStream, AppSettings)
+                MyStream.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -272,9 +277,10 @@ Module StartUp
 
         Try
             Dim serialiser As New BinaryFormatter
-            Dim MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
-            serialiser.Serialize(MyStream, DefaultFileGraphicObject)
-            MyStream.Close()
+            Using MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
+                serialiser.Serialize(MyStream, DefaultFileGraphicObject)
+                MyStream.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -312,9 +318,10 @@ Module StartUp
 
         Try
             Dim Deserialiser As New BinaryFormatter
-            Dim mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            AppSettings = Deserialiser.Deserialize(mystream)
-            mystream.Close()
+            Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                AppSettings = Deserialiser.Deserialize(mystream)
+                mystream.Close()
+            End Using
         Catch ex As Exception
             GetDefaultsDataFromApplicationDirectory()
         End Try
@@ -458,9 +465,10 @@ Module StartUp
 
         Try
             Dim Deserialiser As New BinaryFormatter
-            Dim mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            AppSettings = Deserialiser.Deserialize(mystream)
-            mystream.Close()
+            Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                AppSettings = Deserialiser.Deserialize(mystream)
+                mystream.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -475,9 +483,10 @@ Module StartUp
 
         Try
             Dim Deserialiser As New BinaryFormatter
-            Dim mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
-            mystream.Close()
+            Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
+                mystream.Close()
+            End Using
             If DefaultFileGraphicObject.Count < 5 Then GetDefaultsFileFromApplicationDirectory()
         Catch ex As Exception
             GetDefaultsFileFromApplicationDirectory()
@@ -488,9 +497,10 @@ Module StartUp
 
         Try
             Dim Deserialiser As New BinaryFormatter
-            Dim mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
-            mystream.Close()
+            Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
+                mystream.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -506,9 +516,10 @@ Module StartUp
 
         Try
             Dim Deserialiser As New BinaryFormatter
-            Dim mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            MyShapesGraphicList = Deserialiser.Deserialize(mystream)
-            mystream.Close()
+            Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                MyShapesGraphicList = Deserialiser.Deserialize(mystream)
+                mystream.Close()
+            End Using
         Catch ex As Exception
             GetShapesFileFromApplicationDirectory()
         End Try
@@ -518,9 +529,10 @@ Module StartUp
 
         Try
             Dim Deserialiser As New BinaryFormatter
-            Dim mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            MyShapesGraphicList = Deserialiser.Deserialize(mystream)
-            mystream.Close()
+            Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                MyShapesGraphicList = Deserialiser.Deserialize(mystream)
+                mystream.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -530,9 +542,10 @@ Module StartUp
 
         Try
             Dim serialiser As New BinaryFormatter
-            Dim MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
-            serialiser.Serialize(MyStream, MyShapesGraphicList)
-            MyStream.Close()
+            Using MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
+                serialiser.Serialize(MyStream, MyShapesGraphicList)
+                MyStream.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
