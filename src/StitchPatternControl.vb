@@ -24,7 +24,7 @@ Public Class StitchPatternControl
     Public Event UpdatedFileNameTextBox()
     Public Use3DView As Boolean
     ''' <summary>
-    ''' The row last clicked; a changed-file refresh writes its preview into this row.
+    ''' The row last clicked.
     ''' </summary>
     Public CurrentRow As Integer
     Public MyFileInfo() As FileInfo
@@ -38,7 +38,7 @@ Public Class StitchPatternControl
 
     ''' <summary>
     ''' Scans the folder for the current type, checks the preview cache and refills the grid when
-    ''' needed. Any exception ends the pass silently and can leave the grid partly filled.
+    ''' needed. Any exception ends the pass with a message and can leave the grid partly filled.
     ''' </summary>
     Public Sub UpdateDialog()
         Try
@@ -126,6 +126,7 @@ Public Class StitchPatternControl
                     LoadedDialog = True
             End Select
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -139,9 +140,10 @@ Public Class StitchPatternControl
             If MyFileInfo(i).FullName = FileName Then
                 Dim words As String() = Split(MyFileInfo(i).FullName, "\")
                 ' Grid row i is assumed to show file i of this filtered listing. The new preview
-                ' is written into CurrentRow, the row last clicked, not into row i.
+                ' is written into row i.
                 If CustomFileThumbnailGrid(0, i).Value = words(words.Count - 1) Then
-                    UpdateStitchPattern(MyFileInfo, i, CustomerInformedOfRebuild, CurrentRow, True)
+                    Dim MyRow As Integer = i
+                    UpdateStitchPattern(MyFileInfo, i, CustomerInformedOfRebuild, MyRow, True)
                     FileNameTextBox = MyFileInfo(i).FullName
                     RaiseEvent UpdatedFileNameTextBox()
                     Exit For
@@ -164,7 +166,8 @@ Public Class StitchPatternControl
             If MyFileInfo(i).FullName = FileName Then
                 Dim words As String() = Split(MyFileInfo(i).FullName, "\")
                 If CustomFileThumbnailGrid(0, i).Value = words(words.Count - 1) Then
-                    UpdateEdgePattern(MyFileInfo, i, CustomerInformedOfRebuild, CurrentRow, True)
+                    Dim MyRow As Integer = i
+                    UpdateEdgePattern(MyFileInfo, i, CustomerInformedOfRebuild, MyRow, True)
                     FileNameTextBox = MyFileInfo(i).FullName
                     RaiseEvent UpdatedFileNameTextBox()
                     Exit For
@@ -306,8 +309,10 @@ Public Class StitchPatternControl
             StartUp.MyTopForm.Open(MyCanvasControl.MyCurrentGraphObject.EdgePatternFilename, MyOpenedGraphicObjects)
 
             Dim MyGraphicsPath As New System.Drawing.Drawing2D.GraphicsPath
-            For i1 = 0 To MyCanvasControl.MyCurrentGraphObject.StichObjectPoints.Count - 2
-                MyGraphicsPath.AddLine(MyCanvasControl.MyCurrentGraphObject.StichObjectPoints(i1), MyCanvasControl.MyCurrentGraphObject.StichObjectPoints(i1 + 1))
+            For Each MyOpenedGraphicObject As GraphicOject In MyOpenedGraphicObjects
+                For i1 = 0 To MyOpenedGraphicObject.StichObjectPoints.Count - 2
+                    MyGraphicsPath.AddLine(MyOpenedGraphicObject.StichObjectPoints(i1), MyOpenedGraphicObject.StichObjectPoints(i1 + 1))
+                Next
             Next
 
             Dim MyRectangles As RectangleF = MyGraphicsPath.GetBounds
@@ -448,12 +453,14 @@ Public Class StitchPatternControl
                 CurrentRow = e.RowIndex
                 ' The row index is used as a cache index, so the cache order must match the grid
                 ' rows.
+                If e.RowIndex >= StartUp.AppSettings.StitchPatternImageName.Count Then Exit Sub
                 Dim words As String() = Split(StartUp.AppSettings.StitchPatternImageName(e.RowIndex), Chr(31))
                 FileNameTextBox = words(0)
                 RaiseEvent UpdatedFileNameTextBox()
                 Me.Invalidate()
             Case "edgpat"
                 CurrentRow = e.RowIndex
+                If e.RowIndex >= StartUp.AppSettings.EdgePatternImageName.Count Then Exit Sub
                 Dim words As String() = Split(StartUp.AppSettings.EdgePatternImageName(e.RowIndex), Chr(31))
                 FileNameTextBox = words(0)
                 RaiseEvent UpdatedFileNameTextBox()
