@@ -52,8 +52,8 @@ Public Class StitchPatternSelectionControl
                 If currentDocument.SplitContainer1.SplitterDistance > currentDocument.SplitContainer1.Width - Me.XDimension Then
                     currentDocument.SplitContainer1.SplitterDistance = currentDocument.SplitContainer1.Width - Me.XDimension
                 End If
-                If currentDocument.SplitContainer2.SplitterDistance > currentDocument.SplitContainer1.Height - Me.YDimension Then
-                    currentDocument.SplitContainer2.SplitterDistance = currentDocument.SplitContainer1.Height - Me.YDimension
+                If currentDocument.SplitContainer2.SplitterDistance > currentDocument.SplitContainer2.Height - Me.YDimension Then
+                    currentDocument.SplitContainer2.SplitterDistance = currentDocument.SplitContainer2.Height - Me.YDimension
                 End If
             Catch ex As Exception
 
@@ -81,19 +81,20 @@ Public Class StitchPatternSelectionControl
 
 #Region "Browse Button Click"
     Private Sub BrowseButton_Click(sender As Object, e As EventArgs) Handles BrowseButton.Click
-        Dim fdOpenFile As New OpenFileDialog()
+        Using fdOpenFile As New OpenFileDialog()
 
-        fdOpenFile.Title = "Open stitch pattern files"
-        fdOpenFile.Filter = "Stitch Pattern files (*.stipat)|*.stipat"
+            fdOpenFile.Title = "Open stitch pattern files"
+            fdOpenFile.Filter = "Stitch Pattern files (*.stipat)|*.stipat"
 
-        fdOpenFile.InitialDirectory = StartUp.CommonApplicationDataFolderLocation & "\StitchPatterns"
+            fdOpenFile.InitialDirectory = StartUp.CommonApplicationDataFolderLocation & "\StitchPatterns"
 
-        If (fdOpenFile.ShowDialog() = DialogResult.OK) Then
-            Me.FileNameTextBox.Text = fdOpenFile.FileName
-            Me.MyStitchPatternControl.HighlightRow(Me.FileNameTextBox.Text)
-            UpdateDesign(Me.FileNameTextBox.Text, False)
+            If (fdOpenFile.ShowDialog() = DialogResult.OK) Then
+                Me.FileNameTextBox.Text = fdOpenFile.FileName
+                Me.MyStitchPatternControl.HighlightRow(Me.FileNameTextBox.Text)
+                UpdateDesign(Me.FileNameTextBox.Text, False)
 
-        End If
+            End If
+        End Using
     End Sub
 #End Region
 
@@ -135,7 +136,7 @@ Public Class StitchPatternSelectionControl
                     End If
                 End If
             Next
-            UpdateDesign(Me.MyStitchPatternControl.FileNameTextBox, False)
+            UpdateDesign(Me.FileNameTextBox.Text, False)
         End If
     End Sub
 #End Region
