@@ -28,13 +28,15 @@ Public Class ThreadColorPickerControl
                     myDoc.SplitContainer1.SplitterDistance = myDoc.SplitContainer1.Width - XDimension
                 End If
 
-                If myDoc.SplitContainer2.SplitterDistance > myDoc.SplitContainer1.Height - YDimension Then
-                    myDoc.SplitContainer2.SplitterDistance = myDoc.SplitContainer1.Height - YDimension
+                If myDoc.SplitContainer2.SplitterDistance > myDoc.SplitContainer2.Height - YDimension Then
+                    myDoc.SplitContainer2.SplitterDistance = myDoc.SplitContainer2.Height - YDimension
                 End If
             Catch ex As Exception
             End Try
 
+            Dim OldImage As Image = ImageBox.Image
             ImageBox.Image = CopyClasses.CopyBySerialization(MyBitMap)
+            If OldImage IsNot Nothing AndAlso OldImage IsNot MyBitMap Then OldImage.Dispose()
 
         End If
     End Sub
@@ -63,7 +65,9 @@ Public Class ThreadColorPickerControl
             Dim myTraceStitch As New TracingOutlineModule.TraceOulineClass
             ' ImageBox uses AutoSize, so the picture is drawn at full size from the top-left
             ' corner. The click's e.X and e.Y are therefore pixel coordinates in the bitmap.
-            myTraceStitch.MyRGBValues = myTraceStitch.GetBitmapColorBytes(CopyClasses.CopyBySerialization(MyBitMap))
+            Using BitmapCopy As Image = CopyClasses.CopyBySerialization(MyBitMap)
+                myTraceStitch.MyRGBValues = myTraceStitch.GetBitmapColorBytes(BitmapCopy)
+            End Using
             Dim NewColorNumber As Integer = JEFOutput.FindMatchingColor(myTraceStitch.GetColorAtXYCorridinate(e.X, e.Y, 1, 1), PESThreadColors)
             StartUp.MyTopForm.CurrentColorNumber = NewColorNumber
             StartUp.MyTopForm.ResetControls()
