@@ -357,7 +357,7 @@ Partial Public Class TopForm
         resolution / sourceImage.Width
 
         Using bmp As New Bitmap(
-        sourceImage.Width, sourceImage.Height, sourceImage.PixelFormat)
+        sourceImage.Width, sourceImage.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             bmp.SetResolution(resolution, resolution)
             Dim graph As Bitmap = New Bitmap(sourceImage, CInt(sourceImage.Width * scale), CInt(sourceImage.Height * scale))
             Using g As Graphics = Graphics.FromImage(bmp)
@@ -464,6 +464,7 @@ Partial Public Class TopForm
         MyDoc.MyCanvasControl.MultiStepIndex = 0
         MyDoc.MyCanvasControl.MultiStepGroupGUID = Guid.Empty
 
+        MyDoc.MyCanvasControl.MultiPointIndexes.Clear()
         MyDoc.MyCanvasControl.CurrentMode = "AlignPointVertically"
         RalnoFen.Misc.UpdateInstructionStatusBar(My.Resources.AlignPointVerticallyStep1)
 
