@@ -359,8 +359,6 @@ Partial Public Class TopForm
 
         Dim bnry As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
         Dim fs As System.IO.FileStream
-        ' FileMode.Create replaces any existing file of that name.
-        fs = New System.IO.FileStream(FileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
         Dim MySaveStitches = SaveStitchPattern(MyStitchesObject)
 
         Dim DataTypeCorrect As Boolean = False
@@ -377,8 +375,13 @@ Partial Public Class TopForm
         Else
             ' BinaryFormatter writes type information, so reading the file back needs the same
             ' List(Of PointF) or List(Of GraphicOject) types.
-            bnry.Serialize(fs, MySaveStitches)
-            fs.Close()
+            ' FileMode.Create replaces any existing file of that name.
+            fs = New System.IO.FileStream(FileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+            Try
+                bnry.Serialize(fs, MySaveStitches)
+            Finally
+                fs.Close()
+            End Try
             ' DocumentStatus changes only on this successful path.
             myMDIChv.DocumentStatus = "Saved"
             Return True
@@ -404,6 +407,8 @@ Partial Public Class TopForm
         Else
             SetButtonChecked("StitchDistanceGuideMarkerMenu", True)
         End If
+
+        MyMdiChv.MyCanvasControl.UpdatePathsOnlyAndRedrawObjectsOnTheCanvas()
 
 
     End Sub
