@@ -142,6 +142,7 @@ Partial Public Class TopForm
 
         For counter = 0 To MyDocument.MyCanvasControl.MyGraphicObjects.Count - 1
             MyGraphicObject = MyDocument.MyCanvasControl.MyGraphicObjects(counter)
+            MissingPaths = False
             For counter1 = 0 To MyGraphicObject.ChildGraphic.Count - 1
                 MyChildGraphic = MyGraphicObject.ChildGraphic(counter1)
                 CountStartPaths = 0
@@ -445,9 +446,10 @@ Partial Public Class TopForm
         If MyDocument.EditingLetter = True Then Exit Sub
 
         Dim StichLength As String
-        ' The default is 25. Val turns a cancelled (empty) or non-numeric entry into 0, and only
-        ' leading digits are used, so "12mm" gives 12.
+        ' The default is 25. A cancelled (empty) entry changes nothing. Val turns a non-numeric
+        ' entry into 0, and only leading digits are used, so "12mm" gives 12.
         StichLength = InputBox("Enter stitch length", , CStr(25))
+        If StichLength = "" Then Exit Sub
 
         Dim MyGraphicObject As GraphicOject
         Dim MyChildGraphic As GraphicOject
@@ -493,6 +495,7 @@ Partial Public Class TopForm
 
         Dim StichLength As String
         StichLength = InputBox("Enter stitch length", , CStr(25))
+        If StichLength = "" Then Exit Sub
 
         Dim MyGraphicObject As GraphicOject
         Dim MyChildGraphic As GraphicOject
