@@ -59,8 +59,9 @@ Partial Public Class TopForm
         If IsNothing(MyDoc.MyCanvasControl) Then Exit Sub
         ' Printing stops before the dialog opens when the design has missing stitches.
         If DesignHasMissingStitches(MyDoc.MyCanvasControl.MyGraphicObjects) Then Exit Sub
-        Dim Dlg As New PrintProject
-        Dlg.ShowDialog()
+        Using Dlg As New PrintProject
+            Dlg.ShowDialog()
+        End Using
     End Sub
 
 
@@ -269,9 +270,9 @@ Partial Public Class TopForm
         ' in the list is used.
         For Each MyObject As GraphicOject In MyDoc.MyCanvasControl.MyGraphicObjects
             If MyObject.Selected = True And MyObject.ShowImage = True Then
-                ' ID - 1 is used below as an index into MyGraphicObjects, so an object's ID must
-                ' be one more than its position in that list.
-                CurrentIDBeingModified = MyObject.ID - 1
+                ' The object's position in MyGraphicObjects is used below as the index, whatever
+                ' its ID is.
+                CurrentIDBeingModified = MyDoc.MyCanvasControl.MyGraphicObjects.FindIndex(Function(G) G Is MyObject)
                 Found = True
                 Exit For
             End If
@@ -279,7 +280,7 @@ Partial Public Class TopForm
         If Not Found Then
             For Each MyObject As GraphicOject In MyDoc.MyCanvasControl.MyGraphicObjects
                 If MyObject.ShowImage = True Then
-                    CurrentIDBeingModified = MyObject.ID - 1
+                    CurrentIDBeingModified = MyDoc.MyCanvasControl.MyGraphicObjects.FindIndex(Function(G) G Is MyObject)
                     Found = True
                     Exit For
                 End If
@@ -355,9 +356,11 @@ Partial Public Class TopForm
         Dim MyDoc As MyDocument = ActiveMdiChild
         If IsNothing(MyDoc) Then Exit Sub
         If IsNothing(MyDoc.MyCanvasControl) Then Exit Sub
-        ' Each comma-separated entry is one scale. If the box is cancelled or left blank, Split
-        ' returns one empty entry, so one export still runs at scale 0 with the suffix "_".
-        Dim MyList() As String = Split(InputBox("Enter extension", "Export lettering set", "0.25,0.5,0.75,1,1.5,2,2.5,3"), ",")
+        ' Each comma-separated entry is one scale. If the box is cancelled or left blank, nothing
+        ' is exported.
+        Dim MyInput As String = InputBox("Enter extension", "Export lettering set", "0.25,0.5,0.75,1,1.5,2,2.5,3")
+        If MyInput.Trim() = "" Then Exit Sub
+        Dim MyList() As String = Split(MyInput, ",")
         For I As Integer = 0 To MyList.Count - 1
             Dim MyExtension As String = "_" & ReplaceCharacterWithCharacter(MyList(I), ".", "_")
             ' Val always reads "." as the decimal point whatever the culture, skips spaces, and
@@ -405,8 +408,9 @@ Partial Public Class TopForm
     ''' <summary>
     ''' File names give upper-case letters one "_" and lower-case letters two ("A" gives "A_", "a"
     ''' gives "a__"), so both cases get separate files even though Windows file names ignore case.
-    ''' Quote, apostrophe, colon, semicolon and question mark are replaced by words, since ", : and
-    ''' ? cannot appear in Windows file names. Every other character just gets "_" appended.
+    ''' Quote, apostrophe, colon, semicolon, question mark, slash, backslash, asterisk, angle
+    ''' brackets and pipe are replaced by words, since ", :, ?, /, \, *, &lt;, &gt; and | cannot
+    ''' appear in Windows file names. Every other character just gets "_" appended.
     ''' </summary>
     Public Function ReturnAppropiateFileCharacter(ByVal LetteringText As String) As String
         Try
@@ -427,6 +431,18 @@ Partial Public Class TopForm
                 LetteringText = "SemiColon_"
             ElseIf MyChar = 63 Then
                 LetteringText = "Question_"
+            ElseIf MyChar = 47 Then
+                LetteringText = "Slash_"
+            ElseIf MyChar = 92 Then
+                LetteringText = "BackSlash_"
+            ElseIf MyChar = 42 Then
+                LetteringText = "Asterisk_"
+            ElseIf MyChar = 60 Then
+                LetteringText = "LessThan_"
+            ElseIf MyChar = 62 Then
+                LetteringText = "GreaterThan_"
+            ElseIf MyChar = 124 Then
+                LetteringText = "Pipe_"
             Else
                 LetteringText += ("_")
             End If
