@@ -293,7 +293,7 @@ Partial Public Class TopForm
     ''' </summary>
     Public Sub WindowSelectItems(ByVal MyMaxRec As RectangleF, ByVal MyCanvasControl As CanvasControl)
 
-        Dim myR As New Region(MyMaxRec) ' create a region to fit the selection
+        Using myR As New Region(MyMaxRec) ' create a region to fit the selection
 
         Dim PointCounter As Integer = 0
 
@@ -312,6 +312,7 @@ Partial Public Class TopForm
             End If
 
         Next
+        End Using
     End Sub
 
     Private Sub ClipGraphicOutsideMenu_Click(sender As Object, e As EventArgs) Handles ClipGraphicOutsideMenu.Click
