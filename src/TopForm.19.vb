@@ -75,9 +75,8 @@ Partial Public Class TopForm
             ' object in the list is used, selected or not.
             For Each MyGraphicObject In MyMdiChild.MyCanvasControl.MyGraphicObjects
                 If MyGraphicObject.Selected And MyGraphicObject.ShowImage Then
-                    ' ID minus one is used as the index into MyGraphicObjects, so this relies on
-                    ' each object's ID being its one-based position in that list.
-                    CurrentIDBeingModified = MyGraphicObject.ID - 1
+                    ' The object's position in MyGraphicObjects is used as the index, whatever its ID is.
+                    CurrentIDBeingModified = MyMdiChild.MyCanvasControl.MyGraphicObjects.FindIndex(Function(G) G Is MyGraphicObject)
                     MySelectedObjectSelected = True
                     Exit For
                 End If
@@ -85,7 +84,7 @@ Partial Public Class TopForm
             If Not MySelectedObjectSelected Then
                 For Each MyGraphicObject In MyMdiChild.MyCanvasControl.MyGraphicObjects
                     If MyGraphicObject.ShowImage Then
-                        CurrentIDBeingModified = MyGraphicObject.ID - 1
+                        CurrentIDBeingModified = MyMdiChild.MyCanvasControl.MyGraphicObjects.FindIndex(Function(G) G Is MyGraphicObject)
                         MySelectedObjectSelected = True
                         Exit For
                     End If
@@ -110,6 +109,8 @@ Partial Public Class TopForm
                 MyRenderImageForm.GraphicScaleX = (MyRenderImageForm.GraphicRight - MyRenderImageForm.GraphicLeft) / MyRenderImageForm.MyBitMap.Width
                 MyRenderImageForm.UpdateScale()
                 MyRenderImageForm.ShowDialog()
+                MyRenderImageForm.MyBitMap.Dispose()
+                MyRenderImageForm.Dispose()
 
             End If
 
@@ -221,18 +222,18 @@ Partial Public Class TopForm
                 Dim MyAttributeValue As String
 
                 ' The first point always becomes the move-to, whatever its point type.
-                MyAttributeValue = "M " & GraphicObject.PathPoints.Item(0).X * RatioToSVG + MyHalfHoopWidth & " " & GraphicObject.PathPoints.Item(0).Y * RatioToSVG + MyHalfHoopHeight
+                MyAttributeValue = "M " & SvgNumber(GraphicObject.PathPoints.Item(0).X * RatioToSVG + MyHalfHoopWidth) & " " & SvgNumber(GraphicObject.PathPoints.Item(0).Y * RatioToSVG + MyHalfHoopHeight)
                 For I = 1 To GraphicObject.PathPoints.Count - 1
                     ' Point types other than EndPoint and ControlPoint add nothing to the path.
                     Select Case GraphicObject.PointTypes.Item(I)
                         Case "EndPoint"
-                            MyAttributeValue = MyAttributeValue & " L " & GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth & " " & GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight
+                            MyAttributeValue = MyAttributeValue & " L " & SvgNumber(GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth) & " " & SvgNumber(GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight)
                         Case "ControlPoint"
-                            MyAttributeValue = MyAttributeValue & " C " & GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth & " " & GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight
+                            MyAttributeValue = MyAttributeValue & " C " & SvgNumber(GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth) & " " & SvgNumber(GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight)
                             I = I + 1
-                            MyAttributeValue = MyAttributeValue & " " & GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth & " " & GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight
+                            MyAttributeValue = MyAttributeValue & " " & SvgNumber(GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth) & " " & SvgNumber(GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight)
                             I = I + 1
-                            MyAttributeValue = MyAttributeValue & " " & GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth & " " & GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight
+                            MyAttributeValue = MyAttributeValue & " " & SvgNumber(GraphicObject.PathPoints.Item(I).X * RatioToSVG + MyHalfHoopWidth) & " " & SvgNumber(GraphicObject.PathPoints.Item(I).Y * RatioToSVG + MyHalfHoopHeight)
                     End Select
 
 
@@ -248,6 +249,10 @@ Partial Public Class TopForm
             End If
         Next
     End Sub
+
+    Private Shared Function SvgNumber(ByVal Value As Double) As String
+        Return Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
+    End Function
 
     Sub AddXMLAttribute(ByRef XmlDoc As System.Xml.XmlDocument, ByRef MyNode As XmlNode, ByVal AttributeName As String, ByVal AttributeValue As String)
         Dim MyAttribute As XmlAttribute = XmlDoc.CreateAttribute(AttributeName)
