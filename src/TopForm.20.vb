@@ -204,7 +204,7 @@ Partial Public Class TopForm
         Next
 
         If Found = True Then
-            If ObjectFromFileName = True Then
+            If ObjectFromFileName = True AndAlso ObjectFileName <> MyDocument.FromLinkedDocumentName Then
                 'OK I know that in the past I saved what was going to go into the object and edited that, now I need to load that into a completely a new document
                 MyTopForm.OpenFile(ObjectFileName)
                 MyDocument = MyTopForm.ActiveMdiChild
@@ -251,6 +251,7 @@ Partial Public Class TopForm
                         Next
                         MyTopForm.ForceUpdate()
                     Catch ex As Exception
+                        MsgBox("The object could not be copied for editing. " & ex.Message)
                     End Try
                 End If
             Catch ex As Exception
@@ -300,8 +301,11 @@ Partial Public Class TopForm
                     Dim reader As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                     Dim NewGraphicObject As List(Of GraphicOject)
                     reader = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                    NewGraphicObject = CType(reader.Deserialize(ReadStream), List(Of GraphicOject))
-                    ReadStream.Close()
+                    Try
+                        NewGraphicObject = CType(reader.Deserialize(ReadStream), List(Of GraphicOject))
+                    Finally
+                        ReadStream.Close()
+                    End Try
 
                     If NewGraphicObject(0).TypeOfStichLine = "Object" Then
                         CurrentCanvas.MyGraphicObjects.Add(CurrentCanvas.MyCurrentGraphObject)
@@ -318,6 +322,7 @@ Partial Public Class TopForm
                 End If
             End If
         Catch ex As Exception
+            MsgBox("The object could not be inserted. " & ex.Message)
         End Try
     End Sub
 
@@ -352,19 +357,21 @@ Partial Public Class TopForm
 
                             Dim writer As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                             SaveList.Add(CopyClass(Graphic))
-                            Dim WriteStream As FileStream = New FileStream(FileDialog.FileName, FileMode.Create, FileAccess.Write)
-                            writer.Serialize(WriteStream, SaveList)
-                            WriteStream.Close()
+                            Using WriteStream As FileStream = New FileStream(FileDialog.FileName, FileMode.Create, FileAccess.Write)
+                                writer.Serialize(WriteStream, SaveList)
+                            End Using
 
                             Graphic.LinkObjectFileName = FileDialog.FileName  'link to that file afterwards
                             Graphic.LinkObjectToFileName = True
                             CurrentCanvas.UpdatePropertyGrid()
                             CurrentCanvas.UpdateObjectsNow(True)
+                            Exit For
                         End If
                     Next
                 End If
             End If
         Catch ex As Exception
+            MsgBox("The object could not be saved. " & ex.Message)
         End Try
 
     End Sub
