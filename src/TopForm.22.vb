@@ -385,9 +385,8 @@ Partial Public Class TopForm
     Dim IsImageFound As Boolean = False
     For Each MyGraphic In MyDocument.MyCanvasControl.MyGraphicObjects
       If MyGraphic.Selected = True And MyGraphic.ShowImage = True Then
-        ' The ID minus 1 is used as a list index below, so ID 4 maps to item 3. A fractional ID is
-        ' rounded by CInt: 2.95 gives index 2.
-        CurrentIDBeingModified = CInt(MyGraphic.ID - 1)
+        ' The graphic's position in the list is used as the index below, whatever its ID is.
+        CurrentIDBeingModified = MyDocument.MyCanvasControl.MyGraphicObjects.FindIndex(Function(G) G Is MyGraphic)
         IsImageFound = True
         Exit For
       End If
@@ -396,7 +395,7 @@ Partial Public Class TopForm
     If IsImageFound = False Then
       For Each MyGraphic In MyDocument.MyCanvasControl.MyGraphicObjects
         If MyGraphic.ShowImage = True Then
-          CurrentIDBeingModified = CInt(MyGraphic.ID - 1)
+          CurrentIDBeingModified = MyDocument.MyCanvasControl.MyGraphicObjects.FindIndex(Function(G) G Is MyGraphic)
           IsImageFound = True
           Exit For
         End If
