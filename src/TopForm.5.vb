@@ -107,8 +107,15 @@ Partial Public Class TopForm
                 Else
                 Dim FileStreamFile As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 Dim ser As New BinaryFormatter
-                MyDocument.MyCanvasControl.MyGraphicObjects = ser.Deserialize(FileStreamFile)
-                FileStreamFile.Close()
+                Try
+                    MyDocument.MyCanvasControl.MyGraphicObjects = ser.Deserialize(FileStreamFile)
+                Catch
+                    MyDocument.DocumentStatus = "Saved"
+                    MyDocument.Close()
+                    Throw
+                Finally
+                    FileStreamFile.Close()
+                End Try
                 End If
                 For Each MyGraph In MyDocument.MyCanvasControl.MyGraphicObjects
                     If MyGraph.TypeOfStichLine = "EmbroideryFont" Then
