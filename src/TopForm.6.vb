@@ -114,10 +114,10 @@ Partial Public Class TopForm
         Else
             Try
                 Dim MyGraphicObjects As List(Of GraphicOject)
-                Dim MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
+                Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 MyGraphicObjects = MyFormatter.Deserialize(MyFileSteam)
-                MyFileSteam.Close()
+                End Using
                 Dim ModelitingGraphic = MyGraphicObjects.Item(0)
                 Overlap = ModelitingGraphic.EvenSpacing
                 ReDim FillPattern(ModelitingGraphic.ProgWidth - 1, ModelitingGraphic.ProgHeight - 1)
@@ -142,10 +142,10 @@ Partial Public Class TopForm
         Else
             Try
                 Dim MyGraphicObjects As List(Of GraphicOject)
-                Dim MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
+                Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 MyGraphicObjects = MyFormatter.Deserialize(MyFileSteam)
-                MyFileSteam.Close()
+                End Using
                 FillGradient = CopyClass(MyGraphicObjects(0))
                 FillGradient.InitializeNonSerialiableComponents()
                 Return True
@@ -159,10 +159,10 @@ Partial Public Class TopForm
         If FileName = "" Then
         Else
             Try
-                Dim MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
+                Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 MyGraphicObjects = MyFormatter.Deserialize(MyFileSteam)
-                MyFileSteam.Close()
+                End Using
                 For I As Integer = 0 To MyGraphicObjects.Count - 1
                     MyGraphicObjects.Item(I).InitializeNonSerialiableComponents()
                 Next
@@ -283,9 +283,9 @@ Partial Public Class TopForm
                 Dim Stitches = SaveStitchPattern(MyGraphicObjects)
                 If TypeOf Stitches Is List(Of PointF) = False And TypeOf Stitches Is List(Of GraphicOject) = False Then Exit Sub
                 Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                Dim MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Create, IO.FileAccess.Write)
+                Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Create, IO.FileAccess.Write)
                 MyFormatter.Serialize(MyFileSteam, Stitches)
-                MyFileSteam.Close()
+                End Using
                 If UpdateDocumentStatus Then
                     MyDocument.Text = FileName
                     MyDocument.DocumentStatus = "Saved"
@@ -293,10 +293,10 @@ Partial Public Class TopForm
                 End If
             Else
                 Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                Dim MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Create, IO.FileAccess.Write)
+                Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Create, IO.FileAccess.Write)
                 Dim MyTickCount As Long = GetTickCount()
                 MyFormatter.Serialize(MyFileSteam, MyGraphicObjects)
-                MyFileSteam.Close()
+                End Using
                 If UpdateDocumentStatus Then
                     MyDocument.Text = FileName
                     MyDocument.DocumentStatus = "Saved"
@@ -305,7 +305,7 @@ Partial Public Class TopForm
                 If InStr(FileName, ".stich") Then ExportEmbroideryFilesFromSave(ReplaceCharacterWithCharacter(FileName, ".stich", "")) 'we output the file
             End If
         Catch ex As Exception
-
+            MessageBox.Show("Exception:" + ex.ToString, "Save error:")
         End Try
     End Sub
     Private Sub ExitToolsStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitMenu.Click
