@@ -110,6 +110,7 @@ Partial Public Class TopForm
         Dim pts() As PointF = MyDoc.MyCanvasControl.MyGraphicObjects.Last.PathPoints.ToArray()
         MyTransformedPointList = CopyClass(pts)
         If MyTransformedPointList.Count = 0 Then
+            MyDoc.MyCanvasControl.MyGraphicObjects.RemoveAt(MyDoc.MyCanvasControl.MyGraphicObjects.Count - 1)
             MsgBox("No points in the stitch object, copy stitches first to use this command.")
             Exit Sub
         End If
@@ -205,6 +206,7 @@ Partial Public Class TopForm
         ' When AddUsersToToolbar returns True, the click does nothing else.
         If AddUsersToToolbar(sender.name) Then Exit Sub
         Dim MyName As String = InputBox("Give this shape a unique name. To put the shape in a separate sub menu use the following naming convention 'DropDownName\ShapeName'.")
+        If String.IsNullOrEmpty(MyName) Then Exit Sub
         Dim MyDoc = CType(ActiveMdiChild, MyDocument)
         If IsNothing(MyDoc) Then Exit Sub
         Dim MyGraphicList As List(Of EmbroideryWare.GraphicOject) = MyDoc.MyCanvasControl.MyGraphicObjects
