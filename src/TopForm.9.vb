@@ -284,12 +284,12 @@ Partial Public Class TopForm
                     If MyCanvasControl.MyCurrentGraphObject.PointTypes.Last = "ControlPoint" Then
                         MyCanvasControl.MyCurrentGraphObject.PathPoints.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PathPoints.Count - 1)
                         MyCanvasControl.MyCurrentGraphObject.PointTypes.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PointTypes.Count - 1)
-                        MyCanvasControl.MyCurrentGraphObject.NodeSnaps.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PointTypes.Count - 1)
+                        MyCanvasControl.MyCurrentGraphObject.NodeSnaps.RemoveAt(MyCanvasControl.MyCurrentGraphObject.NodeSnaps.Count - 1)
                     End If
                     If MyCanvasControl.MyCurrentGraphObject.PointTypes.Last = "ControlPoint" Then
                         MyCanvasControl.MyCurrentGraphObject.PathPoints.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PathPoints.Count - 1)
                         MyCanvasControl.MyCurrentGraphObject.PointTypes.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PointTypes.Count - 1)
-                        MyCanvasControl.MyCurrentGraphObject.NodeSnaps.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PointTypes.Count - 1)
+                        MyCanvasControl.MyCurrentGraphObject.NodeSnaps.RemoveAt(MyCanvasControl.MyCurrentGraphObject.NodeSnaps.Count - 1)
                     End If
                     ' Each child graphic is trimmed from the end until it has no more point types
                     ' than the parent. For example, a parent trimmed to 5 with a child of 7 drops
@@ -298,7 +298,7 @@ Partial Public Class TopForm
                         While MyChildGraphic.PointTypes.Count > MyCanvasControl.MyCurrentGraphObject.PointTypes.Count
                             MyChildGraphic.PathPoints.RemoveAt(MyChildGraphic.PathPoints.Count - 1)
                             MyChildGraphic.PointTypes.RemoveAt(MyChildGraphic.PointTypes.Count - 1)
-                            MyChildGraphic.NodeSnaps.RemoveAt(MyChildGraphic.PointTypes.Count - 1)
+                            MyChildGraphic.NodeSnaps.RemoveAt(MyChildGraphic.NodeSnaps.Count - 1)
                         End While
                     Next
                     ' Selected is set before the shape joins the list, so it is already selected
