@@ -8,7 +8,9 @@ Public Class TrainingForm
     Private Function ReturnVideoThumbnailFromVideoID(youtubeVideoId As String) As Bitmap
         Dim output As Bitmap = New Bitmap(1, 1)
         Dim thumbnailUrl As String = "https://img.youtube.com/vi/" & youtubeVideoId & "/default.jpg"
-        output = New Bitmap(New IO.MemoryStream((New Net.WebClient).DownloadData(thumbnailUrl)))
+        Using client As New Net.WebClient
+            output = New Bitmap(New IO.MemoryStream(client.DownloadData(thumbnailUrl)))
+        End Using
         Return output
     End Function
 
@@ -19,16 +21,24 @@ Public Class TrainingForm
             ' "TrainingModes.Clear" line empties it, so without one each load appends the same
             ' videos again.
             For i = 0 To Misc.InstructionFile.Count - 1
-                CommandParser(Misc.InstructionFile(i))
+                Try
+                    CommandParser(Misc.InstructionFile(i))
+                Catch ex As Exception
+
+                End Try
             Next
 
             TutorialVideosGrid.RowCount = MyTutorialVideos.Count
             For i = 0 To MyTutorialVideos.Count - 1
                 TutorialVideosGrid.Rows(i).Height = 100
 
-                ' Each thumbnail is downloaded synchronously. One failure jumps to the Catch,
-                ' which leaves later rows blank, but the split layout below still runs.
-                TutorialVideosGrid.Item(0, i).Value = ReturnVideoThumbnailFromVideoID(MyTutorialVideos.Item(i).VideoID)
+                ' Each thumbnail is downloaded synchronously. One failure leaves only that
+                ' thumbnail blank, and the split layout below still runs.
+                Try
+                    TutorialVideosGrid.Item(0, i).Value = ReturnVideoThumbnailFromVideoID(MyTutorialVideos.Item(i).VideoID)
+                Catch ex As Exception
+
+                End Try
                 TutorialVideosGrid.Item(1, i).Value = MyTutorialVideos.Item(i).VideoTitle
             Next
         Catch ex As Exception
@@ -97,7 +107,11 @@ Public Class TrainingForm
 
     Public Sub ResetScreenBack()
         'Also undo training mdoe
-        TrainingFunctions.HideMenuOptions(Split((New Net.WebClient).DownloadString(Misc.PromotionalFolder & "ResetTrainingMode.txt"), vbNewLine))
+        Try
+            TrainingFunctions.HideMenuOptions(Split((New Net.WebClient).DownloadString(Misc.PromotionalFolder & "ResetTrainingMode.txt"), vbNewLine))
+        Catch ex As Exception
+
+        End Try
     End Sub
 
     Private Sub TrainingForm_Closing(sender As Object, e As ComponentModel.CancelEventArgs) Handles Me.Closing
