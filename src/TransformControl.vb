@@ -43,6 +43,7 @@ Public Class TransformControl
             ' OffsetGraphicsPreview reads its two shapes from MyCutCopyPasteGraphic, so the copy
             ' is taken on entry, before any preview.
             StartUp.MyTopForm.CopyGraphics()
+            GraphicsCreated = False
             myDoc.MyCanvasControl.SupressStitchGeneration = True
 
             UpdateInstructionStatusBar(My.Resources.TransformGraphicMode)
@@ -52,8 +53,8 @@ Public Class TransformControl
                     myDoc.SplitContainer1.SplitterDistance = myDoc.SplitContainer1.Width - XDimension
                 End If
 
-                If myDoc.SplitContainer2.SplitterDistance > myDoc.SplitContainer1.Height - YDimension Then
-                    myDoc.SplitContainer2.SplitterDistance = myDoc.SplitContainer1.Height - YDimension
+                If myDoc.SplitContainer2.SplitterDistance > myDoc.SplitContainer2.Height - YDimension Then
+                    myDoc.SplitContainer2.SplitterDistance = myDoc.SplitContainer2.Height - YDimension
                 End If
             Catch ex As Exception
 
@@ -124,8 +125,8 @@ Public Class TransformControl
                                     For MyPathListIndex = 0 To TempGraphicObject.ChildGraphic(index1).PathPoints.Count - 1
                                         MyPathList.Add(ReturnPoint(SourceGraphicOject.ChildGraphic(index1).PathPoints.Item(MyPathListIndex), SourceGraphicOject2.ChildGraphic(index1).PathPoints.Item(MyPathListIndex), (k + 1) / (NumberOfCopies + 1)))
                                     Next
+                                    TempGraphicObject.ChildGraphic(index1).PathPoints = CopyClasses.CopyClass(MyPathList)
                                 End If
-                                TempGraphicObject.ChildGraphic(index1).PathPoints = CopyClasses.CopyClass(MyPathList)
                             Next
                         End If
 
