@@ -45,6 +45,7 @@ Public Class WPFCanvasControl
         Dim myPathGeometry As New PathGeometry()
         Dim myPathFigure As New PathFigure()
         Dim myPolyLineSegment As New PolyLineSegment()
+        If points.Length > 0 Then myPathFigure.StartPoint = New System.Windows.Point(points(0).X, points(0).Y)
         For Each pt In points
             myPolyLineSegment.Points.Add(New System.Windows.Point(pt.X, pt.Y))
         Next
