@@ -114,7 +114,7 @@ Public Class WelcomeScreen
                     Case "TitlePictureBox"
                         ' The image is downloaded synchronously, so the form's Load waits for it.
                         TitlePictureBox.Image = New Bitmap(New IO.MemoryStream(New WebClient().DownloadData(Tokens(2))))
-                        TitlePictureBox.BackgroundImageLayout = ImageLayout.Stretch
+                        TitlePictureBox.SizeMode = PictureBoxSizeMode.StretchImage
                     Case "WidgetPictureBox"
                         WidgetPictureBox.Image = New Bitmap(New IO.MemoryStream(New WebClient().DownloadData(Tokens(2))))
                         WidgetPictureBox.BackgroundImageLayout = ImageLayout.Stretch
