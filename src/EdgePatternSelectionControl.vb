@@ -56,8 +56,8 @@ Public Class EdgePatternSelectionControl
                 ' caps the splitter at 809.
                 MyDrawing.SplitContainer1.SplitterDistance = MyDrawing.SplitContainer1.Width - XDimension
             End If
-            If MyDrawing.SplitContainer2.SplitterDistance > MyDrawing.SplitContainer1.Height - YDimension Then
-                MyDrawing.SplitContainer2.SplitterDistance = MyDrawing.SplitContainer1.Height - YDimension
+            If MyDrawing.SplitContainer2.SplitterDistance > MyDrawing.SplitContainer2.Height - YDimension Then
+                MyDrawing.SplitContainer2.SplitterDistance = MyDrawing.SplitContainer2.Height - YDimension
             End If
         Catch ex As Exception
             '
@@ -82,16 +82,17 @@ Public Class EdgePatternSelectionControl
     End Sub
 
     Private Sub BrowseButton_Click(sender As Object, e As EventArgs) Handles BrowseButton.Click
-        Dim openFileDialog1 As OpenFileDialog = New OpenFileDialog()
+        Using openFileDialog1 As OpenFileDialog = New OpenFileDialog()
 
-        openFileDialog1.Title = "Open edge pattern files"
-        openFileDialog1.Filter = "Stitch Pattern files (*.edgpat)|*.edgpat"
-        openFileDialog1.InitialDirectory = StartUp.CommonApplicationDataFolderLocation + "\FillPatterns"
+            openFileDialog1.Title = "Open edge pattern files"
+            openFileDialog1.Filter = "Stitch Pattern files (*.edgpat)|*.edgpat"
+            openFileDialog1.InitialDirectory = StartUp.CommonApplicationDataFolderLocation + "\FillPatterns"
 
-        If (openFileDialog1.ShowDialog() = DialogResult.OK) Then
-            FileNameTextBox.Text = openFileDialog1.FileName
-            UpdateDesign(FileNameTextBox.Text)
-        End If
+            If (openFileDialog1.ShowDialog() = DialogResult.OK) Then
+                FileNameTextBox.Text = openFileDialog1.FileName
+                UpdateDesign(FileNameTextBox.Text)
+            End If
+        End Using
     End Sub
 
     Private Sub RebuildListButton_Click(sender As Object, e As EventArgs) Handles RebuildListButton.Click
