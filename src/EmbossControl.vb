@@ -18,7 +18,7 @@ Public Class EmbossControl
             Try
                 ' Keeps at least XDimension by YDimension pixels for the panel.
                 If MyDocument.SplitContainer1.SplitterDistance > MyDocument.SplitContainer1.Width - XDimension Then MyDocument.SplitContainer1.SplitterDistance = MyDocument.SplitContainer1.Width - XDimension
-                If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer1.Height - YDimension Then MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer1.Height - YDimension
+                If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer2.Height - YDimension Then MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer2.Height - YDimension
             Catch ex As Exception
 
             End Try
@@ -111,6 +111,7 @@ Public Class EmbossControl
                 If AllRadioButton.Checked Then
                     StartUp.MyTopForm.SetAndDraw3DView(Dummy, MyDocument.MyCanvasControl, False, 2)
                 End If
+                Dummy.Dispose()
             Else
                 StartUp.MyTopForm.Unset3DView(MyDocument.MyCanvasControl)
             End If
