@@ -65,6 +65,12 @@ Public Class ImportPESLetters
             Case "Colon_" : Return ":"
             Case "SemiColon_" : Return ";"
             Case "Question_" : Return "?"
+            Case "Slash_" : Return "/"
+            Case "BackSlash_" : Return "\"
+            Case "Asterisk_" : Return "*"
+            Case "LessThan_" : Return "<"
+            Case "GreaterThan_" : Return ">"
+            Case "Pipe_" : Return "|"
         End Select
         Return Name.Substring(0, 1)
     End Function
