@@ -66,9 +66,11 @@ Module JEFOutput
                 'open for binary
                 'start generating header
 
-                writeJef(MyStitchBlocks, FileStream, filename)
-
-				FileStream.Close()
+                Try
+                    writeJef(MyStitchBlocks, FileStream, filename)
+                Finally
+				    FileStream.Close()
+                End Try
 
 			End If
 		Next
