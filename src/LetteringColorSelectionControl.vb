@@ -32,7 +32,7 @@ Public Class LetteringColorSelectionControl
                 ' Moves the splitter only when it would leave less than XDimension pixels for this
                 ' panel.
                 If (MyChildDocument.SplitContainer1.SplitterDistance > (MyChildDocument.SplitContainer1.Width - XDimension)) Then MyChildDocument.SplitContainer1.SplitterDistance = (MyChildDocument.SplitContainer1.Width - XDimension)
-                If (MyChildDocument.SplitContainer2.SplitterDistance > (MyChildDocument.SplitContainer1.Height) - YDimension) Then MyChildDocument.SplitContainer2.SplitterDistance = (MyChildDocument.SplitContainer1.Height) - YDimension
+                If (MyChildDocument.SplitContainer2.SplitterDistance > (MyChildDocument.SplitContainer2.Height) - YDimension) Then MyChildDocument.SplitContainer2.SplitterDistance = (MyChildDocument.SplitContainer2.Height) - YDimension
             Catch ex As Exception
             End Try
             UpdateMe()
