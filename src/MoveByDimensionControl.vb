@@ -28,8 +28,8 @@ Public Class MoveByDimensionControl
                     If MyCurrentDocument.SplitContainer1.SplitterDistance > MyCurrentDocument.SplitContainer1.Width - XDimension Then
                         MyCurrentDocument.SplitContainer1.SplitterDistance = MyCurrentDocument.SplitContainer1.Width - XDimension
                     End If
-                    If MyCurrentDocument.SplitContainer2.SplitterDistance > MyCurrentDocument.SplitContainer1.Height - YDimension Then
-                        MyCurrentDocument.SplitContainer2.SplitterDistance = MyCurrentDocument.SplitContainer1.Height - YDimension
+                    If MyCurrentDocument.SplitContainer2.SplitterDistance > MyCurrentDocument.SplitContainer2.Height - YDimension Then
+                        MyCurrentDocument.SplitContainer2.SplitterDistance = MyCurrentDocument.SplitContainer2.Height - YDimension
                     End If
                 Catch ex As Exception
 
