@@ -26,8 +26,8 @@ Public Class StitchSimulatorControl
                 If MyDocument.SplitContainer1.SplitterDistance > MyDocument.SplitContainer1.Width - XDimension Then
                     MyDocument.SplitContainer1.SplitterDistance = MyDocument.SplitContainer1.Width - XDimension
                 End If
-                If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer1.Height - YDimension Then
-                    MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer1.Height - YDimension
+                If MyDocument.SplitContainer2.SplitterDistance > MyDocument.SplitContainer2.Height - YDimension Then
+                    MyDocument.SplitContainer2.SplitterDistance = MyDocument.SplitContainer2.Height - YDimension
                 End If
             Catch ex As Exception
             End Try
