@@ -695,12 +695,16 @@ Public Class JobsDrawingAndStitchTests
                 Dim Sections = Document.MySectionOrderingControl
                 Assert.Equal(3, Sections.SectionsDataGridView.RowCount)
                 Sections.ManualRadioButton.PerformClick()
+                ' The last section's start and end are reversed, and that stays with it as it moves.
+                ClickCell(Sections.SectionsDataGridView, 4, 2)
                 ClickCell(Sections.SectionsDataGridView, 1, 2)
                 Sections.UpButton.PerformClick()
                 Sections.UpdateButton.PerformClick()
                 Sections.OKButton.PerformClick()
                 Assert.Equal("Manual", U.EditFillOrder)
                 Assert.Equal({OrderBefore(0), OrderBefore(2), OrderBefore(1)}, U.SectionOrdering.Select(Function(Section) Section.SectionID))
+                Assert.True(U.SectionOrdering(OrderBefore(2)).IsStartStopReversed)
+                Assert.False(U.SectionOrdering(OrderBefore(1)).IsStartStopReversed)
                 Assert.False(Before.SequenceEqual(U.StichLinePoints))
             End Sub)
     End Sub

@@ -115,6 +115,28 @@ Public Class JobsEditingAndViewTests
     End Sub
 
     <Fact>
+    Public Sub JoinCurvesAppendsTheSecondCurveButLeavesACurvePickedTwiceAsItWas()
+        ProgramSession.Run(
+            Sub()
+                Dim HandlesWereShown = MainForm.CurveHandlesMenu.Checked
+                If Not HandlesWereShown Then MainForm.CurveHandlesMenu.PerformClick()
+                Try
+                    Dim Canvas = DocumentWith(NewLine(New PointF(0, 0), New PointF(200, 0), New PointF(400, 0)), NewLine(New PointF(400, 100), New PointF(600, 100)))
+                    MainForm.SelectAllMenu.PerformClick()
+                    MainForm.JoinCurvesMenu.PerformClick()
+                    ClickAt(Canvas, New PointF(0, 0))
+                    ClickAt(Canvas, New PointF(400, 0))
+                    Assert.Equal({New PointF(0, 0), New PointF(200, 0), New PointF(400, 0)}, Canvas.MyGraphicObjects(0).PathPoints)
+                    ClickAt(Canvas, New PointF(0, 0))
+                    ClickAt(Canvas, New PointF(600, 100))
+                    Assert.Equal(5, Canvas.MyGraphicObjects.Single.PathPoints.Count)
+                Finally
+                    If Not HandlesWereShown Then MainForm.CurveHandlesMenu.PerformClick()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CloseUncloseOpensTheShapeAndOffsetAddsAParallelCopyOutside()
         ProgramSession.Run(
             Sub()
@@ -177,6 +199,14 @@ Public Class JobsEditingAndViewTests
                 Pattern.OKButton.PerformClick()
                 Assert.Equal({0.0F, 100, 200, 300, 400}, Canvas.MyGraphicObjects.Select(Function(G) CSng(Math.Round(G.PathPoints(0).X))).ToArray)
                 Assert.Equal("Selecting", Canvas.CurrentMode)
+                ' Counts typed and then OK without a preview are the ones pasted.
+                Canvas = DocumentWith(NewLine(New PointF(0, 0), New PointF(50, 0)))
+                MainForm.SelectAllMenu.PerformClick()
+                MainForm.CreateLinearPatternFromSelectedObjectMenu.PerformClick()
+                Pattern = CType(MainForm.ActiveMdiChild, MyDocument).MyLinearPatternControl
+                Pattern.Direction1NumberTextBox.Text = "3"
+                Pattern.OKButton.PerformClick()
+                Assert.Equal(3, Canvas.MyGraphicObjects.Count)
             End Sub)
     End Sub
 

@@ -131,6 +131,14 @@ Public Class JobsFilesAndSettingsTests
                 Dim Hoops = Document.MyCanvasControl.MyGraphicObjects(0).MultiHoop
                 Assert.Equal(2, Hoops.Count)
                 Assert.Equal(1300, Hoops(0).Width)
+                ' A drag over the object's two hoop cells, columns 7 and 8, flips both hoops.
+                Dim Stitched = Hoops(0).IsStitched
+                Dim Grid = Document.GraphicObjectThumbnailGrid
+                Grid.ClearSelection()
+                Grid(7, 0).Selected = True
+                Grid(8, 0).Selected = True
+                GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Grid, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                Assert.Equal({Not Stitched, Not Stitched}, Hoops.Select(Function(Hoop) Hoop.IsStitched))
                 ' The first object's hoop is the grid of any document that shows it again.
                 Document.MyCanvasControl.MyGraphicObjects.Clear()
                 StartUp.AppSettings.Grid.Width = Width
