@@ -9,7 +9,7 @@ Module GraphicFunctions
 
     ''' <summary>
     ''' A new graphic with the default settings (slot 0 of the defaults file) in the current colour,
-    ''' built as CanvasControl.13.vb builds one.
+    ''' built as AddAddedHoleEmbossToObject (CanvasControl.AttachHolesAndUnderlay.vb) builds one.
     ''' </summary>
     Public Function CreateNewGraphObject() As GraphicOject
         Dim NewGraphic As New GraphicOject

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports RalnoFen
 
 ''' <summary>
-''' The handlers of TopForm.26.vb and the Handles clauses joined for issue 8, reached as the user
+''' The handlers of TopForm.ToolStripAndMenuHandlers.vb and their Handles clauses, reached as the user
 ''' reaches them: a click on the control (PerformClick) or a key typed in a text box.
 ''' </summary>
 <Collection("Program")>
