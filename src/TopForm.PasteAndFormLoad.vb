@@ -14,25 +14,24 @@ Partial Public Class TopForm
             MakeAnImageGraphic(CType(Myimage, Bitmap), PasteOffsetX, PasteOffsetY)
             Exit Sub
         End If
-        Dim OldGroupGuids As New List(Of Guid)
-        Dim NewGroupGuids As New List(Of Guid)
-        ' Pairs each distinct source group GUID (kept in NewGroupGuids) with a fresh GUID at the
-        ' same index in OldGroupGuids, so pasted groups stay grouped but separate from the
+        Dim PastedGroupGuids As New List(Of Guid)
+        Dim SourceGroupGuids As New List(Of Guid)
+        ' Pairs each distinct source group GUID in SourceGroupGuids with a fresh GUID at the
+        ' same index in PastedGroupGuids, so pasted groups stay grouped but separate from the
         ' originals.
         For Each MyObject In MyCutCopyPasteGraphic
             If MyObject.GroupGUID <> Guid.Empty Then
-                ' True here means the GUID has not been recorded yet; each source group is listed
-                ' only once.
-                Dim found As Boolean = True
-                For Each item In NewGroupGuids
+                ' Each source group is listed only once.
+                Dim IsNewGroup As Boolean = True
+                For Each item In SourceGroupGuids
                     If item = MyObject.GroupGUID Then
-                        found = False
+                        IsNewGroup = False
                         Exit For
                     End If
                 Next
-                If found Then
-                    NewGroupGuids.Add(MyObject.GroupGUID)
-                    OldGroupGuids.Add(Guid.NewGuid)
+                If IsNewGroup Then
+                    SourceGroupGuids.Add(MyObject.GroupGUID)
+                    PastedGroupGuids.Add(Guid.NewGuid)
                 End If
             End If
         Next
@@ -76,9 +75,9 @@ Partial Public Class TopForm
                 If MyDoc.MyCanvasControl.MyGraphicObjects.Last.GroupGUID <> Guid.Empty Then
                     ' Swaps the source group GUID for its fresh counterpart, e.g. source group G1
                     ' maps to new GUID N1 at the same index.
-                    For I = 0 To NewGroupGuids.Count - 1
-                        If NewGroupGuids(I) = MyDoc.MyCanvasControl.MyGraphicObjects.Last.GroupGUID Then
-                            MyDoc.MyCanvasControl.MyGraphicObjects.Last.GroupGUID = OldGroupGuids(I)
+                    For I = 0 To SourceGroupGuids.Count - 1
+                        If SourceGroupGuids(I) = MyDoc.MyCanvasControl.MyGraphicObjects.Last.GroupGUID Then
+                            MyDoc.MyCanvasControl.MyGraphicObjects.Last.GroupGUID = PastedGroupGuids(I)
                         End If
                     Next
                 End If
