@@ -384,11 +384,9 @@ Public Class PointEditorForm
         Dim PointY As Single
         PointX = 0
         PointY = 0
-        Dim MyPointsText As String
-        ' MyCenterPointsText carries the GeneralShapeOutside text and MySidePointsText carries the
-        ' GeneralShapeMiddle text.
-        Dim MyCenterPointsText As String
-        Dim MySidePointsText As String
+        Dim MyInsidePointsText As String
+        Dim MyOutsidePointsText As String
+        Dim MyMiddlePointsText As String
         Dim MyPointsTypeText As String
         Dim MyNodeSnapsText As String
 
@@ -397,9 +395,9 @@ Public Class PointEditorForm
             Exit Sub
         End If
 
-        MyPointsText = "GeneralShapeInside = {"
-        MyCenterPointsText = "GeneralShapeOutside = {"
-        MySidePointsText = "GeneralShapeMiddle = {"
+        MyInsidePointsText = "GeneralShapeInside = {"
+        MyOutsidePointsText = "GeneralShapeOutside = {"
+        MyMiddlePointsText = "GeneralShapeMiddle = {"
         MyPointsTypeText = "GeneralShapeTypes = {"
         MyNodeSnapsText = "NodeSnapsString = {"
 
@@ -408,12 +406,12 @@ Public Class PointEditorForm
                 For j = 0 To MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints.Count - 1
                     PointX = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(j).X
                     PointY = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(j).Y
-                    MyPointsText = MyPointsText & "New PointF(" & PointX & "," & PointY & ")"
+                    MyInsidePointsText = MyInsidePointsText & "New PointF(" & PointX & "," & PointY & ")"
                     If j <> MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints.Count - 1 Then
-                        MyPointsText = MyPointsText & ", "
+                        MyInsidePointsText = MyInsidePointsText & ", "
                     End If
                 Next j
-                MyPointsText = MyPointsText & "}"
+                MyInsidePointsText = MyInsidePointsText & "}"
 
                 For k = 0 To GraphicPointsDataGrid.RowCount - 1
                     MyPointsTypeText = MyPointsTypeText & Chr(34) & GraphicPointsDataGrid.Item(3, k).EditedFormattedValue & Chr(34)
@@ -434,24 +432,24 @@ Public Class PointEditorForm
                 For m = 0 To MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints.Count - 1
                     PointX = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(m).X
                     PointY = MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(m).Y
-                    MyCenterPointsText = MyCenterPointsText & "New PointF(" & PointX & "," & PointY & ")"
+                    MyOutsidePointsText = MyOutsidePointsText & "New PointF(" & PointX & "," & PointY & ")"
                     If m <> MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints.Count - 1 Then
-                        MyCenterPointsText = MyCenterPointsText & ", "
+                        MyOutsidePointsText = MyOutsidePointsText & ", "
                     End If
                 Next m
-                MyCenterPointsText = MyCenterPointsText & "}"
+                MyOutsidePointsText = MyOutsidePointsText & "}"
 
                 For n = 0 To MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints.Count - 1
                     ' This reads ChildGraphic(0) at every index of ChildGraphic(1), so it needs
                     ' the inside child to have at least as many points.
                     PointX = (MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(n).X + MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(n).X) / 2
                     PointY = (MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(0).PathPoints(n).Y + MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints(n).Y) / 2
-                    MySidePointsText = MySidePointsText & "New PointF(" & PointX & "," & PointY & ")"
+                    MyMiddlePointsText = MyMiddlePointsText & "New PointF(" & PointX & "," & PointY & ")"
                     If n <> MyDocument.MyCanvasControl.MyGraphicObjects(i).ChildGraphic(1).PathPoints.Count - 1 Then
-                        MySidePointsText = MySidePointsText & ", "
+                        MyMiddlePointsText = MyMiddlePointsText & ", "
                     End If
                 Next n
-                MySidePointsText = MySidePointsText & "}"
+                MyMiddlePointsText = MyMiddlePointsText & "}"
 
                 Exit For
             End If
@@ -460,7 +458,7 @@ Public Class PointEditorForm
         Clipboard.Clear()
         ' Lines go out in the order Inside, Middle, Outside, types, snaps. With no selected Satin
         ' graphic, each line is only its opening text.
-        Clipboard.SetText(MyPointsText & vbCrLf & MySidePointsText & vbCrLf & MyCenterPointsText & vbCrLf & MyPointsTypeText & vbCrLf & MyNodeSnapsText)
+        Clipboard.SetText(MyInsidePointsText & vbCrLf & MyMiddlePointsText & vbCrLf & MyOutsidePointsText & vbCrLf & MyPointsTypeText & vbCrLf & MyNodeSnapsText)
     End Sub
 
     Private Sub PointEditorForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
