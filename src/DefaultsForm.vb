@@ -23,7 +23,7 @@ Public Class DefaultsForm
 
     ''' <summary>
     ''' Fills a grid with the rows of MyGraphic. Which rows get a value and choices depends on the
-    ''' grid's Name. A grid with any other name matches no Case and keeps whatever Blank value came
+    ''' grid's Name. A grid with any other name matches no Case and keeps whatever ShowRows value came
     ''' before.
     ''' </summary>
     Public Sub UpdateDialog(ByVal MySettingsList As SettingsList.SettingsList, ByVal MyGraphic As GraphicOject)
@@ -32,31 +32,31 @@ Public Class DefaultsForm
         ' order of the Add calls below.
         MySettingsList.Item.Clear()
         Dim MyColors(64) As String
-        Dim Blank As Boolean = True
+        Dim ShowRows As Boolean = True
         With MySettingsList
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "CutlineSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "TackDownSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "TopStitchesSettingsGrid"
-                    Blank = True
+                    ShowRows = True
             End Select
-            ' Blank, the last argument, is chosen per grid by the Select blocks. Every Misc row
+            ' ShowRows, the last argument, is chosen per grid by the Select blocks. Every Misc row
             ' gets True on all five grids.
-            .Item.Add("LockAtStart", MyGraphic.LockAtStart, False, "Misc", "Set if a locking stitch will be placed at the start of this object.", Blank)
-            .Item.Add("LockAtEnd", MyGraphic.LockAtEnd, False, "Misc", "Set if a locking stitch will be placed at the end of this object.", Blank)
-            .Item.Add("AddTrimAndStop", MyGraphic.AddTrimAndStop, False, "Misc", "Set to true to put a trim and stop at the end of this object.", Blank)
-            .Item.Add("GroupColors", MyGraphic.GroupColors, False, "Misc", "If true the same colors will be grouped together.  This applies to this graphic as well as previous and following graphics that are set to GroupedColors", Blank)
-            .Item.Add("GroupApplique", MyGraphic.GroupApplique, False, "Misc", "If true the same applique types will be grouped together.  This applies to this graphic as well as previous and following graphics that are set to GroupedApplique", Blank)
-            .Item.Add("LockType", "", False, "Misc", "The type of lock applied", Blank)
-            If Blank Then
+            .Item.Add("LockAtStart", MyGraphic.LockAtStart, False, "Misc", "Set if a locking stitch will be placed at the start of this object.", ShowRows)
+            .Item.Add("LockAtEnd", MyGraphic.LockAtEnd, False, "Misc", "Set if a locking stitch will be placed at the end of this object.", ShowRows)
+            .Item.Add("AddTrimAndStop", MyGraphic.AddTrimAndStop, False, "Misc", "Set to true to put a trim and stop at the end of this object.", ShowRows)
+            .Item.Add("GroupColors", MyGraphic.GroupColors, False, "Misc", "If true the same colors will be grouped together.  This applies to this graphic as well as previous and following graphics that are set to GroupedColors", ShowRows)
+            .Item.Add("GroupApplique", MyGraphic.GroupApplique, False, "Misc", "If true the same applique types will be grouped together.  This applies to this graphic as well as previous and following graphics that are set to GroupedApplique", ShowRows)
+            .Item.Add("LockType", "", False, "Misc", "The type of lock applied", ShowRows)
+            If ShowRows Then
                 ' Item(.Item.Count - 1) is the row just added. Choices are attached before Value
-                ' is set, and only when Blank is True; otherwise the row keeps the empty string it
+                ' is set, and only when ShowRows is True; otherwise the row keeps the empty string it
                 ' was added with.
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyLockTypes, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.LockType
@@ -64,15 +64,15 @@ Public Class DefaultsForm
 
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TopStitchesSettingsGrid"
-                    Blank = False
+                    ShowRows = False
             End Select
 
             ' A missing MonogramText becomes empty on this copy only. The stored slot receives it
@@ -82,18 +82,18 @@ Public Class DefaultsForm
             ' the four applique step grids, but stays empty on the Default grid.
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "PlacementLineSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "CutlineSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "TackDownSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "TopStitchesSettingsGrid"
-                    Blank = True
+                    ShowRows = True
             End Select
-            .Item.Add("Type", "", False, "Stitches", "The type of a stitch: single, triple, satin, fill, lettering, ...", Blank)
-            If Blank Then
+            .Item.Add("Type", "", False, "Stitches", "The type of a stitch: single, triple, satin, fill, lettering, ...", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyTypeOfStichLines, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.TypeOfStichLine
             End If
@@ -102,18 +102,18 @@ Public Class DefaultsForm
             ' True everywhere, and the Satin block, which also includes Tackdown and TopStitches.
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TopStitchesSettingsGrid"
-                    Blank = False
+                    ShowRows = False
             End Select
-            .Item.Add("AppliqueStep", "", False, "Stitches", "The applique step, if not an applique step set to TopStitches", Blank)
-            If Blank Then
+            .Item.Add("AppliqueStep", "", False, "Stitches", "The applique step, if not an applique step set to TopStitches", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyTypeOfAppliqueStep, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.AppliqueStep
             End If
@@ -122,179 +122,179 @@ Public Class DefaultsForm
             ' a millimetre, so 25 means 2.5 mm.
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "CutlineSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "TackDownSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "TopStitchesSettingsGrid"
-                    Blank = True
+                    ShowRows = True
             End Select
-            .Item.Add("Length", MyGraphic.StichLength, False, "Stitches", "Length of Stitch in tenths of a millimeter", Blank)
-            .Item.Add("AddStitchesToLines", MyGraphic.AddStitchesToLines, False, "Stitches", "Set if stitches will be added to lines longer than the stitch length.", Blank)
+            .Item.Add("Length", MyGraphic.StichLength, False, "Stitches", "Length of Stitch in tenths of a millimeter", ShowRows)
+            .Item.Add("AddStitchesToLines", MyGraphic.AddStitchesToLines, False, "Stitches", "Set if stitches will be added to lines longer than the stitch length.", ShowRows)
             ' Unlike its neighbours, this row's third and last arguments follow AddStitchesToLines
-            ' instead of Blank, so it tracks that checkbox. Its choices still depend on Blank,
+            ' instead of ShowRows, so it tracks that checkbox. Its choices still depend on ShowRows,
             ' which is True on every grid at this point.
             .Item.Add("AddStitchesType", "", CBool(Not MyGraphic.AddStitchesToLines), "Stitches", "How the stitches are added to lines longer than the stitch length.", MyGraphic.AddStitchesToLines)
-            If Blank Then
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyTypeOfAddStitches, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.AddStitchesToLinesType
             End If
-            .Item.Add("NumberOfSplits", MyGraphic.NumberOfSplits, False, "Stitches", "This is the number splits the long line will be split into.  For example a value of 1 is no split.", Blank)
-            .Item.Add("NumberOfSplitsOffset", MyGraphic.NumberOfSplitsOffset, False, "Stitches", "This is the offset from the normal split stitch point in one hundreds of percent segment length.  For example .2 is 20 percent.", Blank)
-            .Item.Add("FillFilename", MyGraphic.Filename, False, "Stitches", "The file filename for add stitches to lines.", Blank)
+            .Item.Add("NumberOfSplits", MyGraphic.NumberOfSplits, False, "Stitches", "This is the number splits the long line will be split into.  For example a value of 1 is no split.", ShowRows)
+            .Item.Add("NumberOfSplitsOffset", MyGraphic.NumberOfSplitsOffset, False, "Stitches", "This is the offset from the normal split stitch point in one hundreds of percent segment length.  For example .2 is 20 percent.", ShowRows)
+            .Item.Add("FillFilename", MyGraphic.Filename, False, "Stitches", "The file filename for add stitches to lines.", ShowRows)
 
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TopStitchesSettingsGrid"
-                    Blank = False
+                    ShowRows = False
             End Select
-            .Item.Add("Closed", MyGraphic.Closed, False, "Stitches", "Closes the figure.", Blank)
+            .Item.Add("Closed", MyGraphic.Closed, False, "Stitches", "Closes the figure.", ShowRows)
 
 
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TopStitchesSettingsGrid"
-                    Blank = False
+                    ShowRows = False
             End Select
-            .Item.Add("NumberOfCutters", MyGraphic.NumberOfCutters, False, "Cutwork", "2 Needles Red and Yellow, 4 Needles Red, Yellow, Green, Blue", Blank)
-            If Blank Then
+            .Item.Add("NumberOfCutters", MyGraphic.NumberOfCutters, False, "Cutwork", "2 Needles Red and Yellow, 4 Needles Red, Yellow, Green, Blue", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyTypeOfCutterTypes, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.NumberOfCutters
             End If
-            .Item.Add("CutLineLength", MyGraphic.CutLineLength, False, "Cutwork", "The length of the cutline between securing tabs in tenth of a millimeter.", Blank)
-            .Item.Add("TabSize", MyGraphic.TabSize, False, "Cutwork", "The size of the securing tabs in tenths of a millimeter.  If set to zero no securing tabs will be used.", Blank)
-            .Item.Add("CutterSpacing", MyGraphic.CutterSpacing, False, "Cutwork", "The spacing of the cuts by the cutwork needle in tenths of a millimeter.", Blank)
+            .Item.Add("CutLineLength", MyGraphic.CutLineLength, False, "Cutwork", "The length of the cutline between securing tabs in tenth of a millimeter.", ShowRows)
+            .Item.Add("TabSize", MyGraphic.TabSize, False, "Cutwork", "The size of the securing tabs in tenths of a millimeter.  If set to zero no securing tabs will be used.", ShowRows)
+            .Item.Add("CutterSpacing", MyGraphic.CutterSpacing, False, "Cutwork", "The spacing of the cuts by the cutwork needle in tenths of a millimeter.", ShowRows)
 
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TopStitchesSettingsGrid"
-                    Blank = False
+                    ShowRows = False
             End Select
-            .Item.Add("ShapeLettersType", "", False, "Lettering", "Different letter shaping types.", Blank)
-            If Blank Then
+            .Item.Add("ShapeLettersType", "", False, "Lettering", "Different letter shaping types.", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(ShapeLettersTypes, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.ShapeLettersType
             End If
-            .Item.Add("1 Placement", MyGraphic.UsePlacementLine, False, "Lettering", "If set to true the placement line will be stitched.", Blank)
-            .Item.Add("2 CuttingLine", MyGraphic.UseCuttingLine, False, "Lettering", "If set to true the cutting line will be stitched.", Blank)
-            .Item.Add("3 Tackdown", MyGraphic.UseTackdown, False, "Lettering", "If set to true the tackdown line will be sticthed.", Blank)
-            .Item.Add("4 TopStitch", MyGraphic.UseTopStitch, False, "Lettering", "If set to true the Top Stitch will be sticthed.", Blank)
-            .Item.Add("AppliqueSatinWidth", MyGraphic.AppliqueSatinWidth, False, "Lettering", "The width of the satin in the applique letter.", Blank)
+            .Item.Add("1 Placement", MyGraphic.UsePlacementLine, False, "Lettering", "If set to true the placement line will be stitched.", ShowRows)
+            .Item.Add("2 CuttingLine", MyGraphic.UseCuttingLine, False, "Lettering", "If set to true the cutting line will be stitched.", ShowRows)
+            .Item.Add("3 Tackdown", MyGraphic.UseTackdown, False, "Lettering", "If set to true the tackdown line will be sticthed.", ShowRows)
+            .Item.Add("4 TopStitch", MyGraphic.UseTopStitch, False, "Lettering", "If set to true the Top Stitch will be sticthed.", ShowRows)
+            .Item.Add("AppliqueSatinWidth", MyGraphic.AppliqueSatinWidth, False, "Lettering", "The width of the satin in the applique letter.", ShowRows)
 
 
             ' Satin and underlay rows are filled on the Default, Tackdown and TopStitches grids,
             ' but not on PlacementLine or CutLine.
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "TopStitchesSettingsGrid"
-                    Blank = True
+                    ShowRows = True
             End Select
-            .Item.Add("CurveCloseness", MyGraphic.CurveCloseness, False, "Satin", "Increasing makes curve fit lines coarser", Blank)
-            .Item.Add("SatinWidthInside", MyGraphic.SatinWidthInside, False, "Satin", "Width of Inside Satin Border in tenths of a millimeters", Blank)
-            .Item.Add("SatinWidthOutside", MyGraphic.SatinWidthOutside, False, "Satin", "Width of Outside Satin Border in tenths of a millimeters", Blank)
-            .Item.Add("SatinSpacing", MyGraphic.SatinSpacing, False, "Satin", "Spacing Between Stitches in tenths of a millimeter", Blank)
-            .Item.Add("SatinEditType", "", False, "Satin", "Line, offsets line segments, curve, offsets original curve.", Blank)
-            If Blank Then
+            .Item.Add("CurveCloseness", MyGraphic.CurveCloseness, False, "Satin", "Increasing makes curve fit lines coarser", ShowRows)
+            .Item.Add("SatinWidthInside", MyGraphic.SatinWidthInside, False, "Satin", "Width of Inside Satin Border in tenths of a millimeters", ShowRows)
+            .Item.Add("SatinWidthOutside", MyGraphic.SatinWidthOutside, False, "Satin", "Width of Outside Satin Border in tenths of a millimeters", ShowRows)
+            .Item.Add("SatinSpacing", MyGraphic.SatinSpacing, False, "Satin", "Spacing Between Stitches in tenths of a millimeter", ShowRows)
+            .Item.Add("SatinEditType", "", False, "Satin", "Line, offsets line segments, curve, offsets original curve.", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyTypeOfSatinEditTypes, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.SatinEditType
             End If
 
-            .Item.Add("EdgeOffsetType", "", False, "Satin", "Different satin edge treatments.", Blank)
-            If Blank Then
+            .Item.Add("EdgeOffsetType", "", False, "Satin", "Different satin edge treatments.", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyTypeOFeatherEdgeTypes, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.FeatherEdgeType
             End If
 
-            .Item.Add("EdgeOffsetOutside", MyGraphic.FeatherOutside, False, "Satin", "Percentage of feature 1 = 100%", Blank)
-            .Item.Add("EdgeOffsetInside", MyGraphic.FeatherInside, False, "Satin", "Percentage of feature 1 = 100%", Blank)
-            .Item.Add("EndPointSameOpposite", "", False, "Satin", "Same will start and end at the same end of the satin, Opposite will start at one end and stop at the opposite end of the satin.", Blank)
-            If Blank Then
+            .Item.Add("EdgeOffsetOutside", MyGraphic.FeatherOutside, False, "Satin", "Percentage of feature 1 = 100%", ShowRows)
+            .Item.Add("EdgeOffsetInside", MyGraphic.FeatherInside, False, "Satin", "Percentage of feature 1 = 100%", ShowRows)
+            .Item.Add("EndPointSameOpposite", "", False, "Satin", "Same will start and end at the same end of the satin, Opposite will start at one end and stop at the opposite end of the satin.", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyStartEndPointType, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.StartEndPoint
             End If
 
-            .Item.Add("UnderlayType", "", False, "Satin", "None is no underlay, single is single underlay, Zigzag is a zigzag underlay...", Blank)
-            If Blank Then
+            .Item.Add("UnderlayType", "", False, "Satin", "None is no underlay, single is single underlay, Zigzag is a zigzag underlay...", ShowRows)
+            If ShowRows Then
                 .Item(.Item.Count - 1).Choices = New CustomChoices(MyUnderLayType, False)
                 .Item(.Item.Count - 1).Value = MyGraphic.UnderlayType
             End If
-            .Item.Add("UnderlayOffset", MyGraphic.UnderlayOffset, False, "Underlay", "Offset from graphic edge in tenths of a millimeter", Blank)
-            .Item.Add("UnderlaySpacing", MyGraphic.UnderlaySpacing, False, "Underlay", "Spacing of underlay in tenths of a millimeter", Blank)
+            .Item.Add("UnderlayOffset", MyGraphic.UnderlayOffset, False, "Underlay", "Offset from graphic edge in tenths of a millimeter", ShowRows)
+            .Item.Add("UnderlaySpacing", MyGraphic.UnderlaySpacing, False, "Underlay", "Spacing of underlay in tenths of a millimeter", ShowRows)
 
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TopStitchesSettingsGrid"
-                    Blank = False
+                    ShowRows = False
             End Select
-            .Item.Add("Angle", MyGraphic.Angle, False, "Fill", "The angle Of the fill pattern", Blank)
-            .Item.Add("Spacing", MyGraphic.Spacing, False, "Fill", "The spacing between the lines Of the fill pattern", Blank)
-            .Item.Add("SpacingMax", MyGraphic.SpacingMax, False, "Fill", "The max spacing between the lines Of the fill pattern If Using a gradient fill.", Blank)
-            .Item.Add("FillPatternIncX", MyGraphic.PatternIncX, False, "Fill", "The scale Of the pattern larger numbers make it smaller In x", Blank)
-            .Item.Add("FillPatternIncY", MyGraphic.PatternIncY, False, "Fill", "The scale Of the pattern larger numbers make it smaller In y", Blank)
-            .Item.Add("FillOffsetX", MyGraphic.FillOffsetX, False, "Fill", "The scale Of the pattern larger numbers make it smaller In x", Blank)
-            .Item.Add("FillOffsetY", MyGraphic.FillOffsetY, False, "Fill", "The scale Of the pattern larger numbers make it smaller In y", Blank)
-            .Item.Add("SoftFillEdge", MyGraphic.SoftFillEdge, False, "Fill", "If True one point Is at the End Of every two stitch rows.", Blank)
-            .Item.Add("EmbossWidth", MyGraphic.EmbossWidth, False, "Fill", "The width in 10ths of a millimeter of the emboss.", Blank)
-            .Item.Add("EmbossStitchEdges", MyGraphic.EmbossStitchEdges, False, "Fill", "If True two points are place one for each end of the emboss.", Blank)
+            .Item.Add("Angle", MyGraphic.Angle, False, "Fill", "The angle Of the fill pattern", ShowRows)
+            .Item.Add("Spacing", MyGraphic.Spacing, False, "Fill", "The spacing between the lines Of the fill pattern", ShowRows)
+            .Item.Add("SpacingMax", MyGraphic.SpacingMax, False, "Fill", "The max spacing between the lines Of the fill pattern If Using a gradient fill.", ShowRows)
+            .Item.Add("FillPatternIncX", MyGraphic.PatternIncX, False, "Fill", "The scale Of the pattern larger numbers make it smaller In x", ShowRows)
+            .Item.Add("FillPatternIncY", MyGraphic.PatternIncY, False, "Fill", "The scale Of the pattern larger numbers make it smaller In y", ShowRows)
+            .Item.Add("FillOffsetX", MyGraphic.FillOffsetX, False, "Fill", "The scale Of the pattern larger numbers make it smaller In x", ShowRows)
+            .Item.Add("FillOffsetY", MyGraphic.FillOffsetY, False, "Fill", "The scale Of the pattern larger numbers make it smaller In y", ShowRows)
+            .Item.Add("SoftFillEdge", MyGraphic.SoftFillEdge, False, "Fill", "If True one point Is at the End Of every two stitch rows.", ShowRows)
+            .Item.Add("EmbossWidth", MyGraphic.EmbossWidth, False, "Fill", "The width in 10ths of a millimeter of the emboss.", ShowRows)
+            .Item.Add("EmbossStitchEdges", MyGraphic.EmbossStitchEdges, False, "Fill", "If True two points are place one for each end of the emboss.", ShowRows)
 
             Select Case MySettingsList.Name
                 Case "DefaultSettingsGrid"
-                    Blank = True
+                    ShowRows = True
                 Case "PlacementLineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "CutlineSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TackDownSettingsGrid"
-                    Blank = False
+                    ShowRows = False
                 Case "TopStitchesSettingsGrid"
-                    Blank = False
+                    ShowRows = False
             End Select
-            .Item.Add("DrawConnectionPaths", MyGraphic.DrawConnectionPaths, False, "MotifFill", "If set will draw path along the border to connect each segment.", Blank)
-            .Item.Add("AutoMotif", MyGraphic.MotifAuto, False, "MotifFill", "Patterns will be applied directly, if set to manual motifs are added using the add motif tool.", Blank)
-            .Item.Add("AlternateColumns", MyGraphic.AlternateColumns, False, "MotifFill", "Each column of the pattern will stitch top bottom then bottom top and repeat.  This will only work if your pattern is reversible.", Blank)
-            .Item.Add("MotifOffsetY", MyGraphic.MotifOffsetY, False, "MotifFill", "Every other column is offset this amount.", Blank)
-            .Item.Add("Gap", MyGraphic.Gap, False, "MotifFill", "The gap between columns of patterns.", Blank)
-            ' Opacity sits in the Image category but takes the Blank value of the MotifFill block,
+            .Item.Add("DrawConnectionPaths", MyGraphic.DrawConnectionPaths, False, "MotifFill", "If set will draw path along the border to connect each segment.", ShowRows)
+            .Item.Add("AutoMotif", MyGraphic.MotifAuto, False, "MotifFill", "Patterns will be applied directly, if set to manual motifs are added using the add motif tool.", ShowRows)
+            .Item.Add("AlternateColumns", MyGraphic.AlternateColumns, False, "MotifFill", "Each column of the pattern will stitch top bottom then bottom top and repeat.  This will only work if your pattern is reversible.", ShowRows)
+            .Item.Add("MotifOffsetY", MyGraphic.MotifOffsetY, False, "MotifFill", "Every other column is offset this amount.", ShowRows)
+            .Item.Add("Gap", MyGraphic.Gap, False, "MotifFill", "The gap between columns of patterns.", ShowRows)
+            ' Opacity sits in the Image category but takes the ShowRows value of the MotifFill block,
             ' so only the Default grid fills it.
-            .Item.Add("Opacity", MyGraphic.Opacity, False, "Image", "The opacity Of the image", Blank)
+            .Item.Add("Opacity", MyGraphic.Opacity, False, "Image", "The opacity Of the image", ShowRows)
 
 
         End With
