@@ -61,8 +61,7 @@ Public Class PrintProject
         Dim dr As DialogResult = PrintDialog1.ShowDialog()
 
         If dr = Windows.Forms.DialogResult.OK Then
-            ' 0 is PrintRange.AllPages, so the range is widened to every previewed page.
-            If PrintDialog1.PrinterSettings.PrintRange = 0 Then
+            If PrintDialog1.PrinterSettings.PrintRange = Printing.PrintRange.AllPages Then
                 PrintDialog1.PrinterSettings.FromPage = 1
                 PrintDialog1.PrinterSettings.ToPage = PageHoop.Count
             End If
@@ -206,19 +205,19 @@ Public Class PrintProject
             ' Only the first stitched object in colour order decides the units for the whole page.
             For Each graphicobj In SortedList
                 If graphicobj.MultiHoop(CurrentHoop).IsStitched Then
-                    If graphicobj.MultiHoop(CurrentHoop).Units = 0 Then
+                    If graphicobj.MultiHoop(CurrentHoop).Units = Grid.GridUnits.Millimeters Then
                         ' The divisors treat one design unit as 0.1 mm: 10000 per metre and 100
                         ' per centimetre.
                         ProjectLength = 10000
                         PrintMeasurement = 100.0
                         DisplayUnit = " m"
                         DisplayUnitLabel = " cm"
-                    ElseIf graphicobj.MultiHoop(CurrentHoop).Units = 1 Then
+                    ElseIf graphicobj.MultiHoop(CurrentHoop).Units = Grid.GridUnits.Centimeters Then
                         ProjectLength = 10000
                         PrintMeasurement = 100.0
                         DisplayUnit = " m"
                         DisplayUnitLabel = " cm"
-                    ElseIf graphicobj.MultiHoop(CurrentHoop).Units = 2 Then
+                    ElseIf graphicobj.MultiHoop(CurrentHoop).Units = Grid.GridUnits.Inches Then
                         ' At 0.1 mm per unit, 9144 units make one yard and 254 make one inch.
                         ProjectLength = 9144 ' 10 yds in mm
                         PrintMeasurement = 254.0
@@ -447,15 +446,15 @@ Public Class PrintProject
         Dim ColorStitch As New Pen(Misc.GetColorFromIndex(MyStitchBlock.ColorIndex), 1.0)
         Dim ThumbNailImage As New Bitmap(1, 1)
 
-        Dim Hmm As New Drawing2D.GraphicsPath()
+        Dim BlockPath As New Drawing2D.GraphicsPath()
         Dim AMatrix As New Drawing2D.Matrix()
         Dim OriginalCopy As New List(Of Drawing2D.GraphicsPath)
 
         For i As Integer = 0 To MyStitchBlock.MyPoints.Count - 2
-            Hmm.AddLine(MyStitchBlock.MyPoints(i), MyStitchBlock.MyPoints(i + 1))
+            BlockPath.AddLine(MyStitchBlock.MyPoints(i), MyStitchBlock.MyPoints(i + 1))
         Next
 
-        Dim BoundingBox As RectangleF = Hmm.GetBounds()
+        Dim BoundingBox As RectangleF = BlockPath.GetBounds()
         Dim mywidth As Single = BoundingBox.Width
         Dim myheight As Single = BoundingBox.Height
         If mywidth > myheight Then
@@ -468,15 +467,15 @@ Public Class PrintProject
         newGraphic.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.None
         newGraphic.Clear(Color.White)
         AMatrix.Translate(-BoundingBox.Left + 0.1 * mywidth, -BoundingBox.Top + 0.1 * myheight)
-        Hmm.Transform(AMatrix)
-        Dim MyRedPen As New Pen(Misc.GetColorFromIndex(MyStitchBlock.ColorIndex), 3)
-        newGraphic.DrawPath(MyRedPen, Hmm)
-        MyRedPen.Dispose()
+        BlockPath.Transform(AMatrix)
+        Dim BlockPen As New Pen(Misc.GetColorFromIndex(MyStitchBlock.ColorIndex), 3)
+        newGraphic.DrawPath(BlockPen, BlockPath)
+        BlockPen.Dispose()
         newGraphic.Dispose()
         ColorStitch.Dispose()
         ThumbNailImage.Dispose()
         AMatrix.Dispose()
-        Hmm.Dispose()
+        BlockPath.Dispose()
 
         CreateThumbnails = CopyClasses.CopyBySerialization(TempBit)
         TempBit.Dispose()
