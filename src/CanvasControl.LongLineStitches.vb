@@ -161,7 +161,7 @@ Partial Public Class CanvasControl
                 Dim tempPatternForStitchBoolPattern(0, 0) As Boolean
                 Dim PatternForStitchGraphic As New GraphicOject
                 Dim OpenFlag As Boolean
-                Dim BooleanThatIsNotUsed As Boolean = StartUp.MyTopForm.Open(Graphic.Filename, tempPatternForStitchBoolPattern, OpenFlag)
+                Dim PatternOpened As Boolean = StartUp.MyTopForm.Open(Graphic.Filename, tempPatternForStitchBoolPattern, OpenFlag)
 
                 Dim tempGraphic As GraphicOject
                 Dim FillOffsetXForStitchFill As Integer = Graphic.FillOffsetX
@@ -224,7 +224,7 @@ Partial Public Class CanvasControl
                 Next
                 ' The result of opening the main pattern is only checked here, after the emboss
                 ' regions are built. False leaves the graphic's points unchanged.
-                If BooleanThatIsNotUsed = False Then
+                If PatternOpened = False Then
                     RegionList.ForEach(Sub(RegionToDispose) RegionToDispose.Dispose())
                     Exit Sub
                 End If
@@ -407,7 +407,7 @@ Partial Public Class CanvasControl
                 Dim tempPatternForStitchBoolPattern(0, 0) As Boolean
                 Dim PatternForStitchGraphic As New GraphicOject
                 Dim OpenFlag As Boolean
-                Dim BooleanThatIsNotUsed As Boolean = StartUp.MyTopForm.Open(Graphic.Filename, tempPatternForStitchBoolPattern, OpenFlag)
+                Dim PatternOpened As Boolean = StartUp.MyTopForm.Open(Graphic.Filename, tempPatternForStitchBoolPattern, OpenFlag)
 
                 Dim FillOffsetXForStitchFill As Integer = Graphic.FillOffsetX
                 Dim FillOffsetYForStitchFill As Integer
@@ -415,7 +415,7 @@ Partial Public Class CanvasControl
                 Dim SatinShapeCurve As New GraphicOject
 
                 ' Unlike the FillPattern case, this returns before any child is read.
-                If BooleanThatIsNotUsed = False Then Exit Sub
+                If PatternOpened = False Then Exit Sub
                 ' Only the first child marked IsSatinShapeCurve serves as the guide curve.
                 For EcCount = 0 To Graphic.ChildGraphic.Count - 1
                     SatinShapeCurve = CopyClasses.CopyClass(Graphic.ChildGraphic(EcCount))
