@@ -185,7 +185,7 @@ Module ProcessEquations
 
                     ' Pops in reverse of the push order X0, Y0, X1, Y1, distance. A distance of 5
                     ' on a 10-long segment gives PercDist 0.5.
-                    Dim ZMA As Single = ProcessingStack.Pop
+                    Dim DistanceAlongLine As Single = ProcessingStack.Pop
                     Dim Y1 As Single = ProcessingStack.Pop
                     Dim X1 As Single = ProcessingStack.Pop
                     Dim Y0 As Single = ProcessingStack.Pop
@@ -195,7 +195,7 @@ Module ProcessEquations
                     Dim pt2 As PointF = New PointF(X1, Y1)
 
                     Dim Distance As Single = DistanceTwoPoints(pt1, pt2)
-                    Dim PercDist As Single = ZMA / Distance
+                    Dim PercDist As Single = DistanceAlongLine / Distance
 
                     Dim MyPoint As PointF = ReturnPoint(pt1, pt2, PercDist)
 
