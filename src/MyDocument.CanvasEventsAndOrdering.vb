@@ -170,7 +170,7 @@ Partial Public Class MyDocument
 
     Private Sub MoveDownToBottomOfStitchOrderButton_Click(sender As Object, e As EventArgs) Handles MoveDownToBottomOfStitchOrderButton.Click
         If StartUp.MyTopForm.RunHelpVideo("MoveDownToBottomOfStitchOrderButton") = True Then Exit Sub
-        Dim CData As Single = 0
+        Dim IDPlus As Single = 0
         StartUp.MyTopForm.Unset3DView()
         ' Selected objects get IDs above the object count. For example, with 10 objects and three
         ' selected, they become 12.101, 12.102 and 12.103. The 0.001 steps keep them in their
@@ -178,13 +178,13 @@ Partial Public Class MyDocument
         Dim MaxID As Integer = MyCanvasControl.MyGraphicObjects.Count
         For i As Integer = 0 To MyCanvasControl.MyGraphicObjects.Count - 1
             If MyCanvasControl.MyGraphicObjects(i).Selected = True Then
-                CData = CData + 0.001
-                MyCanvasControl.MyGraphicObjects(i).ID = (MaxID + 2.1 + CData)
+                IDPlus = IDPlus + 0.001
+                MyCanvasControl.MyGraphicObjects(i).ID = (MaxID + 2.1 + IDPlus)
             End If
         Next
-        ' CData stays 0 only when nothing was selected. In that case no sort, undo entry or redraw
+        ' IDPlus stays 0 only when nothing was selected. In that case no sort, undo entry or redraw
         ' happens.
-        If CData > 0 Then
+        If IDPlus > 0 Then
             MyCanvasControl.MyGraphicObjects.Sort()
             For i As Integer = 0 To MyCanvasControl.MyGraphicObjects.Count - 1
                 ' The sort can move every object, so all of them are flagged for the undo
@@ -201,18 +201,18 @@ Partial Public Class MyDocument
     Private Sub MoveUpToTopOfStitchOrderButton_Click(sender As Object, e As EventArgs) Handles MoveUpToTopOfStitchOrderButton.Click
         If StartUp.MyTopForm.RunHelpVideo("MoveUpToTopOfStitchOrderButton") = True Then Exit Sub
         StartUp.MyTopForm.Unset3DView()
-        Dim CData As Single = 0
+        Dim IDPlus As Single = 0
         ' Selected objects get IDs just below zero, starting at -0.099, then -0.098 and so on.
         ' This puts them ahead of any ID of zero or more while keeping their relative order. After
         ' 99 selected objects the offset reaches 0.
         Dim MinID As Integer = 0
         For i As Integer = 0 To MyCanvasControl.MyGraphicObjects.Count - 1
             If MyCanvasControl.MyGraphicObjects(i).Selected = True Then
-                CData = CData + 0.001
-                MyCanvasControl.MyGraphicObjects(i).ID = (MinID - 0.1 + CData)
+                IDPlus = IDPlus + 0.001
+                MyCanvasControl.MyGraphicObjects(i).ID = (MinID - 0.1 + IDPlus)
             End If
         Next
-        If CData > 0 Then
+        If IDPlus > 0 Then
             MyCanvasControl.MyGraphicObjects.Sort()
             For i As Integer = 0 To MyCanvasControl.MyGraphicObjects.Count - 1
                 MyCanvasControl.MyGraphicObjects(i).AddToUndoBuffer = True
