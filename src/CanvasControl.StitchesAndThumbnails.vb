@@ -37,7 +37,7 @@ Partial Public Class CanvasControl
                     TransformMatrix.Scale(MyLocalCurrentDocument.MyCanvasControl.CurrentZoomValue, MyLocalCurrentDocument.MyCanvasControl.CurrentZoomValue)
                     CreatePaths(MyLocalCurrentDocument.MyCanvasControl.MyDynamicPath)
                     MyLocalCurrentDocument.MyCanvasControl.MyDynamicPath.MainPath.Transform(TransformMatrix)
-                    OffScreenGraphics.DrawPath(DynamicPath, MyDynamicPath.MainPath)
+                    OffScreenGraphics.DrawPath(DynamicPathPen, MyDynamicPath.MainPath)
                     Exit Sub
                 End If
             Catch ex As Exception

@@ -50,7 +50,7 @@ Partial Public Class CanvasControl
     Public CreationPen As New System.Drawing.Pen(Brushes.Red, 1)
     Public IsOverHandlePen As New System.Drawing.Pen(Brushes.Red, 1)
     Public IsOverGraphicPen As New System.Drawing.Pen(Brushes.Red, 1)
-    Public DynamicPath As New System.Drawing.Pen(Brushes.Red, 1)
+    Public DynamicPathPen As New System.Drawing.Pen(Brushes.Red, 1)
     Public StartEndpointPen As New System.Drawing.Pen(Brushes.Green, 2)
     Public StopEndpointPen As New System.Drawing.Pen(Brushes.Red, 2)
     Public SelectedPen As New System.Drawing.Pen(Brushes.Cyan, 2)
