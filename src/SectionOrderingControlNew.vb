@@ -339,14 +339,14 @@ Public Class SectionOrderingControlNew
                         ' section shown: clicking row 3 sets CurrentSectionSelectedItem to 2 and
                         ' shows rows 0 to 3.
                         If MyTempDocument.MyCanvasControl.CurrentMode = "OrderFillSections" Then
-                            Dim MyVariableA As Boolean = False
+                            Dim AlreadyPlaced As Boolean = False
                             For I = 0 To Graphic.CurrentSectionSelectedItem
                                 If SectionsDataGridView(1, e.RowIndex).Value = Graphic.SectionOrdering(I).SectionID Then
-                                    MyVariableA = True
+                                    AlreadyPlaced = True
                                     Exit For
                                 End If
                             Next
-                            If MyVariableA Then
+                            If AlreadyPlaced Then
                             Else
                                 SectionsDataGridView(1, e.RowIndex).Style.BackColor = Color.LightPink
                                 GraphicObjectOrderingList.Add(SectionsDataGridView(1, e.RowIndex).Value)
@@ -384,14 +384,14 @@ Public Class SectionOrderingControlNew
                     If e.RowIndex = -1 Then
                     Else
                         If MyTempDocument.MyCanvasControl.CurrentMode = "OrderFillSections" Then
-                            Dim MyVariableA As Boolean = False
+                            Dim AlreadyPlaced As Boolean = False
                             For I = 0 To Graphic.CurrentSectionSelectedItem
                                 If SectionsDataGridView(1, e.RowIndex).Value = Graphic.SectionOrdering(I).SectionID Then
-                                    MyVariableA = True
+                                    AlreadyPlaced = True
                                     Exit For
                                 End If
                             Next
-                            If MyVariableA Then
+                            If AlreadyPlaced Then
                             Else
                                 SectionsDataGridView(1, e.RowIndex).Style.BackColor = Color.LightPink
                                 GraphicObjectOrderingList.Add(SectionsDataGridView(1, e.RowIndex).Value)
@@ -944,11 +944,11 @@ Public Class SectionOrderingControlNew
     ''' left. The comparison goes through Visual Basic's string-to-number conversion, so "12"
     ''' matches 12.
     ''' </summary>
-    Public Sub ReturnIdThatMatches(ByRef MyListOfInteger As List(Of String), ByRef ItemAccountedFor As List(Of Boolean), ByVal IntegerSearchingFor As Integer, ByRef Result As Integer)
+    Public Sub ReturnIdThatMatches(ByRef SectionIDs As List(Of String), ByRef ItemAccountedFor As List(Of Boolean), ByVal IntegerSearchingFor As Integer, ByRef Result As Integer)
         Result = -1
-        For I = 0 To MyListOfInteger.Count - 1
+        For I = 0 To SectionIDs.Count - 1
             If ItemAccountedFor(I) = False Then
-                If MyListOfInteger(I) = IntegerSearchingFor Then
+                If SectionIDs(I) = IntegerSearchingFor Then
                     Result = I
                     ItemAccountedFor(I) = True
                 End If
