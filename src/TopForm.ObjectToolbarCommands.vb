@@ -242,10 +242,10 @@ Partial Public Class TopForm
                         For Each Graphic In copiedGraphicObject.ChildGraphic(0).ChildGraphic
                             MyDocument.MyCanvasControl.MyGraphicObjects.Add(CopyClass(Graphic))
                             MyDocument.MyCanvasControl.MyGraphicObjects.Last().InitializeNonSerialiableComponents()
-                            For Each nestedTangent In MyDocument.MyCanvasControl.MyGraphicObjects.Last().ChildGraphic
-                                nestedTangent.InitializeNonSerialiableComponents()
-                                For Each nestedNestedTangent In nestedTangent.ChildGraphic
-                                    nestedNestedTangent.InitializeNonSerialiableComponents()
+                            For Each ChildGraph In MyDocument.MyCanvasControl.MyGraphicObjects.Last().ChildGraphic
+                                ChildGraph.InitializeNonSerialiableComponents()
+                                For Each GrandChildGraph In ChildGraph.ChildGraphic
+                                    GrandChildGraph.InitializeNonSerialiableComponents()
                                 Next
                             Next
                         Next
