@@ -49,57 +49,57 @@ Module DSTModule
                 Dim posx As Integer = 0
                 Dim negy As Integer = 0
                 Dim posy As Integer = 0
-                Dim mystep As Integer = 1
+                Dim ColorCount As Integer = 1
                 Dim st As Integer = 0
                 Dim record As String = ""
                 ' The header label is the file name up to its first dot, e.g. "logo.v2.dst" gives
                 ' "logo".
-                Dim mynews() As String = Split(My.Computer.FileSystem.GetName(filename), ".")
+                Dim NameParts() As String = Split(My.Computer.FileSystem.GetName(filename), ".")
                 ' Everything before the first ".dst" (case-sensitive) becomes the base path. Hoop
                 ' 0 keeps "logo.dst" and hoop 2 becomes "logo H2.dst".
-                Dim mynews2() As String = Split(filename, ".dst")
+                Dim DstPathParts() As String = Split(filename, ".dst")
                 If HoopNumber = 0 Then
-                    mynews2(0) += ".dst"
+                    DstPathParts(0) += ".dst"
                 Else
-                    mynews2(0) += " H" & CStr(HoopNumber) & ".dst"
+                    DstPathParts(0) += " H" & CStr(HoopNumber) & ".dst"
                 End If
                 ' File.OpenWrite does not truncate an existing file, so the old file is deleted
                 ' first to avoid leaving stale bytes past the new end. Delete failures are
                 ' ignored.
                 Try
-                    IO.File.Delete(mynews2(0))
+                    IO.File.Delete(DstPathParts(0))
                 Catch ex As Exception
                 End Try
-                Dim MyWriter As System.IO.FileStream = System.IO.File.OpenWrite(mynews2(0))
-                Dim mynews4() As String = Split(filename, ".dst")
+                Dim MyWriter As System.IO.FileStream = System.IO.File.OpenWrite(DstPathParts(0))
+                Dim EdrPathParts() As String = Split(filename, ".dst")
                 If HoopNumber = 0 Then
-                    mynews4(0) += ".edr"
+                    EdrPathParts(0) += ".edr"
                 Else
-                    mynews4(0) += " H" & CStr(HoopNumber) & ".edr"
+                    EdrPathParts(0) += " H" & CStr(HoopNumber) & ".edr"
                 End If
                 Try
-                    IO.File.Delete(mynews4(0))
+                    IO.File.Delete(EdrPathParts(0))
                 Catch ex As Exception
                 End Try
                 ' The colour file is always opened, because both passes take this stream; it is
                 ' removed at the end when OutputEDR is False.
-                Dim MyWriter2 As System.IO.FileStream = System.IO.File.OpenWrite(mynews4(0))
+                Dim MyWriter2 As System.IO.FileStream = System.IO.File.OpenWrite(EdrPathParts(0))
                 Try
                 ' Counting pass: it only tallies st and co, which the header needs before any
                 ' stitch bytes are written.
-                DoStitchToFile(MyGraphicObjects, MyWriter, negx, posx, negy, posy, st, mystep, True, HoopNumber, MyWriter2)
+                DoStitchToFile(MyGraphicObjects, MyWriter, negx, posx, negy, posy, st, ColorCount, True, HoopNumber, MyWriter2)
 
 
                 ' Header fields are fixed-width. Right() keeps the last N characters, so values
                 ' wider than the field lose their leading digits, e.g. ST holds at most 7 digits
                 ' and CO at most 3.
-                record = "LA:" + Left(mynews(0) + "                  ", 16) + Chr(13)
+                record = "LA:" + Left(NameParts(0) + "                  ", 16) + Chr(13)
                 MyWriter.Write(System.Text.Encoding.ASCII.GetBytes(record), 0, record.Count)
 
 
                 record = "ST:" + Right("        " + CStr(st), 7) + Chr(13)
                 MyWriter.Write(System.Text.Encoding.ASCII.GetBytes(record), 0, record.Count)
-                record = "CO:" + Right("     " + CStr(mystep), 3) + Chr(13)
+                record = "CO:" + Right("     " + CStr(ColorCount), 3) + Chr(13)
                 MyWriter.Write(System.Text.Encoding.ASCII.GetBytes(record), 0, record.Count)
                 record = "+X:" + Right("     " + CStr(posx), 5) + Chr(13)
                 MyWriter.Write(System.Text.Encoding.ASCII.GetBytes(record), 0, record.Count)
@@ -135,7 +135,7 @@ Module DSTModule
                 Next i
 
                 ' Writing pass, over the same graphics as the counting pass, now emitting bytes.
-                DoStitchToFile(MyGraphicObjects, MyWriter, negx, posx, negy, posy, st, mystep, False, HoopNumber, MyWriter2)
+                DoStitchToFile(MyGraphicObjects, MyWriter, negx, posx, negy, posy, st, ColorCount, False, HoopNumber, MyWriter2)
 
                 Finally
                 MyWriter.Close()
@@ -144,7 +144,7 @@ Module DSTModule
                 End Try
                 If Not OutputEDR Then
                     Try
-                        IO.File.Delete(mynews4(0))
+                        IO.File.Delete(EdrPathParts(0))
                     Catch ex As Exception
                     End Try
                 End If
@@ -188,10 +188,10 @@ Module DSTModule
             If OnlyCount Then
                 st += 2
             Else
-                ' Two zero-length records with flag 2 (DST_JUMP) open the stitch data.
-                EncodeRecord(mycoord, 0, 0, 2)
+                ' Two zero-length DST_JUMP records open the stitch data.
+                EncodeRecord(mycoord, 0, 0, DST_JUMP)
                 MyWriter.Write(mycoord, 0, 3)
-                EncodeRecord(mycoord, 0, 0, 2)
+                EncodeRecord(mycoord, 0, 0, DST_JUMP)
                 MyWriter.Write(mycoord, 0, 3)
             End If
             ' The first non-Construction graphic sets the starting colour and applique step, so it
@@ -211,8 +211,8 @@ Module DSTModule
                 binaryWriteByte(MyWriter2, MyGraphicObjects.First.Color.B)
                 binaryWriteByte(MyWriter2, 0)
             End If
-            For Me0 = 0 To MyGraphicObjects.Count - 1
-                MyGraphic = MyGraphicObjects.Item(Me0)
+            For GraphicIndex = 0 To MyGraphicObjects.Count - 1
+                MyGraphic = MyGraphicObjects.Item(GraphicIndex)
                 If MyGraphic.MultiHoop(HoopNumber).IsStitched = True And MyGraphic.TypeOfStichLine <> "Construction" Then
                     NewJumps = CopyClasses.CopyClass(MyGraphic.JumpAnchorPoints)
                     If MyGraphic.AddStitchesToJumpLines Then
@@ -260,7 +260,7 @@ Module DSTModule
                                     If OnlyCount Then
                                         st += 1
                                     Else
-                                        EncodeRecord(mycoord, xstep, ystep, 2)
+                                        EncodeRecord(mycoord, xstep, ystep, DST_JUMP)
                                         MyWriter.Write(mycoord, 0, 3)
                                     End If
                                 Next
@@ -284,7 +284,7 @@ Module DSTModule
                             If OnlyCount Then
                                 st += 1
                             Else
-                                EncodeRecord(mycoord, newx, newy, 2)
+                                EncodeRecord(mycoord, newx, newy, DST_JUMP)
                                 MyWriter.Write(mycoord, 0, 3)
                             End If
                         Else
@@ -303,7 +303,7 @@ Module DSTModule
                                 If OnlyCount Then
                                     st += 1
                                 Else
-                                    EncodeRecord(mycoord, xstep, ystep, 2)
+                                    EncodeRecord(mycoord, xstep, ystep, DST_JUMP)
                                     MyWriter.Write(mycoord, 0, 3)
                                 End If
                             Next
@@ -319,10 +319,10 @@ Module DSTModule
                     End If
                     ' Needs StitchLineInfo to have an entry for every stitch point whenever
                     ' StitchLineInfo is non-empty.
-                    For Me1 = 0 To MyGraphic.StichLinePoints.Count - 1
-                        ChangeColorIfNeededDST(Me1, MyWriter, MyGraphic, StartingColor, LastAppliqueStep, co, OnlyCount, MyWriter2)
-                        newx = CInt(MyGraphic.StichLinePoints.Item(Me1).X) - lastx
-                        newy = -CInt(MyGraphic.StichLinePoints.Item(Me1).Y) - lasty
+                    For PointIndex = 0 To MyGraphic.StichLinePoints.Count - 1
+                        ChangeColorIfNeededDST(PointIndex, MyWriter, MyGraphic, StartingColor, LastAppliqueStep, co, OnlyCount, MyWriter2)
+                        newx = CInt(MyGraphic.StichLinePoints.Item(PointIndex).X) - lastx
+                        newy = -CInt(MyGraphic.StichLinePoints.Item(PointIndex).Y) - lasty
                         If Math.Abs(newx) < 121 And Math.Abs(newy) < 121 Then
                             If OnlyCount Then
                                 st += 1
@@ -346,7 +346,7 @@ Module DSTModule
                                 If OnlyCount Then
                                     st += 1
                                 Else
-                                    EncodeRecord(mycoord, xstep, ystep, 2)
+                                    EncodeRecord(mycoord, xstep, ystep, DST_JUMP)
                                     MyWriter.Write(mycoord, 0, 3)
                                 End If
                             Next
@@ -357,17 +357,17 @@ Module DSTModule
                                 MyWriter.Write(mycoord, 0, 3)
                             End If
                         End If
-                        lastx = CInt(MyGraphic.StichLinePoints.Item(Me1).X)
-                        lasty = -CInt(MyGraphic.StichLinePoints.Item(Me1).Y)
-                        If OnlyCount Then FindMinMax(MyGraphic.StichLinePoints.Item(Me1), negy, posy, negx, posx)
-                    Next Me1
+                        lastx = CInt(MyGraphic.StichLinePoints.Item(PointIndex).X)
+                        lasty = -CInt(MyGraphic.StichLinePoints.Item(PointIndex).Y)
+                        If OnlyCount Then FindMinMax(MyGraphic.StichLinePoints.Item(PointIndex), negy, posy, negx, posx)
+                    Next PointIndex
                     ' Skipped after the list's last graphic, even when that graphic is not
                     ' stitched in this hoop.
-                    If Me0 <> MyGraphicObjects.Count - 1 AndAlso MyGraphic.StichLinePoints.Count > 0 Then
+                    If GraphicIndex <> MyGraphicObjects.Count - 1 AndAlso MyGraphic.StichLinePoints.Count > 0 Then
                         AddTrimAndStopIfNeeded(MyWriter, MyGraphic, MyWriter2, co, OnlyCount)
                     End If
                 End If
-            Next Me0
+            Next GraphicIndex
             If OnlyCount Then
                 st += 1
             Else
@@ -395,7 +395,7 @@ Module DSTModule
                 If OnlyCount Then
                     co += 1
                 Else
-                    EncodeRecord(mycoord, 0, 0, 3)
+                    EncodeRecord(mycoord, 0, 0, DST_COLORCHANGE)
                     MyWriter.Write(mycoord, 0, 3)
                     binaryWriteByte(MyWriter2, Graphic.Color.R)
                     binaryWriteByte(MyWriter2, Graphic.Color.G)
