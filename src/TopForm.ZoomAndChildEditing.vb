@@ -150,8 +150,8 @@ Partial Public Class TopForm
 
             Try
 
-                For Each gregraphic As GraphicOject In MyDoc.MyCanvasControl.MyGraphicObjects
-                    MyDoc.MyCanvasControl.SetGraphicUpdateFlags(gregraphic)
+                For Each MyGraphic As GraphicOject In MyDoc.MyCanvasControl.MyGraphicObjects
+                    MyDoc.MyCanvasControl.SetGraphicUpdateFlags(MyGraphic)
                 Next
 
             Finally
@@ -297,18 +297,18 @@ Partial Public Class TopForm
 
         Dim PointCounter As Integer = 0
 
-        For Each gregraphic As GraphicOject In MyCanvasControl.MyGraphicObjects
+        For Each MyGraphic As GraphicOject In MyCanvasControl.MyGraphicObjects
 
             PointCounter = 0
 
-            For i As Integer = 0 To gregraphic.StichLinePoints.Count - 1
-                If myR.IsVisible(gregraphic.StichLinePoints(i)) Then
+            For i As Integer = 0 To MyGraphic.StichLinePoints.Count - 1
+                If myR.IsVisible(MyGraphic.StichLinePoints(i)) Then
                     PointCounter += 1
                 End If
             Next
 
-            If PointCounter = gregraphic.StichLinePoints.Count Then
-                gregraphic.Selected = True
+            If PointCounter = MyGraphic.StichLinePoints.Count Then
+                MyGraphic.Selected = True
             End If
 
         Next
