@@ -238,7 +238,7 @@ Module JEFOutput
 		' match what jefEncode writes.
 		stitchCount2 = 0
 		'encode stitches
-		jefEncode(file, 0, 0, 1)
+		jefEncode(file, 0, 0, JEF_JUMP)
 		stitchCount2 += 2
 
 		'main encoder
@@ -308,8 +308,7 @@ Module JEFOutput
 				stitchCount2 += 2
 			End If
 		Next
-		' &H10 is JEF_END.
-		jefEncode(file, 0, 0, &H10)
+		jefEncode(file, 0, 0, JEF_END)
 		stitchCount2 += 1 'stop code
 		' Patch the stitch-count field saved in patternPos, then return to the end of the file.
 		file.Position = patternPos
