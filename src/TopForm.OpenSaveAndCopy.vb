@@ -118,14 +118,14 @@ Partial Public Class TopForm
                 Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 MyGraphicObjects = MyFormatter.Deserialize(MyFileSteam)
                 End Using
-                Dim ModelitingGraphic = MyGraphicObjects.Item(0)
-                Overlap = ModelitingGraphic.EvenSpacing
-                ReDim FillPattern(ModelitingGraphic.ProgWidth - 1, ModelitingGraphic.ProgHeight - 1)
+                Dim PatternGraphic = MyGraphicObjects.Item(0)
+                Overlap = PatternGraphic.EvenSpacing
+                ReDim FillPattern(PatternGraphic.ProgWidth - 1, PatternGraphic.ProgHeight - 1)
                 For I As Integer = 0 To MyGraphicObjects.Count - 1
-                    ModelitingGraphic = MyGraphicObjects.Item(I)
-                    ModelitingGraphic.InitializeNonSerialiableComponents()
-                    For J = 0 To ModelitingGraphic.StichObjectPoints.Count - 1
-                        FillPattern(CInt(ModelitingGraphic.StichObjectPoints.Item(J).X), CInt(ModelitingGraphic.StichObjectPoints.Item(J).Y)) = True
+                    PatternGraphic = MyGraphicObjects.Item(I)
+                    PatternGraphic.InitializeNonSerialiableComponents()
+                    For J = 0 To PatternGraphic.StichObjectPoints.Count - 1
+                        FillPattern(CInt(PatternGraphic.StichObjectPoints.Item(J).X), CInt(PatternGraphic.StichObjectPoints.Item(J).Y)) = True
                     Next
 
                 Next
