@@ -557,13 +557,13 @@ Partial Public Class TopForm
         If IsNothing(TheMdiChild) Then Exit Sub
         If IsNothing(TheMdiChild.MyCanvasControl) Then Exit Sub
 
-        ' This aligns by the horizontal center to X = 0 and leaves Y unchanged. The Y-origin
+        ' This puts the left edge on X = 0 and leaves Y unchanged. The Y-origin
         ' button swaps these flags.
-        Dim ByHorizontalCenter As Boolean = True
-        Dim ByVerticalCenter As Boolean = False
+        Dim MoveX As Boolean = True
+        Dim MoveY As Boolean = False
         Dim SetX As Single = 0.0F
         Dim SetY As Single = 0.0F
-        MoveObjectsToOrigin(ByHorizontalCenter, ByVerticalCenter, SetX, SetY, True)
+        MoveObjectsToOrigin(MoveX, MoveY, SetX, SetY, True)
         SelectingItems()
 
     End Sub
@@ -578,12 +578,12 @@ Partial Public Class TopForm
         If IsNothing(TheMdiChild) Then Exit Sub
         If IsNothing(TheMdiChild.MyCanvasControl) Then Exit Sub
 
-        Dim ByHorizontalCenter As Boolean = True
-        Dim ByVerticalCenter As Boolean = False
+        Dim MoveX As Boolean = True
+        Dim MoveY As Boolean = False
         Dim SetX As Single = 0.0F
         Dim SetY As Single = 0.0F
         ' This uses the same flags as MoveToXOrigin but calls the right-hand variant.
-        MoveObjectsToOriginRight(ByHorizontalCenter, ByVerticalCenter, SetX, SetY, True)
+        MoveObjectsToOriginRight(MoveX, MoveY, SetX, SetY, True)
         SelectingItems()
 
     End Sub
@@ -598,11 +598,11 @@ Partial Public Class TopForm
         If IsNothing(TheMdiChild) Then Exit Sub
         If IsNothing(TheMdiChild.MyCanvasControl) Then Exit Sub
 
-        Dim ByHorizontalCenter As Boolean = False
-        Dim ByVerticalCenter As Boolean = True
+        Dim MoveX As Boolean = False
+        Dim MoveY As Boolean = True
         Dim SetX As Single = 0.0F
         Dim SetY As Single = 0.0F
-        MoveObjectsToOrigin(ByHorizontalCenter, ByVerticalCenter, SetX, SetY, True)
+        MoveObjectsToOrigin(MoveX, MoveY, SetX, SetY, True)
         SelectingItems()
 
     End Sub
