@@ -161,10 +161,10 @@ Public Class EdgePatternSelectionControl
                 StartUp.MyTopForm.ThreeDButton.Checked = True
                 Dim ForTextControlBitmap As New Bitmap(1, 1)
                 If SelectedRadioButton.Checked = True Then
-                    StartUp.MyTopForm.SetAndDraw3DView(ForTextControlBitmap, MyDrawing.MyCanvasControl, False, 1)
+                    StartUp.MyTopForm.SetAndDraw3DView(ForTextControlBitmap, MyDrawing.MyCanvasControl, False, Enums.IsAllOrSelected.Selected)
                 End If
                 If AllRadioButton.Checked = True Then
-                    StartUp.MyTopForm.SetAndDraw3DView(ForTextControlBitmap, MyDrawing.MyCanvasControl, False, 2)
+                    StartUp.MyTopForm.SetAndDraw3DView(ForTextControlBitmap, MyDrawing.MyCanvasControl, False, Enums.IsAllOrSelected.All)
                 End If
             Else
                 StartUp.MyTopForm.Unset3DView(MyDrawing.MyCanvasControl)

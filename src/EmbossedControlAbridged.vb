@@ -134,10 +134,10 @@ Public Class EmbossedControlAbridged
                 StartUp.MyTopForm.ThreeDButton.Checked = True
                 Dim Dummy As Bitmap = New Bitmap(1, 1)
                 If SelectedRadioButton.Checked Then
-                    StartUp.MyTopForm.SetAndDraw3DView(Dummy, MyDocument.MyCanvasControl, False, 1)
+                    StartUp.MyTopForm.SetAndDraw3DView(Dummy, MyDocument.MyCanvasControl, False, Enums.IsAllOrSelected.Selected)
                 End If
                 If AllRadioButton.Checked Then
-                    StartUp.MyTopForm.SetAndDraw3DView(Dummy, MyDocument.MyCanvasControl, False, 2)
+                    StartUp.MyTopForm.SetAndDraw3DView(Dummy, MyDocument.MyCanvasControl, False, Enums.IsAllOrSelected.All)
                 End If
                 Dummy.Dispose()
             Else

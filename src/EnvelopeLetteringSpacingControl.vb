@@ -222,13 +222,13 @@ Public Class EnvelopeLetteringSpacingControl
             bmp = New Bitmap(1, 1)
 
             If SelectedRadioButton.Checked = True Then
-                ' The last argument picks what is drawn: 1 when Selected is checked, 2 when All is
+                ' The last argument picks what is drawn: Selected or All, after whichever radio button is
                 ' checked.
-                MyTopForm.SetAndDraw3DView(bmp, MyDocument.MyCanvasControl, False, 1)
+                MyTopForm.SetAndDraw3DView(bmp, MyDocument.MyCanvasControl, False, Enums.IsAllOrSelected.Selected)
             End If
 
             If AllRadioButton.Checked = True Then
-                MyTopForm.SetAndDraw3DView(bmp, MyDocument.MyCanvasControl, False, 2)
+                MyTopForm.SetAndDraw3DView(bmp, MyDocument.MyCanvasControl, False, Enums.IsAllOrSelected.All)
             End If
             bmp.Dispose()
 

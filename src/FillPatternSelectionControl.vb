@@ -317,12 +317,12 @@ Public Class FillPatternSelectionControl
                 If ThreeDModeCheckBox.Checked Then
                     StartUp.MyTopForm.Unset3DView(MyDoc.MyCanvasControl)
                     StartUp.MyTopForm.ThreeDButton.Checked = True
-                    Dim i2 As New Bitmap(1, 1)
-                    ' SplitPoint is 1 when only the selected shapes are previewed, and 2 when all
+                    Dim PreviewBitmap As New Bitmap(1, 1)
+                    ' ObjectsToDraw is Selected when only the selected shapes are previewed, All when all
                     ' shapes are.
-                    Dim SplitPoint As Integer = 2
-                    If SelectedRadioButton.Checked Then SplitPoint = 1
-                    StartUp.MyTopForm.SetAndDraw3DView(i2, MyDoc.MyCanvasControl, False, SplitPoint)
+                    Dim ObjectsToDraw As Integer = Enums.IsAllOrSelected.All
+                    If SelectedRadioButton.Checked Then ObjectsToDraw = Enums.IsAllOrSelected.Selected
+                    StartUp.MyTopForm.SetAndDraw3DView(PreviewBitmap, MyDoc.MyCanvasControl, False, ObjectsToDraw)
                 Else
                     StartUp.MyTopForm.Unset3DView(MyDoc.MyCanvasControl)
                 End If

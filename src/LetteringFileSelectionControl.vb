@@ -309,16 +309,16 @@ Public Class LetteringFileSelectionControl
     If IsNothing(MyDoc) Then Exit Sub
     Dim myBitmap As Bitmap
     If ThreeDModeCheckBox.Checked Then
-      ' The old 3D view is cleared before redrawing. Mode 1 draws the selection and mode 2 draws
+      ' The old 3D view is cleared before redrawing. Selected draws the selection and All draws
       ' everything.
       StartUp.MyTopForm.Unset3DView(MyDoc.MyCanvasControl)
       StartUp.MyTopForm.ThreeDButton.Checked = True
       myBitmap = New Bitmap(1, 1)
       If SelectedRadioButton.Checked Then
-        StartUp.MyTopForm.SetAndDraw3DView(myBitmap, MyDoc.MyCanvasControl, False, 1)
+        StartUp.MyTopForm.SetAndDraw3DView(myBitmap, MyDoc.MyCanvasControl, False, Enums.IsAllOrSelected.Selected)
       End If
       If AllRadioButton.Checked Then
-        StartUp.MyTopForm.SetAndDraw3DView(myBitmap, MyDoc.MyCanvasControl, False, 2)
+        StartUp.MyTopForm.SetAndDraw3DView(myBitmap, MyDoc.MyCanvasControl, False, Enums.IsAllOrSelected.All)
       End If
       myBitmap.Dispose()
     Else

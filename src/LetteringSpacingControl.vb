@@ -206,8 +206,8 @@ Public Class LetteringSpacingControl
                 MyTopForm.ThreeDButton.Checked = True
                 Dim MyColorBitMap As Bitmap
                 MyColorBitMap = New Bitmap(1, 1)
-                If SelectedRadioButton.Checked = True Then MyTopForm.SetAndDraw3DView(MyColorBitMap, MyDoc.MyCanvasControl, False, 1)
-                If AllRadioButton.Checked = True Then MyTopForm.SetAndDraw3DView(MyColorBitMap, MyDoc.MyCanvasControl, False, 2)
+                If SelectedRadioButton.Checked = True Then MyTopForm.SetAndDraw3DView(MyColorBitMap, MyDoc.MyCanvasControl, False, Enums.IsAllOrSelected.Selected)
+                If AllRadioButton.Checked = True Then MyTopForm.SetAndDraw3DView(MyColorBitMap, MyDoc.MyCanvasControl, False, Enums.IsAllOrSelected.All)
                 MyColorBitMap.Dispose()
             Else
                 MyTopForm.Unset3DView(MyDoc.MyCanvasControl)
