@@ -1103,8 +1103,8 @@ Module Misc
                 ' Bounds Left 100, Right 300, Top 50, Bottom 150 give a shift of -200, -100, so
                 ' the box centre lands on 0,0.
                 semiMatrix.Translate(
-                    (-(CInt(MyRectangle.Left) + CInt(MyRectangle.Right)) / 2), '^^ - Translate this much to center it
-                    (-(CInt(MyRectangle.Top) + CInt(MyRectangle.Bottom)) / 2)) '^^ - Translate this much to center it
+                    (-(MyRectangle.Left + MyRectangle.Right) / 2), '^^ - Translate this much to center it
+                    (-(MyRectangle.Top + MyRectangle.Bottom) / 2)) '^^ - Translate this much to center it
                 For ctr1 = 0 To pattern.Count - 1 'Modify the points so It is centered...
                     Dim points() As Point = pattern(ctr1).MyPoints.ToArray()
                     semiMatrix.TransformPoints(points)
@@ -1112,8 +1112,8 @@ Module Misc
                 Next
             Case 1 'We move it to the upper left corner of the hoop
                 semiMatrix.Translate(
-                    (-CInt(MyRectangle.Left)), '^^ - Translate this much to the corner
-                    (-CInt(MyRectangle.Top))) '^^ - Translate this much to the corner
+                    (-MyRectangle.Left), '^^ - Translate this much to the corner
+                    (-MyRectangle.Top)) '^^ - Translate this much to the corner
                 For ctr1 = 0 To pattern.Count - 1 'Modify the points so It is moved...
                     Dim points() As Point = pattern(ctr1).MyPoints.ToArray()
                     semiMatrix.TransformPoints(points)
@@ -1155,8 +1155,8 @@ Module Misc
         Select Case TranslateType
             Case 0
                 semiMatrix.Translate(
-                    (-(CInt(MyRectangle.Left) + CInt(MyRectangle.Right)) / 2), '^^ - Translate this much to center it
-                    (-(CInt(MyRectangle.Top) + CInt(MyRectangle.Bottom)) / 2)) '^^ - Translate this much to center it
+                    (-(MyRectangle.Left + MyRectangle.Right) / 2), '^^ - Translate this much to center it
+                    (-(MyRectangle.Top + MyRectangle.Bottom) / 2)) '^^ - Translate this much to center it
                 For ctr1 = 0 To MyGraphicObjects.Count - 1 'Modify the points so It is centered...
                     Dim points() As PointF = MyGraphicObjects(ctr1).StichLinePoints.ToArray()
                     semiMatrix.TransformPoints(points)
@@ -1164,8 +1164,8 @@ Module Misc
                 Next
             Case 1
                 semiMatrix.Translate(
-                    (-CInt(MyRectangle.Left)), '^^ - Translate this much to the corner
-                    (-CInt(MyRectangle.Top))) '^^ - Translate this much to the corner
+                    (-MyRectangle.Left), '^^ - Translate this much to the corner
+                    (-MyRectangle.Top)) '^^ - Translate this much to the corner
                 For ctr1 = 0 To MyGraphicObjects.Count - 1 'Modify the points so It is moved...
                     Dim points() As PointF = MyGraphicObjects(ctr1).StichLinePoints.ToArray()
                     semiMatrix.TransformPoints(points)
