@@ -279,9 +279,9 @@ Partial Public Class CanvasControl
                 ' MajorDivision 100 gives 10 mm, 1 cm or 0.3937 in. Any other Units value leaves
                 ' it 0, and every label reads 0.
                 Select Case AppSettings.Grid.Units
-                    Case 0 : UnitsConverter = (AppSettings.Grid.MajorDivision / 10) 'MM
-                    Case 1 : UnitsConverter = (AppSettings.Grid.MajorDivision / 100) 'CM
-                    Case 2 : UnitsConverter = (AppSettings.Grid.MajorDivision / 254) 'INCHES
+                    Case Grid.GridUnits.Millimeters : UnitsConverter = (AppSettings.Grid.MajorDivision / 10) 'MM
+                    Case Grid.GridUnits.Centimeters : UnitsConverter = (AppSettings.Grid.MajorDivision / 100) 'CM
+                    Case Grid.GridUnits.Inches : UnitsConverter = (AppSettings.Grid.MajorDivision / 254) 'INCHES
                 End Select
 
                 If AppSettings.Grid.MajorDivision > 0 Then
@@ -380,15 +380,15 @@ Partial Public Class CanvasControl
                         End If
                         If MyTopForm.StitchDistanceIndicatorMenu.Checked = True Then
                             Select Case AppSettings.Grid.Units
-                                Case 0 '"MM"
+                                Case Grid.GridUnits.Millimeters '"MM"
                                     ' Distance from the last click to the cursor, both converted
                                     ' to design units, then divided by 10 for millimetres. 254
                                     ' units shows 25.4 mm, 2.54 cm or 1.00 in. The text sits 20
                                     ' pixels right of the cursor.
                                     MyVerticalSelectionIndicatorLine.AddString(Format(DistanceTwoPoints(GetTransformedMousePoint(LastClickMousePoint), GetTransformedMousePoint(CurrentMousePoint)) / 10, "0.0"), MyZoomTextBoxFontFamily, MyZoomTextBoxFontStyle, DesiredTextSize, New PointF(CurrentMousePoint.X + 20, CurrentMousePoint.Y), StringFormat.GenericDefault)
-                                Case 1 '"CM"
+                                Case Grid.GridUnits.Centimeters '"CM"
                                     MyVerticalSelectionIndicatorLine.AddString(Format(DistanceTwoPoints(GetTransformedMousePoint(LastClickMousePoint), GetTransformedMousePoint(CurrentMousePoint)) / 100, "0.00"), MyZoomTextBoxFontFamily, MyZoomTextBoxFontStyle, DesiredTextSize, New PointF(CurrentMousePoint.X + 20, CurrentMousePoint.Y), StringFormat.GenericDefault)
-                                Case 2 '"IN"
+                                Case Grid.GridUnits.Inches '"IN"
                                     MyVerticalSelectionIndicatorLine.AddString(Format(DistanceTwoPoints(GetTransformedMousePoint(LastClickMousePoint), GetTransformedMousePoint(CurrentMousePoint)) / 254, "0.00"), MyZoomTextBoxFontFamily, MyZoomTextBoxFontStyle, DesiredTextSize, New PointF(CurrentMousePoint.X + 20, CurrentMousePoint.Y), StringFormat.GenericDefault)
                             End Select
                         End If
