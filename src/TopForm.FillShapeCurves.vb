@@ -11,50 +11,50 @@ Partial Public Class TopForm
     ''' so it must expose a Name member.
     ''' </summary>
     Private Sub QuickEditBoxAllSelectedButton_Click(sender As Object, e As EventArgs) Handles QuickEditBoxAllSelectedButton.Click
-        If Not CBool(Me.AddUsersToToolbarNoCheckChange(sender.name)) Then
+        If Not Me.AddUsersToToolbarNoCheckChange(sender.name) Then
             TurnQuickEditAllSelectedOnAndOff()
         End If
     End Sub
 
     Private Sub QuickEditBoxButton_Click_(sender As Object, e As EventArgs) Handles QuickEditBoxButton.Click, QuickEditBoxMenu.Click
-        If Not CBool(Me.AddUsersToToolbarNoCheckChange(sender.name)) Then
+        If Not Me.AddUsersToToolbarNoCheckChange(sender.name) Then
             TurnQuickEditOnAndOff()
         End If
     End Sub
 
     Private Sub SnapOnOffButton_Click(sender As Object, e As EventArgs) Handles SnapOnOffButton.Click
-        If Not CBool(Me.AddUsersToToolbarNoCheckChange(sender.name)) Then
+        If Not Me.AddUsersToToolbarNoCheckChange(sender.name) Then
             ToggleSnap()
         End If
     End Sub
 
     Private Sub SnapToMarkerQuickMenu2_Click_1(sender As Object, e As EventArgs) Handles SnapToMarkerQuickButton.Click
-        If Not CBool(Me.AddUsersToToolbarNoCheckChange(sender.name)) Then
+        If Not Me.AddUsersToToolbarNoCheckChange(sender.name) Then
             ToggleStitchMarkerSnap()
         End If
     End Sub
 
 
     Private Sub DeleteLineCurveButton_Click(sender As Object, e As EventArgs) Handles DeleteLineCurveButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             ActivateDeleteLineCurve()
         End If
     End Sub
 
     Private Sub CreateLinearPatternFromSelectedObjectButton_Click(sender As Object, e As EventArgs) Handles CreateLinearPatternFromSelectedObjectButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             ActivateCreateLinearPatternFromSelectedObject()
         End If
     End Sub
 
     Private Sub CreateCircularPatternFromSelectedObjectButton_Click(sender As Object, e As EventArgs) Handles CreateCircularPatternFromSelectedObjectButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             ActivateCreateCircularPatternFromSelectedObject()
         End If
     End Sub
 
     Private Sub RenderImageMenu_Click(sender As Object, e As EventArgs) Handles RenderImageButton.Click
-        If Not CBool(Me.AddUsersToToolbarNoCheckChange(sender.name)) Then
+        If Not Me.AddUsersToToolbarNoCheckChange(sender.name) Then
             ActivateRenderImageMode()
         End If
     End Sub
@@ -120,13 +120,13 @@ Partial Public Class TopForm
 
 
     Private Sub AddLineBeforeButton_Click(sender As Object, e As EventArgs) Handles AddLineBeforeButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             AddLineBefore()
         End If
     End Sub
 
     Private Sub AddLineAfterButton_Click(sender As Object, e As EventArgs) Handles AddLineAfterButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             ' This goes through the menu item's own Click handlers rather than calling a command
             ' directly.
             AddLineAfterMenu.PerformClick()
@@ -262,7 +262,7 @@ Partial Public Class TopForm
 
 
     Private Sub ChooseFillStitchPatternButton_Click(sender As Object, e As EventArgs) Handles ChooseFillStitchPatternButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             If RunHelpVideo("ChooseFillStitchPattern") Then Exit Sub ' CHOOSE FILL STITCH PATTERN - (optional)
             Dim MyMdiChild As MyDocument = Me.ActiveMdiChild
 
@@ -275,7 +275,7 @@ Partial Public Class TopForm
     End Sub
 
     Private Sub ChooseFillStitchPatternMenu_Click(sender As Object, e As EventArgs) Handles ChooseFillStitchPatternMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             If RunHelpVideo("ChooseFillStitchPattern") Then Exit Sub ' CHOOSE FILL STITCH PATTERN - (optional)
             Dim MyMdiChild As MyDocument = Me.ActiveMdiChild
             If Not IsNothing(MyMdiChild) Then
@@ -285,7 +285,7 @@ Partial Public Class TopForm
     End Sub
 
     Private Sub EditFillOrderButton_Click(sender As Object, e As EventArgs) Handles EditFillOrderButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             EditFillOrder()
         End If
     End Sub
@@ -302,13 +302,13 @@ Partial Public Class TopForm
     End Sub
 
     Private Sub EditFillOrderMenuItem_Click(sender As Object, e As EventArgs) Handles EditFillOrderMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             EditFillOrder()
         End If
     End Sub
 
     Private Sub AddFillShapeCurveMenuItem_Click(sender As Object, e As EventArgs) Handles AddFillObjectShapeCurveMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             AddFillShapeCurveOptionSelected()
         End If
     End Sub
@@ -337,13 +337,13 @@ Partial Public Class TopForm
     End Sub
 
     Private Sub ExtractCurveSegmentsMenu_Click(sender As Object, e As EventArgs) Handles ExtractCurveSegmentsMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             ExtractCurveSegmentsMode()
         End If
     End Sub
 
     Private Sub SegmentCurveButton_Click(sender As Object, e As EventArgs) Handles ExtractCurveSegmentsButton.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             ExtractCurveSegmentsMode()
         End If
     End Sub
@@ -358,32 +358,32 @@ Partial Public Class TopForm
     End Sub
 
     Private Sub AddFillShapeCurveButton_Click(sender As Object, e As EventArgs) Handles AddFillShapeCurveMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             AddFillShapeCurveOptionSelected()
         End If
     End Sub
 
     Private Sub FillShapeCurveAllLinesMenu_Click(sender As Object, e As EventArgs) Handles FillShapeCurveAllLinesMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             SetupShapeCurves("NONE")
         End If
 
     End Sub
 
     Private Sub FillShapeCurveCurvesLeftRightLineTopBottomMenu_Click(sender As Object, e As EventArgs) Handles FillShapeCurveCurvesLeftRightLineTopBottomMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             SetupShapeCurves("LR")
         End If
     End Sub
 
     Private Sub FillShapeCurveLinesLeftRightCurvesTopBottomMenu_Click(sender As Object, e As EventArgs) Handles FillShapeCurveLinesLeftRightCurvesTopBottomMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             SetupShapeCurves("TB")
         End If
     End Sub
 
     Private Sub FillShapeCurveAllCurvesMenu_Click(sender As Object, e As EventArgs) Handles FillShapeCurveAllCurvesMenu.Click
-        If Not CBool(Me.AddUsersToToolbar(sender.name)) Then
+        If Not Me.AddUsersToToolbar(sender.name) Then
             SetupShapeCurves("TBLR")
         End If
     End Sub
