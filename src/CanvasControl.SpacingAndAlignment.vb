@@ -28,9 +28,9 @@ Partial Public Class CanvasControl
             If MultiStepIsChild1 = True Then
                 ' Only the coordinates are copied, so the center stays fixed even if this handle
                 ' is itself among the rotated points.
-                RotationCenter = New PointF(CType(MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).X, Single), CType(MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).Y, Single))
+                RotationCenter = New PointF(MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).X, MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).Y)
             Else
-                RotationCenter = New PointF(CType(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X, Single), CType(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y, Single))
+                RotationCenter = New PointF(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X, MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y)
             End If
             Dim RefAngle As Single = CType(Math.Atan2(LastTransformedMousePoint.Y - RotationCenter.Y, _
                                                                 LastTransformedMousePoint.X - RotationCenter.X) * 180 / Math.PI, Single)
@@ -61,9 +61,9 @@ Partial Public Class CanvasControl
             Dim i As Integer = 0
             For Each item In MultiPointIndexes
                 If item.MultiStepIsChild = True Then
-                    MyGraphicObjects(item.ParentCurve).ChildGraphic(item.ChildCurve).PathPoints(item.CurveHandle) = New PointF(CType(RotatePoints(i).X, Single), CType(RotatePoints(i).Y, Single))
+                    MyGraphicObjects(item.ParentCurve).ChildGraphic(item.ChildCurve).PathPoints(item.CurveHandle) = New PointF(RotatePoints(i).X, RotatePoints(i).Y)
                 Else
-                    MyGraphicObjects(item.ParentCurve).PathPoints(item.CurveHandle) = New PointF(CType(RotatePoints(i).X, Single), CType(RotatePoints(i).Y, Single))
+                    MyGraphicObjects(item.ParentCurve).PathPoints(item.CurveHandle) = New PointF(RotatePoints(i).X, RotatePoints(i).Y)
                 End If
                 MyGraphicObjects(item.ParentCurve).PathNeedsUpdate = True
                 i = i + 1
@@ -112,9 +112,9 @@ Partial Public Class CanvasControl
         ' order of the list.
         For Each item In MultiPointIndexes
             If item.MultiStepIsChild = True Then
-                MyGraphicObjects(item.ParentCurve).ChildGraphic(item.ChildCurve).PathPoints(item.CurveHandle) = New PointF(CType(PointsToBeSpaced(i).X, Single), CType(PointsToBeSpaced(i).Y, Single))
+                MyGraphicObjects(item.ParentCurve).ChildGraphic(item.ChildCurve).PathPoints(item.CurveHandle) = New PointF(PointsToBeSpaced(i).X, PointsToBeSpaced(i).Y)
             Else
-                MyGraphicObjects(item.ParentCurve).PathPoints(item.CurveHandle) = New PointF(CType(PointsToBeSpaced(i).X, Single), CType(PointsToBeSpaced(i).Y, Single))
+                MyGraphicObjects(item.ParentCurve).PathPoints(item.CurveHandle) = New PointF(PointsToBeSpaced(i).X, PointsToBeSpaced(i).Y)
             End If
             i = i + 1
         Next
@@ -186,14 +186,14 @@ Partial Public Class CanvasControl
                 For Ctr = 0 To MyGraphicObjects.Count - 1
                     MyGraphic2 = MyGraphicObjects(Ctr)
                     If MyGraphic2.GroupGUID = item.MultiStepGroupID And MyGraphic2.ConstructionLine = False Then
-                        MyGraphic2.PathPoints = GeometryAndPointFunctions.TranslatePoints(CType(MyGraphic2.PathPoints.ToArray, PointF()), _
+                        MyGraphic2.PathPoints = GeometryAndPointFunctions.TranslatePoints(MyGraphic2.PathPoints.ToArray, _
                                                                                             (PointsOriginal(i).X - PointsToBeSpaced(i).X),
                                                                                             (PointsOriginal(i).Y - PointsToBeSpaced(i).Y))
-                        MyGraphic2.JumpAnchorPoints = GeometryAndPointFunctions.TranslatePoints(CType(MyGraphic2.JumpAnchorPoints.ToArray, PointF()), _
+                        MyGraphic2.JumpAnchorPoints = GeometryAndPointFunctions.TranslatePoints(MyGraphic2.JumpAnchorPoints.ToArray, _
                                                                                              (PointsOriginal(i).X - PointsToBeSpaced(i).X),
                                                                                              (PointsOriginal(i).Y - PointsToBeSpaced(i).Y))
                         For Each gr In MyGraphic2.ChildGraphic
-                            gr.PathPoints = GeometryAndPointFunctions.TranslatePoints(CType(gr.PathPoints.ToArray, PointF()),
+                            gr.PathPoints = GeometryAndPointFunctions.TranslatePoints(gr.PathPoints.ToArray,
                                                                                      (PointsOriginal(i).X - PointsToBeSpaced(i).X),
                                                                                      (PointsOriginal(i).Y - PointsToBeSpaced(i).Y))
                         Next
@@ -205,14 +205,14 @@ Partial Public Class CanvasControl
                 ' Construction lines keep their place, but i still advances below, so later
                 ' offsets stay paired with their entries.
                 If MyGraphicObject.ConstructionLine = False Then
-                    MyGraphicObject.PathPoints = GeometryAndPointFunctions.TranslatePoints(CType(MyGraphicObject.PathPoints.ToArray, PointF()), _
+                    MyGraphicObject.PathPoints = GeometryAndPointFunctions.TranslatePoints(MyGraphicObject.PathPoints.ToArray, _
                                                                                                     (PointsOriginal(i).X - PointsToBeSpaced(i).X), _
                                                                                                     (PointsOriginal(i).Y - PointsToBeSpaced(i).Y))
-                    MyGraphicObject.JumpAnchorPoints = GeometryAndPointFunctions.TranslatePoints(CType(MyGraphicObject.JumpAnchorPoints.ToArray, PointF()), _
+                    MyGraphicObject.JumpAnchorPoints = GeometryAndPointFunctions.TranslatePoints(MyGraphicObject.JumpAnchorPoints.ToArray, _
                                                                                                      (PointsOriginal(i).X - PointsToBeSpaced(i).X), _
                                                                                                      (PointsOriginal(i).Y - PointsToBeSpaced(i).Y))
                     For Each gr In MyGraphicObject.ChildGraphic
-                        gr.PathPoints = GeometryAndPointFunctions.TranslatePoints(CType(gr.PathPoints.ToArray, PointF()), _
+                        gr.PathPoints = GeometryAndPointFunctions.TranslatePoints(gr.PathPoints.ToArray, _
                                                                                  (PointsOriginal(i).X - PointsToBeSpaced(i).X), _
                                                                                  (PointsOriginal(i).Y - PointsToBeSpaced(i).Y))
                     Next
@@ -318,44 +318,44 @@ Partial Public Class CanvasControl
                     Dim Point2X As Single
                     Dim Point2Y As Single
                     If MultiStepIsChild1 = True Then
-                        Point1X = CType(MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).X, Single)
-                        Point1Y = CType(MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).Y, Single)
+                        Point1X = MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).X
+                        Point1Y = MyGraphicObjects(MultiStepParentCurve1).ChildGraphic(MultiStepChildCurve1).PathPoints(MultiStepHandle1).Y
                     Else
-                        Point1X = CType(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X, Single)
-                        Point1Y = CType(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y, Single)
+                        Point1X = MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X
+                        Point1Y = MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y
                     End If
                     If MultiStepIsChild2 = True Then
-                        Point2X = CType(MyGraphicObjects(MultiStepParentCurve2).ChildGraphic(MultiStepChildCurve2).PathPoints(MultiStepHandle2).X, Single)
-                        Point2Y = CType(MyGraphicObjects(MultiStepParentCurve2).ChildGraphic(MultiStepChildCurve2).PathPoints(MultiStepHandle2).Y, Single)
+                        Point2X = MyGraphicObjects(MultiStepParentCurve2).ChildGraphic(MultiStepChildCurve2).PathPoints(MultiStepHandle2).X
+                        Point2Y = MyGraphicObjects(MultiStepParentCurve2).ChildGraphic(MultiStepChildCurve2).PathPoints(MultiStepHandle2).Y
                     Else
-                        Point2X = CType(MyGraphicObjects(MultiStepParentCurve2).PathPoints(MultiStepHandle2).X, Single)
-                        Point2Y = CType(MyGraphicObjects(MultiStepParentCurve2).PathPoints(MultiStepHandle2).Y, Single)
+                        Point2X = MyGraphicObjects(MultiStepParentCurve2).PathPoints(MultiStepHandle2).X
+                        Point2Y = MyGraphicObjects(MultiStepParentCurve2).PathPoints(MultiStepHandle2).Y
                     End If
                     ' Offsets run from the first picked point to the target. For example, a first
                     ' point (10,20) and second point (40,25) in AlignCurveInX give Dx=30, Dy=0.
                     Select Case CurrentMode
                         Case "AlignCurveInX"
-                            Dx = CType(Point2X - Point1X, Single)
+                            Dx = Point2X - Point1X
                             Dy = 0
                         Case "AlignCurveInY"
                             Dx = 0
-                            Dy = CType(Point2Y - Point1Y, Single)
+                            Dy = Point2Y - Point1Y
                         Case "AlignCurveInXY"
-                            Dx = CType(Point2X - Point1X, Single)
-                            Dy = CType(Point2Y - Point1Y, Single)
+                            Dx = Point2X - Point1X
+                            Dy = Point2Y - Point1Y
                         Case "AlignCurveToGridXY"
                             Px = CurrentSnapToGridTransformedMousePoint.X
                             Py = CurrentSnapToGridTransformedMousePoint.Y
-                            Dx = CType(Px - Point1X, Single)
-                            Dy = CType(Py - Point1Y, Single)
+                            Dx = Px - Point1X
+                            Dy = Py - Point1Y
                         Case "AlignCurveToGridX"
                             Px = CurrentSnapToGridTransformedMousePoint.X
-                            Dx = CType(Px - Point1X, Single)
+                            Dx = Px - Point1X
                             Dy = 0
                         Case "AlignCurveToGridY"
                             Py = CurrentSnapToGridTransformedMousePoint.Y
                             Dx = 0
-                            Dy = CType(Py - Point1Y, Single)
+                            Dy = Py - Point1Y
                     End Select
                     ' Every selected object moves by the offset, not only the curve that owns the
                     ' first point. True records one undo entry for the whole move.
@@ -373,19 +373,19 @@ Partial Public Class CanvasControl
     Public Sub MoveOject(ByRef MyGraphic As GraphicOject, ByVal XOffset As Single, ByVal YOffset As Single, ByVal SaveToUndoBuffer As Boolean)
         If MyGraphic.ConstructionLine = False Then
             For ctr = 0 To MyGraphic.PathPoints.Count - 1
-                MyGraphic.PathPoints(ctr) = New PointF(CType(MyGraphic.PathPoints(ctr).X + XOffset, Single), CType(MyGraphic.PathPoints(ctr).Y + YOffset, Single))
+                MyGraphic.PathPoints(ctr) = New PointF(MyGraphic.PathPoints(ctr).X + XOffset, MyGraphic.PathPoints(ctr).Y + YOffset)
             Next
             For ctr = 0 To MyGraphic.JumpAnchorPoints.Count - 1
-                MyGraphic.JumpAnchorPoints(ctr) = New PointF(CType(MyGraphic.JumpAnchorPoints(ctr).X + XOffset, Single), CType(MyGraphic.JumpAnchorPoints(ctr).Y + YOffset, Single))
+                MyGraphic.JumpAnchorPoints(ctr) = New PointF(MyGraphic.JumpAnchorPoints(ctr).X + XOffset, MyGraphic.JumpAnchorPoints(ctr).Y + YOffset)
             Next
             For Each Graphic In MyGraphic.ChildGraphic
                 For ctr = 0 To Graphic.PathPoints.Count - 1
-                    Graphic.PathPoints(ctr) = New PointF(CType(Graphic.PathPoints(ctr).X + XOffset, Single), CType(Graphic.PathPoints(ctr).Y + YOffset, Single))
+                    Graphic.PathPoints(ctr) = New PointF(Graphic.PathPoints(ctr).X + XOffset, Graphic.PathPoints(ctr).Y + YOffset)
                 Next
                 If Graphic.IsEmboss = True Then    ' Current moving tool is embossing lets process adding the embossing as well
                     For Each GraphicEmbossing In Graphic.ChildGraphic
                         For SubCTR As Integer = 0 To GraphicEmbossing.PathPoints.Count - 1
-                            GraphicEmbossing.PathPoints(SubCTR) = New PointF(CType(GraphicEmbossing.PathPoints(SubCTR).X + XOffset, Single), CType(GraphicEmbossing.PathPoints(SubCTR).Y + YOffset, Single))
+                            GraphicEmbossing.PathPoints(SubCTR) = New PointF(GraphicEmbossing.PathPoints(SubCTR).X + XOffset, GraphicEmbossing.PathPoints(SubCTR).Y + YOffset)
                         Next
                     Next
                 End If
@@ -408,19 +408,19 @@ Partial Public Class CanvasControl
             If MyGraphic.Selected = True And MyGraphic.ConstructionLine = False Then
                 SetGraphicUpdateFlags(MyGraphic)
                 For ctr = 0 To MyGraphic.PathPoints.Count - 1
-                    MyGraphic.PathPoints(ctr) = New PointF(CType(MyGraphic.PathPoints(ctr).X + XOffset, Single), CType(MyGraphic.PathPoints(ctr).Y + YOffset, Single))
+                    MyGraphic.PathPoints(ctr) = New PointF(MyGraphic.PathPoints(ctr).X + XOffset, MyGraphic.PathPoints(ctr).Y + YOffset)
                 Next
                 For ctr = 0 To MyGraphic.JumpAnchorPoints.Count - 1
-                    MyGraphic.JumpAnchorPoints(ctr) = New PointF(CType(MyGraphic.JumpAnchorPoints(ctr).X + XOffset, Single), CType(MyGraphic.JumpAnchorPoints(ctr).Y + YOffset, Single))
+                    MyGraphic.JumpAnchorPoints(ctr) = New PointF(MyGraphic.JumpAnchorPoints(ctr).X + XOffset, MyGraphic.JumpAnchorPoints(ctr).Y + YOffset)
                 Next
                 For Each Graphic In MyGraphic.ChildGraphic
                     For ctr = 0 To Graphic.PathPoints.Count - 1
-                        Graphic.PathPoints(ctr) = New PointF(CType(Graphic.PathPoints(ctr).X + XOffset, Single), CType(Graphic.PathPoints(ctr).Y + YOffset, Single))
+                        Graphic.PathPoints(ctr) = New PointF(Graphic.PathPoints(ctr).X + XOffset, Graphic.PathPoints(ctr).Y + YOffset)
                     Next
                     If Graphic.IsEmboss = True Then    ' Current moving tool is embossing lets process adding the embossing as well
                         For Each GraphicEmbossing In Graphic.ChildGraphic
                             For SubCTR As Integer = 0 To GraphicEmbossing.PathPoints.Count - 1
-                                GraphicEmbossing.PathPoints(SubCTR) = New PointF(CType(GraphicEmbossing.PathPoints(SubCTR).X + XOffset, Single), CType(GraphicEmbossing.PathPoints(SubCTR).Y + YOffset, Single))
+                                GraphicEmbossing.PathPoints(SubCTR) = New PointF(GraphicEmbossing.PathPoints(SubCTR).X + XOffset, GraphicEmbossing.PathPoints(SubCTR).Y + YOffset)
                             Next
                         Next
                     End If
