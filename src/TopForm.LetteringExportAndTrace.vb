@@ -191,21 +191,21 @@ Partial Public Class TopForm
     Private Sub NormalButtonSizeMenu_Click(sender As Object, e As EventArgs) Handles NormalButtonSizeMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
         If RunHelpVideo("NormalButtonSizeMenu") Then Exit Sub
-        AppSettings.Defaults.ToolIconSize = 0
+        AppSettings.Defaults.ToolIconSize = IconSizes.SmallIcons
         ScaleButtons(AppSettings.Defaults.ToolIconSize)
     End Sub
 
     Private Sub MediumButtonSizeMenu_Click(sender As Object, e As EventArgs) Handles MediumButtonSizeMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
         If RunHelpVideo("MediumButtonSizeMenu") Then Exit Sub
-        AppSettings.Defaults.ToolIconSize = 1
+        AppSettings.Defaults.ToolIconSize = IconSizes.MediumIcons
         ScaleButtons(AppSettings.Defaults.ToolIconSize)
     End Sub
 
     Private Sub LargeButtonSizeMenu_Click(sender As Object, e As EventArgs) Handles LargeButtonSizeMenu.Click
         If AddUsersToToolbar(sender.name) Then Exit Sub
         If RunHelpVideo("LargeButtonSizeMenu") Then Exit Sub
-        AppSettings.Defaults.ToolIconSize = 2
+        AppSettings.Defaults.ToolIconSize = IconSizes.BigIcons
         ScaleButtons(AppSettings.Defaults.ToolIconSize)
     End Sub
 
@@ -220,11 +220,11 @@ Partial Public Class TopForm
         If IsNothing(MyDoc.MyCanvasControl) Then Exit Sub
         Dim IconSize As Integer = 0
         Select Case Scale
-            Case 0
+            Case IconSizes.SmallIcons
                 IconSize = 16
-            Case 1
+            Case IconSizes.MediumIcons
                 IconSize = 24
-            Case 2
+            Case IconSizes.BigIcons
                 IconSize = 32
         End Select
         ' Each toolbar's scaling size is set first, and then a button image is reassigned from
