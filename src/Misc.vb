@@ -646,7 +646,7 @@ Module Misc
         End If
 
         'Create and start the thread that runs the movie
-        MyMovieClass = New MovieClass(True, ThreeDMode, 2)
+        MyMovieClass = New MovieClass(True, ThreeDMode, Enums.IsAllOrSelected.All)
         ' Each call starts another thread and replaces MyMovieClass, so only the latest movie
         ' stays reachable through it. The canvas and document are set before Start, so the new
         ' thread sees them.

@@ -47,7 +47,7 @@ Public Class MovieClass
     Private Function GetStitchedGraphics() As List(Of GraphicOject)
         Dim MyGraphics As New List(Of GraphicOject)
         For Each MyGraphicObject As GraphicOject In MyCanvasControl.MyGraphicObjects
-            If OnlySelectedItems = 1 And Not MyGraphicObject.Selected Then Continue For
+            If OnlySelectedItems = Enums.IsAllOrSelected.Selected And Not MyGraphicObject.Selected Then Continue For
             If MyGraphicObject.TypeOfStichLine = "Cutwork" Then
                 For Each MyChildGraphic As GraphicOject In MyGraphicObject.ChildGraphic
                     MyGraphics.Add(MyChildGraphic)

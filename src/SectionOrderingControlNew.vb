@@ -642,10 +642,10 @@ Public Class SectionOrderingControlNew
                 StartUp.MyTopForm.ThreeDButton.Checked = True
                 Dim NewBitmap As New Bitmap(1, 1)
                 If SelectedRadioButton.Checked Then
-                    StartUp.MyTopForm.SetAndDraw3DView(NewBitmap, MyTempDocument.MyCanvasControl, False, 1)
+                    StartUp.MyTopForm.SetAndDraw3DView(NewBitmap, MyTempDocument.MyCanvasControl, False, Enums.IsAllOrSelected.Selected)
                 End If
                 If AllRadioButton.Checked Then
-                    StartUp.MyTopForm.SetAndDraw3DView(NewBitmap, MyTempDocument.MyCanvasControl, False, 2)
+                    StartUp.MyTopForm.SetAndDraw3DView(NewBitmap, MyTempDocument.MyCanvasControl, False, Enums.IsAllOrSelected.All)
                 End If
                 NewBitmap.Dispose()
             End If

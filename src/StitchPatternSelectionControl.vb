@@ -190,10 +190,10 @@ Public Class StitchPatternSelectionControl
                     Dim designImage As New Bitmap(1, 1)
 
                     If Me.SelectedRadioButton.Checked = True Then
-                        StartUp.MyTopForm.SetAndDraw3DView(designImage, currentDocument.MyCanvasControl, False, 1)
+                        StartUp.MyTopForm.SetAndDraw3DView(designImage, currentDocument.MyCanvasControl, False, Enums.IsAllOrSelected.Selected)
                     End If
                     If Me.AllRadioButton.Checked = True Then
-                        StartUp.MyTopForm.SetAndDraw3DView(designImage, currentDocument.MyCanvasControl, False, 2) ' 1 - One only 2 - All
+                        StartUp.MyTopForm.SetAndDraw3DView(designImage, currentDocument.MyCanvasControl, False, Enums.IsAllOrSelected.All)
                     End If
 
                 Else

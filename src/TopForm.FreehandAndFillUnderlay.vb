@@ -40,7 +40,7 @@ Partial Public Class TopForm
 
     Public Sub SetAndDraw3DView(ByRef MyImage As Bitmap, ByRef MyCanvasControl As CanvasControl)
         ' Default overload plays on a worker thread with OnlySelectedItems = 2.
-        SetAndDraw3DView(MyImage, MyCanvasControl, True, 2)
+        SetAndDraw3DView(MyImage, MyCanvasControl, True, Enums.IsAllOrSelected.All)
     End Sub
 
     ''' <summary>
