@@ -13,7 +13,7 @@ Public Class SetHoopSettingsForNewGraphic
         If Settings.Grid.MajorDivision <= 0 Then Settings.Grid.MajorDivision = 10
         If Settings.Grid.MinorDivision <= 0 Then Settings.Grid.MinorDivision = 1
         If Settings.Grid.SnapDistance <= 0 Then Settings.Grid.SnapDistance = 1
-        If Settings.Grid.Units < 0 Then Settings.Grid.Units = 0
+        If Settings.Grid.Units < 0 Then Settings.Grid.Units = Grid.GridUnits.Millimeters
     End Sub
 
 End Class
