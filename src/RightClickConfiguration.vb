@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 
 Public Class RightClickConfiguration
 
-    Private Sub ToolStripConfiguration_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub RightClickConfiguration_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         UpdateDialog()
     End Sub
 

@@ -1,6 +1,6 @@
 Imports EmbroideryWare
 Public Class SpecialShapesForm
-    Private Sub PointEditorForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SpecialShapesForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         UpdateDialog()
     End Sub
 

@@ -47,7 +47,7 @@ Public Class TrainingForm
         UpdateSplitWindow()
     End Sub
 
-    Private Sub HelpForm_Click(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub TrainingForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         UpdateDialog()
     End Sub
 
