@@ -11,7 +11,7 @@ Partial Public Class CanvasControl
         ' This runs once per click. In Auto mode it builds one formula over several clicks, kept
         ' in AutoEqOption and advanced by MultiStepIndex. The other modes copy or paste a node's
         ' formulas, point the editor at a handle, or write a single token into the grid.
-        Dim EQBox As PointEquationControl = CType(MyLocalCurrentDocument.MyPointEquationControl, PointEquationControl)
+        Dim EQBox As PointEquationControl = MyLocalCurrentDocument.MyPointEquationControl
         Dim CurrentClickedGraphicIndex As Integer
         Dim CurrentClickedChildGraphicIndex As Integer
         Dim HandlePointIndex As Integer

@@ -47,7 +47,7 @@ Partial Public Class CanvasControl
 
     ' The copy appended to the list, and each of its children, have their non-serializable
     ' components initialized again before they are used.
-    CType(LocalGraphicObjects.Last, GraphicOject).InitializeNonSerialiableComponents()
+    LocalGraphicObjects.Last.InitializeNonSerialiableComponents()
     For Each Child As GraphicOject In LocalGraphicObjects.Last.ChildGraphic
       Child.InitializeNonSerialiableComponents()
     Next
@@ -106,7 +106,7 @@ Partial Public Class CanvasControl
 
     LocalGraphicObjects.Add(CopyClass(TempGraphic))
 
-    CType(LocalGraphicObjects.Last, GraphicOject).InitializeNonSerialiableComponents()
+    LocalGraphicObjects.Last.InitializeNonSerialiableComponents()
     For Each Child As GraphicOject In LocalGraphicObjects.Last.ChildGraphic
       Child.InitializeNonSerialiableComponents()
     Next

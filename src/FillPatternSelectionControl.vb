@@ -302,7 +302,7 @@ Public Class FillPatternSelectionControl
                 ' Every selected shape gets the same file, angle, offsets and spacing.
                 ' UpdateUndoBuffer runs once, after the loop.
                 For i = 0 To MyDoc.MyCanvasControl.MyGraphicObjects.Count - 1
-                    Dim MyObject As GraphicOject = DirectCast(MyDoc.MyCanvasControl.MyGraphicObjects(i), GraphicOject)
+                    Dim MyObject As GraphicOject = MyDoc.MyCanvasControl.MyGraphicObjects(i)
                     If MyObject.Selected Then
                         MyObject.Filename = Filename
                         MyObject.Angle = CSng(Val(AngleTextBox.Text))

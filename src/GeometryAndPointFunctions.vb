@@ -1715,14 +1715,14 @@ Module GeometryAndPointFunctions
         MyPoint.X = InsideCurvePoints(InsideCurvePoints.Count - 1).X
         MyPoint.Y = InsideCurvePoints(InsideCurvePoints.Count - 1).Y
         NewPointList.Add(MyPoint)
-        NewPointInfo.Add(New StitchPointProperties(-1, CInt(Graphic.FigureOutsideEndpoints.Count - 2), False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber, Graphic.Comments))
+        NewPointInfo.Add(New StitchPointProperties(-1, Graphic.FigureOutsideEndpoints.Count - 2, False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber, Graphic.Comments))
 
         ' PointF is a structure, so the point already added keeps its value when MyPoint is reused
         ' here.
         MyPoint.X = OutsideCurvePoints(OutsideCurvePoints.Count - 1).X
         MyPoint.Y = OutsideCurvePoints(OutsideCurvePoints.Count - 1).Y
         NewPointList.Add(MyPoint)
-        NewPointInfo.Add(New StitchPointProperties(-1, CInt(Graphic.FigureOutsideEndpoints.Count - 2), False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber, Graphic.Comments))
+        NewPointInfo.Add(New StitchPointProperties(-1, Graphic.FigureOutsideEndpoints.Count - 2, False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber, Graphic.Comments))
         ' Points and their info are reversed together so each pair stays matched.
         If FlipStitches Then
             NewPointList.Reverse()
@@ -2075,7 +2075,7 @@ Module GeometryAndPointFunctions
         myMatrix.Shear(ShearValueX, ShearValueY)
         myMatrix.TransformPoints(myTempArray)
         myMatrix.Reset()
-        myMatrix.Translate(CSng(RotationPoint.X - (LetteringWidth / 2) + MySin * LetteringYOffset), CSng(RotationPoint.Y + MyCos * LetteringYOffset))
+        myMatrix.Translate(RotationPoint.X - (LetteringWidth / 2) + MySin * LetteringYOffset, RotationPoint.Y + MyCos * LetteringYOffset)
         myMatrix.TransformPoints(myTempArray)
         myMatrixCurve.RotateAt(RotationAngle, RotationPoint)
         myMatrixCurve.TransformPoints(myTempArray)

@@ -96,17 +96,17 @@ Public Class LetteringFileSelectionControl
   Private Sub CheckIfFillPatternsNewUpdate()
     Try
       Dim CurrentDirectoryOf = My.Computer.FileSystem.GetDirectoryInfo(CommonApplicationDataFolderLocation & "\FillPatterns\")
-      Dim fileName As FileInfo()
+      Dim Files As FileInfo()
       Dim MyCount As Integer = 0
       Dim Different As Boolean = False
-      fileName = CType(CurrentDirectoryOf.GetFiles(), FileInfo())
-      For i = 0 To fileName.Count - 1
+      Files = CurrentDirectoryOf.GetFiles()
+      For i = 0 To Files.Count - 1
         ' The extension comparison is case-sensitive.
-        If fileName(i).Extension = ".filpat" Then
+        If Files(i).Extension = ".filpat" Then
           Try
             ' Names are compared by position. A mismatch, or an index past the end of the cached
             ' list, clears both caches.
-            If Not (fileName(i).FullName = AppSettings.FillPatternImageName(MyCount)) Then
+            If Not (Files(i).FullName = AppSettings.FillPatternImageName(MyCount)) Then
               AppSettings.FillPatternImage.Clear()
               AppSettings.FillPatternImageName.Clear()
               Different = True
