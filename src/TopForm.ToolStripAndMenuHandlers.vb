@@ -1,7 +1,7 @@
 Partial Public Class TopForm
     Inherits System.Windows.Forms.Form
 
-    ' Handlers of the controls that had none. Each one starts as its siblings do: the click is
+    ' Handlers of the tool strip and menu controls. Each one starts as its siblings do: the click is
     ' first offered to the user-toolbar customisation (AddUsersToToolbar for the mode commands, the
     ' NoCheckChange variant for one-shot commands and text boxes, the ToggleCheck variant for the
     ' toggles that flip their own check state), then to help mode (RunHelpVideo).
