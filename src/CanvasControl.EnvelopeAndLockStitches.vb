@@ -57,7 +57,6 @@ Partial Public Class CanvasControl
             ReplaceAllPointsInGraphic(Line, MyList, Count)
          Next
       Catch ex As Exception
-         Dim Ex1 = ex
       End Try
 
 

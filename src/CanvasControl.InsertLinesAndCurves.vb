@@ -426,13 +426,12 @@ Partial Public Class CanvasControl
     '-----------------------------------------------------------------------------------------------------
 
     Public Sub CreateSatinFromOutline()
-        Dim Me1 As CanvasControl = Me
         Dim ParentCurve As Integer
         Dim ChildCurve As Integer = 0
         Dim Handle As Integer = 0
         Dim IsChild As Boolean = False
         '-----------------------------------------------------------------------------------------------------
-        If IsOverWhichCurveAndHandle(Me1, ParentCurve, ChildCurve, Handle, IsChild, False) = False Then Exit Sub
+        If IsOverWhichCurveAndHandle(Me, ParentCurve, ChildCurve, Handle, IsChild, False) = False Then Exit Sub
         ' Only ParentCurve is used from the hit test.
         CreateSatinFromOutline(ParentCurve)
     End Sub
