@@ -147,7 +147,7 @@ Public Class EmbossedControlAbridged
         End If
     End Sub
 
-    Private Sub LettingSpacingDataGridView_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles EmbossFormDataGridView.CellClick
+    Private Sub EmbossFormDataGridView_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles EmbossFormDataGridView.CellClick
         ' A header click gives RowIndex -1, which is ignored, so CurrentRow keeps the last data
         ' row.
         If e.RowIndex >= 0 Then CurrentRow = e.RowIndex
