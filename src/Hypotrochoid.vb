@@ -175,8 +175,8 @@ Public Class Hypotrochoid
         Dim ScaleToCanvasX As Single = CSng(Me.panelDraw.Width / 2)
         Dim ScaleToCanvasY As Single = CSng(Me.panelDraw.Height / 2)
 
+        Dim Theta As Single = 0.0F
         Dim PosX As Single = 0.0F
-        Dim PosY As Single = 0.0F
         Dim PointX As Single
         Dim PointY, BeginX, BeginY, StartX, StartY As Single
         Dim FirstPointFlag As Boolean = True
@@ -187,18 +187,18 @@ Public Class Hypotrochoid
         Dim b As Double = A_Rose_TrackBar.Value / B_Rose_TrackBar.Value
         Dim h = H_Rose_TrackBar.Value / 100
 
-        While (PosX < MaxTheta AndAlso PosX >= 0)
-            PosY = (a - b) * Math.Cos(PosX) + h * Math.Cos((a - b) / b * PosX)
-            Dim PosZ As Single = (a - b) * Math.Sin(PosX) - h * Math.Sin((a - b) / b * PosX)
+        While (Theta < MaxTheta AndAlso Theta >= 0)
+            PosX = (a - b) * Math.Cos(Theta) + h * Math.Cos((a - b) / b * Theta)
+            Dim PosY As Single = (a - b) * Math.Sin(Theta) - h * Math.Sin((a - b) / b * Theta)
 
 
+            PosX = PosX * Scale
             PosY = PosY * Scale
-            PosZ = PosZ * Scale
 
             ' Translate the X and Y values to Canvas X,Y values
 
-            PointX = PosY + ScaleToCanvasX
-            PointY = PosZ + ScaleToCanvasY
+            PointX = PosX + ScaleToCanvasX
+            PointY = PosY + ScaleToCanvasY
 
             If (FirstPointFlag = True) Then
                 BeginX = PointX
@@ -214,7 +214,7 @@ Public Class Hypotrochoid
                 StartX = PointX
                 StartY = PointY
             End If
-            PosX += StepSize
+            Theta += StepSize
         End While
         PanelDrawGraphics.DrawLine(MyPen, StartX, StartY, BeginX, BeginY)
         StartUp.MyTopForm.Spirograph.Add(New PointF(BeginX, BeginY))
@@ -238,8 +238,8 @@ Public Class Hypotrochoid
         Dim ScaleToCanvasX As Single = CSng(Me.panelDraw.Width / 2)
         Dim ScaleToCanvasY As Single = CSng(Me.panelDraw.Height / 2)
 
+        Dim Theta As Single = 0.0F
         Dim PosX As Single = 0.0F
-        Dim PosY As Single = 0.0F
         Dim PointX As Single
         Dim PointY, BeginX, BeginY, StartX, StartY As Single
         Dim FirstPointFlag As Boolean = True
@@ -259,20 +259,20 @@ Public Class Hypotrochoid
         Dim ratio As Single = CSng(n1Prime / n2Prime)
 
         ' About Steps × n2Prime points are stored, plus the closing point.
-        While (PosX < MaxTheta * n2Prime AndAlso PosX >= 0)
+        While (Theta < MaxTheta * n2Prime AndAlso Theta >= 0)
             ' 2 ^ b with M from 0 to 1000 ranges from 1 to 1024; M = 100 gives 2. P is added to
             ' the angle as is, in radians.
-            PosY = a * ((ratio + 1) * Math.Cos(PosX + phi) - 2 ^ b * Math.Cos((ratio + 1) * PosX + phi))
-            Dim PosZ As Single = a * (ratio + 1) * Math.Sin(PosX + phi) - a * 2 ^ b * Math.Sin((ratio + 1) * PosX + phi)
+            PosX = a * ((ratio + 1) * Math.Cos(Theta + phi) - 2 ^ b * Math.Cos((ratio + 1) * Theta + phi))
+            Dim PosY As Single = a * (ratio + 1) * Math.Sin(Theta + phi) - a * 2 ^ b * Math.Sin((ratio + 1) * Theta + phi)
 
 
+            PosX = PosX * Scale
             PosY = PosY * Scale
-            PosZ = PosZ * Scale
 
             ' Translate the X and Y values to Canvas X,Y values
 
-            PointX = PosY + ScaleToCanvasX
-            PointY = PosZ + ScaleToCanvasY
+            PointX = PosX + ScaleToCanvasX
+            PointY = PosY + ScaleToCanvasY
 
             If (FirstPointFlag = True) Then
                 BeginX = PointX
@@ -288,7 +288,7 @@ Public Class Hypotrochoid
                 StartX = PointX
                 StartY = PointY
             End If
-            PosX += StepSize
+            Theta += StepSize
         End While
         PanelDrawGraphics.DrawLine(MyPen, StartX, StartY, BeginX, BeginY)
         StartUp.MyTopForm.Spirograph.Add(New PointF(BeginX, BeginY))
