@@ -340,12 +340,12 @@ Partial Public Class CanvasControl
 
     Public Sub ReversePointOrder()
         Dim IsObjectOrChild As Boolean
-        Dim OverCurveIndex, OverHandleIndex As Integer
-        If IsOverWhichCurveAndHandle(Me, OverCurveIndex, OverHandleIndex, 0, IsObjectOrChild, False) Then
+        Dim OverCurveIndex, OverChildIndex As Integer
+        If IsOverWhichCurveAndHandle(Me, OverCurveIndex, OverChildIndex, 0, IsObjectOrChild, False) Then
             ' Over a child, only that child is reversed, and the parent is flagged as well so
             ' it redraws. Over the parent, the parent and all its children are reversed.
             If IsObjectOrChild Then
-                ReversePointOrder(MyGraphicObjects(OverCurveIndex).ChildGraphic(OverHandleIndex))
+                ReversePointOrder(MyGraphicObjects(OverCurveIndex).ChildGraphic(OverChildIndex))
                 SetGraphicUpdateFlags(MyGraphicObjects(OverCurveIndex))
             Else
                 ReversePointOrder(MyGraphicObjects(OverCurveIndex))
@@ -382,8 +382,8 @@ Partial Public Class CanvasControl
 
     Public Sub SwapEndpointSame()
         Dim IsObjectOrChild As Boolean
-        Dim OverCurveIndex, OverHandleIndex As Integer
-        If IsOverWhichCurveAndHandle(Me, OverCurveIndex, OverHandleIndex, 0, IsObjectOrChild, False) Then
+        Dim OverCurveIndex, OverChildIndex As Integer
+        If IsOverWhichCurveAndHandle(Me, OverCurveIndex, OverChildIndex, 0, IsObjectOrChild, False) Then
             ' The parent graphic is toggled whether the cursor is over the parent or one of
             ' its children.
             SwapEndpointSame(MyGraphicObjects(OverCurveIndex))
@@ -432,8 +432,8 @@ Partial Public Class CanvasControl
 
     Public Sub ReverseInsideOutsideOrder()
         Dim IsObjectOrChild As Boolean
-        Dim OverCurveIndex, OverHandleIndex As Integer
-        If IsOverWhichCurveAndHandle(Me, OverCurveIndex, OverHandleIndex, 0, IsObjectOrChild, False) Then
+        Dim OverCurveIndex, OverChildIndex As Integer
+        If IsOverWhichCurveAndHandle(Me, OverCurveIndex, OverChildIndex, 0, IsObjectOrChild, False) Then
             ' OverCurveIndex is used even when the cursor is over a child, so the swap always
             ' acts on the parent's first two children.
             ReverseInsideOutsideOrder(OverCurveIndex)
