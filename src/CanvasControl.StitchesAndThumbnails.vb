@@ -416,12 +416,12 @@ Partial Public Class CanvasControl
                     ' Only grandchildren under the first child are drawn. The pen index i follows
                     ' the same order as ObjectArray, and First is True only for the first
                     ' GetMaxRectangle call.
-                    For Each Childjk In Graphic.ChildGraphic(0).ChildGraphic
+                    For Each GrandChild In Graphic.ChildGraphic(0).ChildGraphic
                         ObjectArray.Add(New GraphicsPath)
-                        For j As Integer = 0 To Childjk.StichLinePoints.Count - 2
-                            ObjectArray.Last.AddLine(Childjk.StichLinePoints(j), Childjk.StichLinePoints(j + 1))
+                        For j As Integer = 0 To GrandChild.StichLinePoints.Count - 2
+                            ObjectArray.Last.AddLine(GrandChild.StichLinePoints(j), GrandChild.StichLinePoints(j + 1))
                         Next
-                        GetMaxRectangle(Rectangle, Childjk, First)
+                        GetMaxRectangle(Rectangle, GrandChild, First)
                         First = False
                     Next
 
