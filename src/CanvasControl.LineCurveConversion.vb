@@ -18,9 +18,6 @@ Partial Public Class CanvasControl
     ''' </summary>
     Sub TurnLineIntoCurve()
 
-        Static FirstCurveIndex As Integer
-        Static FirstChildIndex As Integer
-        Static FirstIsSatinInside As Boolean
         Dim Graphics1 As GraphicOject
         Dim CurveIndex As Integer
         Dim HandleIndex As Integer
@@ -50,14 +47,14 @@ Partial Public Class CanvasControl
         Select Case MultiStepIndex
             Case 0
                 MultiStepHandle1 = HandleIndex
-                FirstCurveIndex = CurveIndex
-                FirstChildIndex = ChildIndex
-                FirstIsSatinInside = IsSatinInside
+                MultiStepParentCurve1 = CurveIndex
+                MultiStepChildCurve1 = ChildIndex
+                MultiStepIsChild1 = IsSatinInside
                 MultiStepIndex = 1
                 UpdateInstructionStatusBar(My.Resources.Resources.TurnLineIntoCurve2)
             Case 1
                 MultiStepHandle2 = HandleIndex
-                If CurveIndex <> FirstCurveIndex OrElse IsSatinInside <> FirstIsSatinInside OrElse (IsSatinInside AndAlso ChildIndex <> FirstChildIndex) Then
+                If CurveIndex <> MultiStepParentCurve1 OrElse IsSatinInside <> MultiStepIsChild1 OrElse (IsSatinInside AndAlso ChildIndex <> MultiStepChildCurve1) Then
                     Exit Select
                 End If
                 ' A rejected second pick leaves MultiStepIndex at 1. The next click is then tested
@@ -148,9 +145,6 @@ Partial Public Class CanvasControl
     ''' Control, End.
     ''' </summary>
     Sub TurnCurveIntoLine()
-        Static FirstCurveIndex As Integer
-        Static FirstChildIndex As Integer
-        Static FirstIsSatinInside As Boolean
         Dim Graphics1 As GraphicOject
         Dim CurveIndex As Integer
         Dim HandleIndex As Integer
@@ -179,14 +173,14 @@ Partial Public Class CanvasControl
         Select Case MultiStepIndex
             Case 0
                 MultiStepHandle1 = HandleIndex
-                FirstCurveIndex = CurveIndex
-                FirstChildIndex = ChildIndex
-                FirstIsSatinInside = IsSatinInside
+                MultiStepParentCurve1 = CurveIndex
+                MultiStepChildCurve1 = ChildIndex
+                MultiStepIsChild1 = IsSatinInside
                 MultiStepIndex = 1
                 UpdateInstructionStatusBar(My.Resources.Resources.TurnCurveIntoLine2)
             Case 1
                 MultiStepHandle2 = HandleIndex
-                If CurveIndex <> FirstCurveIndex OrElse IsSatinInside <> FirstIsSatinInside OrElse (IsSatinInside AndAlso ChildIndex <> FirstChildIndex) Then
+                If CurveIndex <> MultiStepParentCurve1 OrElse IsSatinInside <> MultiStepIsChild1 OrElse (IsSatinInside AndAlso ChildIndex <> MultiStepChildCurve1) Then
                     Exit Select
                 End If
                 If MultiStepHandle1 = MultiStepHandle2 Then
