@@ -310,15 +310,6 @@ Public Class CircularPatternControl
             ' Copy objects and move the copys
             For I As Integer = 0 To My.Forms.TopForm.MyCutCopyPasteGraphic.Count - 1
 
-                ' set the angle.
-                If My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).TypeOfStichLine = "Fill" Or My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).TypeOfStichLine = "MotifFill" Then
-                    Dim PreviewAngle As Single = My.Forms.TopForm.MyCutCopyPasteGraphic.Item(I).Angle + CurrentAngle
-
-                    If PreviewAngle >= 360.0 Then
-                        PreviewAngle -= 360.0
-                    End If
-                End If
-
                 ' rotate the points around the center
                 Dim TempCirclePoints = RotatePoints(MyStitchLineGraphic.Item(I).MyPoints, New PointF(StartUp.AppSettings.CircularPattern.X, -StartUp.AppSettings.CircularPattern.Y), -CurrentAngle)
 
