@@ -100,13 +100,10 @@ Partial Public Class CanvasControl
             If MyGraphicObjects(i).FillState = "Manual" And MyGraphicObjects(i).TypeOfStichLine = "FillPattern" Then
                 Dim OriginalGraphic As EmbroideryWare.GraphicOject
                 OriginalGraphic = CopyClasses.CopyClass(MyGraphicObjects(i))
-                For Each Graphic In MyGraphicObjects
-                    If Graphic IsNot MyGraphicObjects(i) Then Continue For
-                    Graphic.StichObjectPoints.Clear()
-                    Graphic.FillState = "Manual"
-                    Graphic.PathNeedsUpdate = True
-                    Graphic.StitchesNeedUpdate = True
-                Next
+                MyGraphicObjects(i).StichObjectPoints.Clear()
+                MyGraphicObjects(i).FillState = "Manual"
+                MyGraphicObjects(i).PathNeedsUpdate = True
+                MyGraphicObjects(i).StitchesNeedUpdate = True
                 For j As Integer = 0 To OriginalGraphic.StichObjectPoints.Count - 1
                     If OriginalGraphic.StichObjectPoints(j).X < OriginalGraphic.ProgWidth And OriginalGraphic.StichObjectPoints(j).Y < OriginalGraphic.ProgHeight Then
                         MyGraphicObjects(i).StichObjectPoints.Add(New PointF(OriginalGraphic.StichObjectPoints(j).X, OriginalGraphic.StichObjectPoints(j).Y))
