@@ -41,6 +41,29 @@ Partial Public Class CanvasControl
         End If
     End Sub
 
+    ''' <summary>
+    ''' Makes Layer the off-screen bitmap, with a new Graphics on it, and disposes the bitmap and
+    ''' Graphics it replaces.
+    ''' </summary>
+    Private Sub ReplaceOffScreenBitmap(Layer As Image)
+        Dim PreviousBitmap As IDisposable = OffScreenBitmap
+        Dim PreviousGraphics As IDisposable = OffScreenGraphics
+        OffScreenBitmap = Layer
+        OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
+        If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
+        If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Caches a copy of the off-screen bitmap as the layer later redraws start from, and disposes
+    ''' the copy it replaces.
+    ''' </summary>
+    Private Sub ReplaceAlreadyDrawnBitmap()
+        Dim PreviousAlreadyDrawn As IDisposable = OffScreenBitmapAlreadyDrawn
+        OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
+        If PreviousAlreadyDrawn IsNot Nothing Then PreviousAlreadyDrawn.Dispose()
+    End Sub
+
     Public Sub DrawGraphicBeingCreated(Graphic As GraphicOject)
         Try
             If Not PlayingMovieNow Then
@@ -48,12 +71,7 @@ Partial Public Class CanvasControl
                 ' Works on a copy of the cached layer, so the preview drawn on each call is
                 ' discarded on the next one instead of piling up. The cache itself is left
                 ' untouched.
-                Dim PreviousBitmap As IDisposable = OffScreenBitmap
-                Dim PreviousGraphics As IDisposable = OffScreenGraphics
-                OffScreenBitmap = CopyClasses.CopyBySerialization(OffScreenBitmapAlreadyDrawn)
-                OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
-                If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
-                If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
+                ReplaceOffScreenBitmap(CopyClasses.CopyBySerialization(OffScreenBitmapAlreadyDrawn))
                 OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
                 OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
                 ' A fill pattern redraws the grid at its program width and height over the cached
@@ -99,12 +117,7 @@ Partial Public Class CanvasControl
         Try
             Dim g As Graphics
             g = CreateGraphics()
-            Dim PreviousBitmap As IDisposable = OffScreenBitmap
-            Dim PreviousGraphics As IDisposable = OffScreenGraphics
-            OffScreenBitmap = New Bitmap(Width, Height)
-            OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
-            If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
-            If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
+            ReplaceOffScreenBitmap(New Bitmap(Width, Height))
             OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
             OffScreenGraphics.Clear(AppSettings.CanvasColor)
             OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
@@ -122,9 +135,7 @@ Partial Public Class CanvasControl
             g.Clip = New Region(New Rectangle(0, 0, Width, Height))
             ' The cache is stored after the start path preview is drawn, so later copies of it
             ' include that preview.
-            Dim PreviousAlreadyDrawn As IDisposable = OffScreenBitmapAlreadyDrawn
-            OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
-            If PreviousAlreadyDrawn IsNot Nothing Then PreviousAlreadyDrawn.Dispose()
+            ReplaceAlreadyDrawnBitmap()
             g.DrawImageUnscaled(OffScreenBitmap, 0, 0)
             g.Dispose()
         Catch ex As Exception
@@ -137,12 +148,7 @@ Partial Public Class CanvasControl
         Try
             Dim g As Graphics
             g = CreateGraphics()
-            Dim PreviousBitmap As IDisposable = OffScreenBitmap
-            Dim PreviousGraphics As IDisposable = OffScreenGraphics
-            OffScreenBitmap = New Bitmap(Width, Height)
-            OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
-            If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
-            If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
+            ReplaceOffScreenBitmap(New Bitmap(Width, Height))
             OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
             OffScreenGraphics.Clear(AppSettings.CanvasColor)
             OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
@@ -159,9 +165,7 @@ Partial Public Class CanvasControl
             End If
             g.Clip = New Region(New Rectangle(0, 0, Width, Height))
             ' The jump anchor preview is part of the cached layer from here on.
-            Dim PreviousAlreadyDrawn As IDisposable = OffScreenBitmapAlreadyDrawn
-            OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
-            If PreviousAlreadyDrawn IsNot Nothing Then PreviousAlreadyDrawn.Dispose()
+            ReplaceAlreadyDrawnBitmap()
             g.DrawImageUnscaled(OffScreenBitmap, 0, 0)
             g.Dispose()
         Catch ex As Exception
@@ -174,12 +178,7 @@ Partial Public Class CanvasControl
 
             Dim g As Graphics
             g = CreateGraphics()
-            Dim PreviousBitmap As IDisposable = OffScreenBitmap
-            Dim PreviousGraphics As IDisposable = OffScreenGraphics
-            OffScreenBitmap = New Bitmap(Width, Height)
-            OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
-            If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
-            If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
+            ReplaceOffScreenBitmap(New Bitmap(Width, Height))
             OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
             OffScreenGraphics.Clear(AppSettings.CanvasColor)
             OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
@@ -195,9 +194,7 @@ Partial Public Class CanvasControl
             End If
             g.Clip = New Region(New Rectangle(0, 0, Width, Height))
             ' The equation preview is part of the cached layer from here on.
-            Dim PreviousAlreadyDrawn As IDisposable = OffScreenBitmapAlreadyDrawn
-            OffScreenBitmapAlreadyDrawn = CopyClasses.CopyBySerialization(OffScreenBitmap)
-            If PreviousAlreadyDrawn IsNot Nothing Then PreviousAlreadyDrawn.Dispose()
+            ReplaceAlreadyDrawnBitmap()
             g.DrawImageUnscaled(OffScreenBitmap, 0, 0)
             g.Dispose()
         Catch ex As Exception
@@ -385,13 +382,7 @@ Partial Public Class CanvasControl
                 ' Starts from the cached unselected layer, so DrawUnselectedGraphics (or one of
                 ' the other full redraws) must have run first. Only selected objects are drawn on
                 ' top of it.
-                Dim PreviousBitmap As IDisposable = OffScreenBitmap
-                Dim PreviousGraphics As IDisposable = OffScreenGraphics
-                OffScreenBitmap = CopyClasses.CopyBySerialization(OffScreenBitmapAlreadyDrawn)
-
-                OffScreenGraphics = Graphics.FromImage(OffScreenBitmap)
-                If PreviousGraphics IsNot Nothing Then PreviousGraphics.Dispose()
-                If PreviousBitmap IsNot Nothing Then PreviousBitmap.Dispose()
+                ReplaceOffScreenBitmap(CopyClasses.CopyBySerialization(OffScreenBitmapAlreadyDrawn))
                 OffScreenGraphics.SmoothingMode = SmoothingMode.AntiAlias
                 OffScreenGraphics.Clip = New Region(New Rectangle(0, 0, Width, Height))
 
