@@ -59,7 +59,6 @@ Public Class PointEquationControl
     ''' </summary>
     Public Sub UpdateMe()
         Dim MyDocument As MyDocument = StartUp.MyTopForm.ActiveMdiChild
-        Dim i As Integer
         If IsNothing(MyDocument) Then Return
 
         Dim MyGraphic As GraphicOject = MyDocument.MyCanvasControl.MyGraphicObjects.Item(ParentCurve)
@@ -81,16 +80,7 @@ Public Class PointEquationControl
         ' Add, Select and Delete reload the grids from the node. Other modes leave the grid rows as
         ' they were.
         If AddRadioButton.Checked Or SelectRadioButton.Checked Or DeleteRadioButton.Checked Then
-            Dim RowCount As Integer = MyGraphic.NodeSnaps(HandleIndex).EqListX.Count
-            PointEquationXDataGrid.RowCount = RowCount
-            For i = 0 To RowCount - 1
-                PointEquationXDataGrid.Item(0, i).Value = MyGraphic.NodeSnaps(HandleIndex).EqListX.Item(i)
-            Next
-            RowCount = MyGraphic.NodeSnaps(HandleIndex).EqListY.Count
-            PointEquationYDataGrid.RowCount = RowCount
-            For i = 0 To RowCount - 1
-                PointEquationYDataGrid.Item(0, i).Value = MyGraphic.NodeSnaps(HandleIndex).EqListY.Item(i)
-            Next
+            LoadGridsFromNode()
         End If
         ' Auto empties both grids and both lists, so the later write-back stores empty lists.
         If AutoRadioButton.Checked Then
