@@ -266,7 +266,6 @@ Module StartUp
             Next
             Using MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
                 serialiser.Serialize(MyStream, AppSettings)
-                MyStream.Close()
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -279,7 +278,6 @@ Module StartUp
             Dim serialiser As New BinaryFormatter
             Using MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
                 serialiser.Serialize(MyStream, DefaultFileGraphicObject)
-                MyStream.Close()
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -320,7 +318,6 @@ Module StartUp
             Dim Deserialiser As New BinaryFormatter
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 AppSettings = Deserialiser.Deserialize(mystream)
-                mystream.Close()
             End Using
         Catch ex As Exception
             GetDefaultsDataFromApplicationDirectory()
@@ -467,7 +464,6 @@ Module StartUp
             Dim Deserialiser As New BinaryFormatter
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 AppSettings = Deserialiser.Deserialize(mystream)
-                mystream.Close()
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -485,7 +481,6 @@ Module StartUp
             Dim Deserialiser As New BinaryFormatter
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
-                mystream.Close()
             End Using
             If DefaultFileGraphicObject.Count < 5 Then GetDefaultsFileFromApplicationDirectory()
         Catch ex As Exception
@@ -499,7 +494,6 @@ Module StartUp
             Dim Deserialiser As New BinaryFormatter
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
-                mystream.Close()
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -518,7 +512,6 @@ Module StartUp
             Dim Deserialiser As New BinaryFormatter
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 MyShapesGraphicList = Deserialiser.Deserialize(mystream)
-                mystream.Close()
             End Using
         Catch ex As Exception
             GetShapesFileFromApplicationDirectory()
@@ -531,7 +524,6 @@ Module StartUp
             Dim Deserialiser As New BinaryFormatter
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 MyShapesGraphicList = Deserialiser.Deserialize(mystream)
-                mystream.Close()
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -544,7 +536,6 @@ Module StartUp
             Dim serialiser As New BinaryFormatter
             Using MyStream As New FileStream(FileName, FileMode.Create, FileAccess.Write)
                 serialiser.Serialize(MyStream, MyShapesGraphicList)
-                MyStream.Close()
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
