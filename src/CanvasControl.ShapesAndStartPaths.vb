@@ -175,7 +175,7 @@ Partial Public Class CanvasControl
                 For Each MyOBJ As GraphicOject In TempGraphic.ChildGraphic
                     If MyOBJ.LinkObjectToFileName Then
                         Using stream As FileStream = New FileStream(MyOBJ.LinkObjectFileName, FileMode.Open, FileAccess.Read)
-                        Dim formatter As BinaryFormatter = New BinaryFormatter()
+                        Dim formatter As BinaryFormatter = New BinaryFormatter() With {.Binder = New DesignFileBinder}
                         Dim MyCollection As List(Of GraphicOject) = formatter.Deserialize(stream)
                         MyOBJ.ChildGraphic = CopyClass(MyCollection(0).ChildGraphic)
                         End Using

@@ -67,7 +67,7 @@ Module GraphicFunctions
         Try
             Dim Pattern As Object
             Using MyStream As New FileStream(Graphic.StitchPatternFilename, FileMode.Open, FileAccess.Read)
-                Pattern = New BinaryFormatter().Deserialize(MyStream)
+                Pattern = (New BinaryFormatter With {.Binder = New DesignFileBinder}).Deserialize(MyStream)
             End Using
             If TypeOf Pattern Is List(Of PointF) Then
                 Graphic.StichObjectPoints = Pattern

@@ -98,7 +98,7 @@ Partial Public Class MyDocument
 
     Public Sub UpdateLetteringFilename(ByVal Graphic As EmbroideryWare.GraphicOject)
         Dim fs As New FileStream(Graphic.LetteringFilename, FileMode.Open, FileAccess.Read)
-        Dim formatter As New BinaryFormatter
+        Dim formatter As New BinaryFormatter With {.Binder = New DesignFileBinder}
         Dim NewGraphicData As New List(Of EmbroideryWare.GraphicOject)
         Try
         NewGraphicData = CType(formatter.Deserialize(fs), List(Of EmbroideryWare.GraphicOject))

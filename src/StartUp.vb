@@ -315,7 +315,7 @@ Module StartUp
     Public Sub GetDefaultsData(ByVal FileName As String)
 
         Try
-            Dim Deserialiser As New BinaryFormatter
+            Dim Deserialiser As New BinaryFormatter With {.Binder = New DesignFileBinder}
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 AppSettings = Deserialiser.Deserialize(mystream)
             End Using
@@ -461,7 +461,7 @@ Module StartUp
     Public Sub GetDefaultsData(ByVal FileName As String, SecondAttempt As Boolean)
 
         Try
-            Dim Deserialiser As New BinaryFormatter
+            Dim Deserialiser As New BinaryFormatter With {.Binder = New DesignFileBinder}
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 AppSettings = Deserialiser.Deserialize(mystream)
             End Using
@@ -478,7 +478,7 @@ Module StartUp
     Public Sub GetDefaultsFile(ByVal FileName As String)
 
         Try
-            Dim Deserialiser As New BinaryFormatter
+            Dim Deserialiser As New BinaryFormatter With {.Binder = New DesignFileBinder}
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
             End Using
@@ -491,7 +491,7 @@ Module StartUp
     Public Sub GetDefaultsFile(ByVal FileName As String, SecondAttempt As Boolean)
 
         Try
-            Dim Deserialiser As New BinaryFormatter
+            Dim Deserialiser As New BinaryFormatter With {.Binder = New DesignFileBinder}
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 DefaultFileGraphicObject = Deserialiser.Deserialize(mystream)
             End Using
@@ -509,7 +509,7 @@ Module StartUp
     Public Sub GetShapesFile(ByVal FileName As String)
 
         Try
-            Dim Deserialiser As New BinaryFormatter
+            Dim Deserialiser As New BinaryFormatter With {.Binder = New DesignFileBinder}
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 MyShapesGraphicList = Deserialiser.Deserialize(mystream)
             End Using
@@ -521,7 +521,7 @@ Module StartUp
     Public Sub GetShapesFile(ByVal FileName As String, SecondAttempt As Boolean)
 
         Try
-            Dim Deserialiser As New BinaryFormatter
+            Dim Deserialiser As New BinaryFormatter With {.Binder = New DesignFileBinder}
             Using mystream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 MyShapesGraphicList = Deserialiser.Deserialize(mystream)
             End Using

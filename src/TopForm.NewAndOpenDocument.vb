@@ -106,7 +106,7 @@ Partial Public Class TopForm
                     OpenStitchPatternFile(MyDocument.MyCanvasControl.MyGraphicObjects, FileName)
                 Else
                 Dim FileStreamFile As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                Dim ser As New BinaryFormatter
+                Dim ser As New BinaryFormatter With {.Binder = New DesignFileBinder}
                 Try
                     MyDocument.MyCanvasControl.MyGraphicObjects = ser.Deserialize(FileStreamFile)
                 Catch

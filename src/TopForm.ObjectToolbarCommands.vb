@@ -300,7 +300,7 @@ Partial Public Class TopForm
                     Dim ReadStream As FileStream = New FileStream(FileDialog.FileName, FileMode.Open, FileAccess.Read)
                     Dim reader As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                     Dim NewGraphicObject As List(Of GraphicOject)
-                    reader = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                    reader = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New DesignFileBinder}
                     Try
                         NewGraphicObject = CType(reader.Deserialize(ReadStream), List(Of GraphicOject))
                     Finally

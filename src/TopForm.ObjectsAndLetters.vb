@@ -599,7 +599,7 @@ Partial Public Class TopForm
             Try
                 Dim Letters As List(Of GraphicOject)
                 Using ReadStream As New FileStream(SourceGraphic.LetteringFilename, FileMode.Open, FileAccess.Read)
-                    Letters = CType(New BinaryFormatter().Deserialize(ReadStream), List(Of GraphicOject))
+                    Letters = CType((New BinaryFormatter With {.Binder = New DesignFileBinder}).Deserialize(ReadStream), List(Of GraphicOject))
                 End Using
                 For Each FileLetter As GraphicOject In Letters
                     If FileLetter.LetterID = EditedLetter.Item2 Then
@@ -665,7 +665,7 @@ Partial Public Class TopForm
     Public Sub OpenStitchPatternFile(ByRef Graphics As List(Of GraphicOject), ByVal FileName As String)
         Dim Pattern As Object
         Using ReadStream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-            Pattern = New BinaryFormatter().Deserialize(ReadStream)
+            Pattern = (New BinaryFormatter With {.Binder = New DesignFileBinder}).Deserialize(ReadStream)
         End Using
 
         If TypeOf Pattern Is List(Of PointF) Then

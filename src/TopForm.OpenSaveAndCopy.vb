@@ -115,7 +115,7 @@ Partial Public Class TopForm
             Try
                 Dim MyGraphicObjects As List(Of GraphicOject)
                 Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New DesignFileBinder}
                 MyGraphicObjects = MyFormatter.Deserialize(MyFileSteam)
                 End Using
                 Dim PatternGraphic = MyGraphicObjects.Item(0)
@@ -143,7 +143,7 @@ Partial Public Class TopForm
             Try
                 Dim MyGraphicObjects As List(Of GraphicOject)
                 Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New DesignFileBinder}
                 MyGraphicObjects = MyFormatter.Deserialize(MyFileSteam)
                 End Using
                 FillGradient = CopyClass(MyGraphicObjects(0))
@@ -160,7 +160,7 @@ Partial Public Class TopForm
         Else
             Try
                 Using MyFileSteam As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim MyFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New DesignFileBinder}
                 MyGraphicObjects = MyFormatter.Deserialize(MyFileSteam)
                 End Using
                 For I As Integer = 0 To MyGraphicObjects.Count - 1
