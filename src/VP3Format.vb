@@ -89,7 +89,7 @@ Module VP3Format
         For x As Integer = 0 To pattern.Count - 1
             Dim flags() As SByte = {New SByte, New SByte, New SByte, New SByte, New SByte, New SByte, New SByte, New SByte}
 
-            If Not previousState Then
+            If previousState = 0 Then
                 PesPECOutputModule.binaryWriteByte(file, 0)
             End If
             PesPECOutputModule.binaryWriteByte(file, 0)
