@@ -124,8 +124,8 @@ Public Class EdgePatternSelectionControl
     End Sub
 
     ''' <summary>
-    ''' Applies the file to every selected object, then refreshes the preview. Any exception is
-    ''' swallowed.
+    ''' Applies the file to every selected object, then refreshes the preview. An exception ends
+    ''' the update with its message.
     ''' </summary>
     Public Sub UpdateDesign(Filename As String)
         Dim MyDrawing As MyDocument = StartUp.MyTopForm.ActiveMdiChild
@@ -140,8 +140,8 @@ Public Class EdgePatternSelectionControl
                     Dim MyGraphicsList As New List(Of GraphicOject)
                     StartUp.MyTopForm.Open(GraphicObject.EdgePatternFilename, MyGraphicsList)
                     ' The pattern type comes from the first object read from the file. If the file
-                    ' gives no objects, this index throws, the catch below ends the loop, and
-                    ' later selected objects keep their old pattern.
+                    ' gives no objects, this index throws, the catch below shows the error and ends
+                    ' the loop, and later selected objects keep their old pattern.
                     ' A satin pattern's widths along it become the object's defined points.
                     If MyGraphicsList(0).TypeOfStichLine = "Satin" Then
                         GraphicObject.FeatherEdgeType = "DefinedPointsScale"
@@ -170,7 +170,7 @@ Public Class EdgePatternSelectionControl
                 StartUp.MyTopForm.Unset3DView(MyDrawing.MyCanvasControl)
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 

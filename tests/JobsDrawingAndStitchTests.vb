@@ -76,7 +76,7 @@ Public Class JobsDrawingAndStitchTests
     ''' <summary>
     ''' Runs Answer on the next modal form the program shows; dispose it once the step is done.
     ''' </summary>
-    Private Shared Function WhenModal(Answer As Action(Of Form)) As Windows.Forms.Timer
+    Friend Shared Function WhenModal(Answer As Action(Of Form)) As Windows.Forms.Timer
         Dim Waiting As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler Waiting.Tick,
             Sub()

@@ -142,7 +142,20 @@ Public Class StitchTests
                 Panel.FileNameTextBox.Text = PatternFile
                 Panel.UpdateButton.PerformClick()
             End Sub)
+        ' A pattern file that cannot be read is reported.
+        Dim Reported As Boolean = False
+        IO.File.WriteAllBytes(PatternFile, {})
+        ProgramSession.Run(
+            Sub()
+                Using JobsDrawingAndStitchTests.WhenModal(Sub(Message)
+                                                              Reported = True
+                                                              Message.Close()
+                                                          End Sub)
+                    CType(MainForm.ActiveMdiChild, MyDocument).MyEdgePatternSelectionControl.UpdateButton.PerformClick()
+                End Using
+            End Sub)
         IO.File.Delete(PatternFile)
+        Assert.True(Reported)
         ' The column is 30 wide, as the pattern is on average; it becomes 40 wide where the pattern
         ' is 40 wide and 20 where the pattern is 20.
         Dim HalfWidthAt = Function(X As Single) Column.StichLinePoints.Where(Function(P) Math.Abs(P.X - X) < 3).Max(Function(P) Math.Abs(P.Y))
