@@ -255,14 +255,14 @@ Partial Public Class TopForm
         ' method then exits without adding anything.
         If DoNotCloseControl = False Then CloseActivePanelControls()
         If IsNothing(MyDoc.MyCanvasControl) Then Exit Sub
-        ' Any exception from here on ends the method without a message. Steps already done stay
-        ' done, such as trimmed points or an object already added.
+        ' Any other exception from here on ends the method without a message. Steps already done
+        ' stay done, such as trimmed points or an object already added.
         Try
             Select Case MyCanvasControl.CurrentMode
                 Case "Creating", "Image", "CreatingColumn", "Freehand", "PuffCapCurved", "PuffCapStraight", "EquationEditor"
-                    ' PathPoints(0) and PathPoints(1) are read here. A shape with fewer than two
-                    ' points throws, the Catch below takes it, and nothing is added.
-                    MyCanvasControl.DrawSpecialShapes(MyCanvasControl.MyCurrentGraphObject, Nothing, MyCanvasControl.LastMode, MyCanvasControl.MyCurrentGraphObject.PathPoints(0), MyCanvasControl.MyCurrentGraphObject.PathPoints(1), False)
+                    ' PathPoints(0) and PathPoints(1) are read here, so a shape with fewer than two
+                    ' points skips this step; it is dropped further down.
+                    If MyCanvasControl.MyCurrentGraphObject.PathPoints.Count > 1 Then MyCanvasControl.DrawSpecialShapes(MyCanvasControl.MyCurrentGraphObject, Nothing, MyCanvasControl.LastMode, MyCanvasControl.MyCurrentGraphObject.PathPoints(0), MyCanvasControl.MyCurrentGraphObject.PathPoints(1), False)
                     ' Node snaps of type "A" on the shape become "AN", while the same type on
                     ' child graphics is cleared to "". Parent and child are treated differently on
                     ' purpose.
@@ -279,14 +279,14 @@ Partial Public Class TopForm
                         Next
                     Next
                     ' At most two trailing "ControlPoint" entries are removed, one per check. A
-                    ' third trailing control point would stay. PointTypes.Last throws on an empty
-                    ' list.
-                    If MyCanvasControl.MyCurrentGraphObject.PointTypes.Last = "ControlPoint" Then
+                    ' third trailing control point would stay. An empty list has no last entry to
+                    ' remove.
+                    If MyCanvasControl.MyCurrentGraphObject.PointTypes.LastOrDefault = "ControlPoint" Then
                         MyCanvasControl.MyCurrentGraphObject.PathPoints.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PathPoints.Count - 1)
                         MyCanvasControl.MyCurrentGraphObject.PointTypes.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PointTypes.Count - 1)
                         MyCanvasControl.MyCurrentGraphObject.NodeSnaps.RemoveAt(MyCanvasControl.MyCurrentGraphObject.NodeSnaps.Count - 1)
                     End If
-                    If MyCanvasControl.MyCurrentGraphObject.PointTypes.Last = "ControlPoint" Then
+                    If MyCanvasControl.MyCurrentGraphObject.PointTypes.LastOrDefault = "ControlPoint" Then
                         MyCanvasControl.MyCurrentGraphObject.PathPoints.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PathPoints.Count - 1)
                         MyCanvasControl.MyCurrentGraphObject.PointTypes.RemoveAt(MyCanvasControl.MyCurrentGraphObject.PointTypes.Count - 1)
                         MyCanvasControl.MyCurrentGraphObject.NodeSnaps.RemoveAt(MyCanvasControl.MyCurrentGraphObject.NodeSnaps.Count - 1)

@@ -35,6 +35,13 @@ Public Class MouseTests
                 Next
                 ' Design units are the inverse of the canvas's translate and zoom.
                 Assert.Equal((300 - Canvas.CanvasStartX) / Canvas.CurrentZoomValue, Drawn(1).X, 1)
+                ' A line ended after one click is dropped, and the tool hands over to selecting.
+                MainForm.LineButton.PerformClick()
+                ClickAt(Canvas, 500, 100)
+                Canvas.CanvasControl_KeyDown(Canvas, New KeyEventArgs(Keys.Return))
+                Assert.Single(Canvas.MyGraphicObjects)
+                Assert.Null(Canvas.MyCurrentGraphObject)
+                Assert.Equal("Selecting", Canvas.CurrentMode)
             End Sub)
     End Sub
 
