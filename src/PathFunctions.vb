@@ -1102,7 +1102,7 @@ Module PathFunctions
                     ' so the scan of this row is not affected.
                     If BlackStart - WhiteStart > MarginSizeY * 2 + SmallestGap Then
                         For j As Integer = 0 To MarginSizeY - 1
-                            If Not FromX = CurrentY And FromY > MarginSizeY Then
+                            If Not FromY = CurrentY And FromY > MarginSizeY Then
                                 MazeMap(WhiteStart + j, CurrentY) = 1
                                 MazeMap(BlackStart - j, CurrentY) = 1
                             End If
